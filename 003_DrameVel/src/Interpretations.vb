@@ -1,0 +1,265 @@
+''' <summary>
+''' Defines the column layout for one recovered table. Columns are added in record order, so moving
+''' or inserting one shifts the position of every column after it.
+''' </summary>
+Friend NotInheritable Class HeaderTable
+    Inherits TableSchema3
+
+    ''' <summary>
+    ''' This field is reused for every column. After layout it holds only the last one, and the
+    ''' table keeps the others through AddColumn.
+    ''' </summary>
+    Private MainStructure As ColumnDefinition
+
+    Public Sub New()
+        MyBase.New(16, 2048)
+        SetSortKey(3)
+        InitializeLayout()
+    End Sub
+
+    Private Sub InitializeLayout()
+        ' Each column lists the serial types it accepts. This first one takes only a string.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(12L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        ' Blob columns carry their own second bound, 1024 here and 1536 below, rather than the
+        ' 8185 used by most string columns.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
+        MainStructure.GetValues().Add(SerialType.Blob)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(1024L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
+        MainStructure.GetValues().Add(SerialType.Blob)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(1536L)
+        AddColumn(MainStructure)
+        ' This is the only string column here with both bounds at 0.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(0L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(8L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        ' Small integer columns list Integer8 alongside Constant0 and Constant1. Removing one of
+        ' these would stop records stored in that serial type from matching.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322264))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322216))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Integer32)
+        MainStructure.GetValues().Add(SerialType.Integer64)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322227))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322185))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322206))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        ' Null is listed here, so unlike the three columns before it, this column accepts a NULL.
+        MainStructure.GetValues().Add(SerialType.Null)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322383))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Integer16)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        MainStructure.GetValues().Add(SerialType.Null)
+        AddColumn(MainStructure)
+        ' Accepts a blob or NULL, with its own bounds of 28 and 8185.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
+        MainStructure.GetValues().Add(SerialType.Blob)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(28L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322310))
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Integer32)
+        MainStructure.GetValues().Add(SerialType.Integer64)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Null)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982322324))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327048))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327168))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327063))
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327077))
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327284))
+        MainStructure.GetValues().Add(SerialType.Blob)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(4L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        ' This column is marked as default and accepts only NULL. IndexTable and EntryTable start
+        ' with the same column.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982320676))
+        MainStructure.SetDefault(True)
+        MainStructure.GetValues().Add(SerialType.Null)
+        AddColumn(MainStructure)
+        ' The final column takes Constant0, Integer48 or Integer64. Integer8, Integer16 and
+        ' Integer32 are not listed.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327254))
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Integer48)
+        MainStructure.GetValues().Add(SerialType.Integer64)
+        AddColumn(MainStructure)
+    End Sub
+
+End Class
+
+''' <summary>
+''' Defines the layout for a second table. The same column-order rule as in HeaderTable applies.
+''' </summary>
+Friend NotInheritable Class IndexTable
+    Inherits TableSchema3
+
+    Private MainStructure As ColumnDefinition
+
+    Public Sub New()
+        MyBase.New(2, 32768)
+        InitializeLayout()
+    End Sub
+
+    Private Sub InitializeLayout()
+        ' Here the default NULL-only column comes first, while HeaderTable places it second to
+        ' last.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982320676))
+        MainStructure.SetDefault(True)
+        MainStructure.GetValues().Add(SerialType.Null)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982327322))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(12L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302740))
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(1L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302948))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(8L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302971))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302935))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        ' Accepts Constant0, Constant1, Integer8 and Integer16. Any wider integer type is not
+        ' listed.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302883))
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        MainStructure.GetValues().Add(SerialType.Integer8)
+        MainStructure.GetValues().Add(SerialType.Integer16)
+        AddColumn(MainStructure)
+        ' Only Integer48 is listed, so a value stored at any other width does not match.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302899))
+        MainStructure.GetValues().Add(SerialType.Integer48)
+        AddColumn(MainStructure)
+        ' Same as the previous column, but Constant0 is also accepted.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302849))
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Integer48)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982302880))
+        MainStructure.GetValues().Add(SerialType.Integer48)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982303606))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.SetMaxValue(1L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+        ' This is the only string column here whose second bound is 38 rather than 8185.
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(12L)
+        MainStructure.SetMinValue(38L)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982303550))
+        MainStructure.GetValues().Add(SerialType.Integer48)
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        AddColumn(MainStructure)
+        MainStructure = New ColumnDefinition(True, StringResources2.GetString(-1982303512))
+        MainStructure.GetValues().Add(SerialType.Constant0)
+        MainStructure.GetValues().Add(SerialType.Constant1)
+        AddColumn(MainStructure)
+        ' The last column is the only one built with False as the first argument.
+        MainStructure = New ColumnDefinition(False, StringResources2.GetString(-1982303716))
+        MainStructure.GetValues().Add(SerialType.Null)
+        MainStructure.GetValues().Add(SerialType.String)
+        MainStructure.SetMaxValue(0L)
+        MainStructure.SetMinValue(8185L)
+        AddColumn(MainStructure)
+    End Sub
+
+End Class
