@@ -509,11 +509,11 @@ Public Class DateConverter
     End Function
 
     Public Shared Function FromWinDosBE(ByVal value As UInt32) As DateTime
-        Dim valueBytes() As Byte = BitConverter.GetBytes(value)
+        Dim valueBytes() As Byte = System.BitConverter.GetBytes(value)
         ' Bytes are swapped inside each 16-bit half while the halves stay in place. GetBytes and
         ' ToUInt32 use the same host byte order, so this holds on either endianness. Example:
         ' 0x00002100 becomes 0x00000021, which FromWinDos reads as 1980-01-01 00:00:00.
-        Dim v As UInt32 = BitConverter.ToUInt32({valueBytes(1), valueBytes(0), valueBytes(3), valueBytes(2)}, 0)
+        Dim v As UInt32 = System.BitConverter.ToUInt32({valueBytes(1), valueBytes(0), valueBytes(3), valueBytes(2)}, 0)
         Return FromWinDos(v)
     End Function
 

@@ -30,7 +30,7 @@ Public Class DebugHelper
 		' the stream fewer bytes come back.
 		br.BaseStream.Seek(offset - count, System.IO.SeekOrigin.Begin)
 		' Hex bytes separated by spaces, followed by " # " and the offset.
-		Dim Text As String = BitConverter.ToString(br.ReadBytes(count + 4)).Replace("-"c, " "c) & " # " & offset
+		Dim Text As String = System.BitConverter.ToString(br.ReadBytes(count + 4)).Replace("-"c, " "c) & " # " & offset
 		Using writer As System.IO.StreamWriter = System.IO.File.AppendText(outFile)
 			writer.WriteLine(Text)
 		End Using

@@ -114,7 +114,7 @@ Friend Interface IStorageExtended
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub SetTimestamps(<[In]> ByVal options As ShellNativeMethods.DialogOptions)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub GetTimestamps(ByRef options As ShellNativeMethods.DialogOptions)
+    Shadows Sub GetOptions(ByRef options As ShellNativeMethods.DialogOptions)
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub CopyTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
@@ -134,7 +134,7 @@ Friend Interface IStorageExtended
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub SetLabel(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal text As String)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub GetCurrentEntry(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Shadows Sub GetResult(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub AddEntry(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem, ByVal kind As ShellNativeMethods.PlaceKind)
     <MethodImpl(MethodImplOptions.InternalCall)>

@@ -41,7 +41,7 @@ Friend Interface IComShellItem
     <MethodImpl(MethodImplOptions.InternalCall)>
     Sub Clone(<Out(), MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
     <PreserveSig(), MethodImpl(MethodImplOptions.InternalCall)>
-    Function GetDisplayName(<[In]> ByVal kind As ShellNativeMethods.DisplayNameKind, <MarshalAs(UnmanagedType.LPWStr)> ByRef name As String) As HResult
+    Function GetDisplayName(<[In]> ByVal kind As Shell.SIGDN, <MarshalAs(UnmanagedType.LPWStr)> ByRef name As String) As HResult
     <MethodImpl(MethodImplOptions.InternalCall)>
     Sub Compare(<[In]> ByVal mask As ShellNativeMethods.ItemAttributes, ByRef attributes As ShellNativeMethods.ItemAttributes)
     ''' <summary>

@@ -33,6 +33,12 @@ Public Class SoftwareUpdate
     End Sub
 
     ''' <summary>
+    ''' The address of the version file; {0} is the product name. A setting of the program points
+    ''' it at the server it uses.
+    ''' </summary>
+    Public Shared Property UpdateUrl As String = "https://ccleaner.ru/version/{0}.txt"
+
+    ''' <summary>
     ''' Gets the current installed version of software.
     ''' </summary>
     Public ReadOnly Property CurrentVersion() As Version
@@ -106,7 +112,7 @@ Public Class SoftwareUpdate
     ''' </summary>
     Private Function CheckForUpdate() As Boolean
         Try
-            Dim url As String = String.Format("https://ccleaner.ru/version/{0}.txt", _productName)
+            Dim url As String = String.Format(UpdateUrl, _productName)
             Dim client As WebClient = New WebClient()
             response = client.DownloadString(url)
             Return If(ParseUpdateInformation(response), True, False)
@@ -121,7 +127,7 @@ Public Class SoftwareUpdate
         End If
 
         Try
-            Dim cultureInfo As CultureInfo = New CultureInfo("en-EN")
+            Dim cultureInfo As CultureInfo = CultureInfo.InvariantCulture
             ' Lines must be separated by Environment.NewLine, which is CR LF on Windows. A
             ' file using LF alone splits into one fragment and is rejected. Blank lines are
             ' dropped before counting.

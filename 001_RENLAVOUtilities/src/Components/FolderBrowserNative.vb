@@ -133,7 +133,7 @@ Namespace Components
 
                     Dim folderPath As String = String.Empty
 
-                    shellItem.GetDisplayName(ShellNativeMethods.SIGDN.SIGDN_FILESYSPATH, folderPath)
+                    shellItem.GetDisplayName(Shell.SIGDN.FILESYSPATH, folderPath)
 
                     Me.SelectedPath = folderPath
                 Else
@@ -151,7 +151,7 @@ Namespace Components
                         ' Items that cannot be fetched are skipped instead of ending the loop.
                         If shellItemArray.GetItemByIndex(i, shellItem) = 0 Then
                             Dim folderPath As String = String.Empty
-                            shellItem.GetDisplayName(ShellNativeMethods.SIGDN.SIGDN_FILESYSPATH, folderPath)
+                            shellItem.GetDisplayName(Shell.SIGDN.FILESYSPATH, folderPath)
                             _multipleSelectedPaths.Add(folderPath)
                         End If
                     Next

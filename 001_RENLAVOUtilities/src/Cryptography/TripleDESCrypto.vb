@@ -18,12 +18,15 @@ Public Class TripleDESCrypto
         Using mstream = New MemoryStream(buffer)
             Using cstream As CryptoStream = New CryptoStream(mstream, tripleDesProvider.CreateDecryptor(), CryptoStreamMode.Read)
                 Dim buffer2 = New Byte(CInt(mstream.Length - 1)) {}
+                Dim count As Integer
                 Try
-                    cstream.Read(buffer2, 0, CInt(mstream.Length))
+                    count = cstream.Read(buffer2, 0, CInt(mstream.Length))
                 Catch ex As CryptographicException
                     Throw
                 End Try
 
+                ' The padding is removed, so the plain text is shorter than the cipher text.
+                Array.Resize(buffer2, count)
                 Return buffer2
             End Using
         End Using

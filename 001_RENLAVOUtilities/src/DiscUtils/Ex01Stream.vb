@@ -1430,9 +1430,9 @@ Namespace DiscUtils
                     newSize = Me._lastBlockSize
                 End If
                 ReDim blockData(newSize - 1)
-                Dim tmpBytes As Byte() = BitConverter.GetBytes(tableEntry.chunkOffset)
+                Dim tmpBytes As Byte() = System.BitConverter.GetBytes(tableEntry.chunkOffset)
                 For intLoop As Integer = 0 To newSize - 1 Step 8
-                    Buffer.BlockCopy(tmpBytes, 0, blockData, intLoop, Math.Min(8, newSize - intLoop))
+                    System.Buffer.BlockCopy(tmpBytes, 0, blockData, intLoop, Math.Min(8, newSize - intLoop))
                 Next
                 Me._activeBlockData = blockData
             Else

@@ -160,9 +160,7 @@ Public Class SegmentedStream
             Case SeekOrigin.Current
                 lSeekPos = Me.mlPosition + offset
             Case SeekOrigin.End
-                ' This adds Length + offset − 1, so Seek(0, End) on a 1000-byte stream lands on
-                ' 999, the last byte.
-                lSeekPos = Me.mlStreamSize + offset - 1
+                lSeekPos = Me.mlStreamSize + offset
         End Select
 
         If lSeekPos < 0 Then Throw New IO.IOException("An attempt was made to move the position before the beginning of the stream.")
@@ -277,9 +275,9 @@ ProcessExtent:
             Case ".001"
                 strRet = (iSegmentNumber + 1).ToString("000")
             Case ".e00"
-                strRet = (iSegmentNumber).ToString("e00")
+                strRet = (iSegmentNumber).ToString("\e00")
             Case ".e01"
-                strRet = (iSegmentNumber + 1).ToString("e00")
+                strRet = (iSegmentNumber + 1).ToString("\e00")
             Case ".s00"
                 strRet = (iSegmentNumber).ToString("s00")
             Case ".S01"

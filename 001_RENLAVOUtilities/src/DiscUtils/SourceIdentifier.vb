@@ -23,7 +23,7 @@ Public NotInheritable Class SourceIdentifier
         Dim strExtension As String = IO.Path.GetExtension(filePath).ToLowerInvariant()
 
         Select Case strExtension
-            Case ".000", ".001", ".e00", ".e01", ".s00", ".S01"
+            Case ".000", ".001", ".e00", ".e01", ".s00", ".s01"
                 Return SourceType.SegmentedStream
             ' ".0000" is treated as a single file, unlike ".000", which is split.
             Case ".0000", ".dd", ".img"

@@ -106,11 +106,11 @@ Public Class Utilities
 
     Public Shared Function ToInt32LittleEndian(buffer As Byte(), offset As Integer) As Integer
         ' Keeps the bits and reinterprets them as signed. For example, FF FF FF FF gives -1.
-        Return BitConverter.ToInt32(BitConverter.GetBytes(ToUInt32LittleEndian(buffer, offset)), 0)
+        Return System.BitConverter.ToInt32(System.BitConverter.GetBytes(ToUInt32LittleEndian(buffer, offset)), 0)
     End Function
 
     Public Shared Function ToInt64LittleEndian(buffer As Byte(), offset As Integer) As Long
-        Return BitConverter.ToInt64(BitConverter.GetBytes(ToUInt64LittleEndian(buffer, offset)), 0)
+        Return System.BitConverter.ToInt64(System.BitConverter.GetBytes(ToUInt64LittleEndian(buffer, offset)), 0)
     End Function
 
     Public Shared Function ToUInt16LittleEndian(buffer As Byte(), offset As Integer) As UShort

@@ -50,7 +50,7 @@ Namespace Shell
         End Property
 
         Private _classId As Guid?
-        Public ReadOnly Property ClsId As Guid?
+        Public ReadOnly Property ClsId As Guid? Implements IIDDrive.ClsId
             Get
                 Return _classId
             End Get

@@ -8,6 +8,10 @@ Namespace Shell
 Partial Public Class HiddenItem27
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Public Property PropertyStore As SerializedPropertyStorage
 
     <JsonProperty(NullValueHandling:=NullValueHandling.Ignore)>

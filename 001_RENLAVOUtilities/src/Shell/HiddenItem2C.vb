@@ -7,6 +7,10 @@ Namespace Shell
 Partial Public Class HiddenItem2C
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Public ReadOnly Property Data As Byte()
 
     ''' <summary>

@@ -11,6 +11,10 @@ Namespace Shell
 Partial Public Class HiddenItemDocFindData
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Public ReadOnly Property Folder As UShort
 
     Public ReadOnly Property Flags As UShort

@@ -11,6 +11,10 @@ Namespace Shell
 Partial Public Class HiddenItemEmpty
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     <JsonProperty(NullValueHandling:=NullValueHandling.Ignore)>
     Public Property DateCreated As DateTime?
 

@@ -65,9 +65,7 @@ Public NotInheritable Class HiddenItemFactory
             Case HiddenId.Beef0021
                 Return New HiddenItem21(hiddenItemId, encoding)
             Case HiddenId.Beef0024
-                ' No object is built for this id. Execution leaves the Select and the function
-                ' returns Nothing, so callers must handle a null result.
-                System.Diagnostics.Debugger.Break()
+                Return New HiddenItem24(hiddenItemId, encoding)
             Case HiddenId.Beef0025
                 Return New HiddenItem25(hiddenItemId, encoding)
             Case HiddenId.Beef0026
@@ -77,19 +75,13 @@ Public NotInheritable Class HiddenItemFactory
             Case HiddenId.FileAttributes
                 Return New HiddenItemFileAttributes(hiddenItemId, encoding)
             Case HiddenId.Beef002B
-                ' Same as Beef0024: no object is built and the function returns Nothing.
-                System.Diagnostics.Debugger.Break()
+                Return New HiddenItem2B(hiddenItemId, encoding)
             Case HiddenId.Beef002C
-                ' Same as Beef0024: no object is built and the function returns Nothing.
-                System.Diagnostics.Debugger.Break()
+                Return New HiddenItem2C(hiddenItemId, encoding)
             Case Else
                 Return New HiddenItemUnknown(hiddenItemId, encoding)
 
         End Select
-
-        ' Reached only by the three Debugger.Break cases. Every other case returns inside the
-        ' Select.
-        Return Nothing
 
     End Function
 

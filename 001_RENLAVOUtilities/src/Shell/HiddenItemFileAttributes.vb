@@ -10,6 +10,10 @@ Namespace Shell
 Partial Public Class HiddenItemFileAttributes
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Public ReadOnly Property FileAttributes As FileAttributes
 
     <JsonProperty(NullValueHandling:=NullValueHandling.Ignore)>

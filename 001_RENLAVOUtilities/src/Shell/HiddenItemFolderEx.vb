@@ -9,6 +9,10 @@ Namespace Shell
 Partial Public Class HiddenItemFolderEx
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Public Property DateCreated As DateTime
 
     Public Property DateAccessed As DateTime

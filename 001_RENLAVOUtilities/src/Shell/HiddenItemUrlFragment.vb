@@ -3,6 +3,10 @@ Imports RENLAVO.Utilities.Extensions
 Namespace Shell
 Public Class HiddenItemUrlFragment
     Inherits HiddenItem
+
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
     Private _Fragment As String
     Public ReadOnly Property Fragment As String
         Get

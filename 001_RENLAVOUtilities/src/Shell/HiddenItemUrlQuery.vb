@@ -1,6 +1,10 @@
 Namespace Shell
 Public Class HiddenItemUrlQuery
     Inherits HiddenItem
+
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
     Private _Data As Byte()
     Public ReadOnly Property Data As Byte()
         Get

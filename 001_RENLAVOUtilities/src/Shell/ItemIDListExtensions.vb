@@ -10,7 +10,7 @@ Public Module ItemIDListExtensions
         Dim ms As New IO.MemoryStream
         For Each item As ItemID In list.Items
             Dim length As UInt16 = item.Length
-            ms.Write(BitConverter.GetBytes(length), 0, 2)
+            ms.Write(System.BitConverter.GetBytes(length), 0, 2)
             ms.Write(item.Data, 0, item.Data.Length)
         Next
         ' ITEMID null terminator

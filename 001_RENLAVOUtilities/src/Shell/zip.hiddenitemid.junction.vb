@@ -6,6 +6,10 @@ Namespace Shell
 Public Class HiddenItemJunction
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _clsid As GuidFolder
     Public ReadOnly Property ClsId As GuidFolder
         Get

@@ -6,6 +6,10 @@ Namespace Shell
 Public Class HiddenItemParentFolder
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _sourceId As UInt32
     Public ReadOnly Property SourceId As UInt32
         Get

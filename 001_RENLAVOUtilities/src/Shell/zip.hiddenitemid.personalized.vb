@@ -5,6 +5,10 @@ Namespace Shell
 Public Class HiddenItemPersonalized
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _userName As String
     Public ReadOnly Property UserName As String
         Get

@@ -6,6 +6,10 @@ Namespace Shell
 Public Class HiddenItemRecycle
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _data As Byte()
     <JsonProperty(NullValueHandling:=NullValueHandling.Ignore)>
     Public ReadOnly Property Data As Byte()

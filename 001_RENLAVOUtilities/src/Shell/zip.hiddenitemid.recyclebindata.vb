@@ -6,6 +6,10 @@ Namespace Shell
 Public Class HiddenItemRecycleBinData
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _recycleDataEntry As RecycleDataEntry
     Public ReadOnly Property RecycleDataEntry As RecycleDataEntry
         Get

@@ -6,6 +6,10 @@ Namespace Shell
 Public Class HiddenItemStartPaneData
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _targetPath As String
     Public ReadOnly Property TargetPath As String
         Get

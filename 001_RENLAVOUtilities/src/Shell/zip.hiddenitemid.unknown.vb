@@ -2,6 +2,10 @@ Namespace Shell
 Public Class HiddenItemUnknown
     Inherits HiddenItem
 
+    Public Sub New(shellId As HiddenItemId, encoding As System.Text.Encoding)
+        MyBase.New(shellId, Nothing, encoding)
+    End Sub
+
     Private _data As Byte()
     ''' <summary>
     ''' Without a JsonProperty attribute, Data is written to the JSON even when it is null.
