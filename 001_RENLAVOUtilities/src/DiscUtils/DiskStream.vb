@@ -14,7 +14,11 @@ Namespace DiscUtils
         Private ReadOnly _stream As FileStream
         Private ReadOnly _length As Long
 
+        ''' <summary>The path the stream was opened with.</summary>
+        Public ReadOnly Property FilePath As String
+
         Public Sub New(path As String)
+            FilePath = path
             If Environment.OSVersion.Platform = PlatformID.Win32NT Then
                 Dim handle = NativeMethods.CreateFile(path, NativeConstants.EFileAccess.GenericRead, NativeConstants.EFileShare.Read Or NativeConstants.EFileShare.Write, IntPtr.Zero, NativeConstants.ECreationDisposition.OpenExisting, NativeConstants.EFileAttributes.None, IntPtr.Zero)
                 If handle.IsInvalid Then Throw New IOException($"Cannot open {path}", Marshal.GetHRForLastWin32Error())

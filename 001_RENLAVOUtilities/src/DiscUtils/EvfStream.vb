@@ -134,6 +134,11 @@ Namespace DiscUtils
             ''' A done section.
             ''' </summary>
             Done = 18
+
+            ''' <summary>
+            ''' An error2 section, listing the sectors that could not be read.
+            ''' </summary>
+            Error2 = 19
         End Enum
 
         ''' <summary>
@@ -1203,6 +1208,8 @@ Namespace DiscUtils
                     Return EvfSectionType.Incomplete
                 Case "done"
                     Return EvfSectionType.Done
+                Case "error2"
+                    Return EvfSectionType.Error2
                 Case Else
                     Return EvfSectionType.Unknown
             End Select
@@ -1484,24 +1491,24 @@ Namespace DiscUtils
             For i As Integer = 0 To lhsList.FileObjects(0).RecordFileObjects(0).Values.Count - 1
                 Dim lhsName As String = lhsList.FileObjects(0).Fields(i)
                 Select Case lhsName
-                    Case "case_description"
+                    Case "a"
                         namesFromFields.Description = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "case_number"
+                    Case "c"
                         namesFromFields.CaseNumber = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "evidence_number"
+                    Case "n"
                         namesFromFields.EvidenceNumber = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "examiner"
+                    Case "e"
                         namesFromFields.Examiner = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "notes"
+                    Case "t"
                         namesFromFields.Notes = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "acquiry_software_version"
+                    Case "av"
                         namesFromFields.AcquisitionVersion = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "acquiry_operating_system"
+                    Case "ov"
                         namesFromFields.OSVersion = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "date_acquired"
+                    Case "m"
                         Dim lhsValue As String = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
                         If String.IsNullOrEmpty(lhsValue) Then Continue For
-                        If lhsValue.Contains("-") Then
+                        If lhsValue.Contains(" ") Then
                             namesFromFields.DateAcquired = ParseDate(lhsValue)
                         Else
                             Dim timeInSeconds As Long
@@ -1510,10 +1517,10 @@ Namespace DiscUtils
                                 namesFromFields.DateAcquired = DateConverter.FromUnixSeconds(timeInSeconds)
                             End If
                         End If
-                    Case "system_date"
+                    Case "u"
                         Dim lhsValue As String = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
                         If String.IsNullOrEmpty(lhsValue) Then Continue For
-                        If lhsValue.Contains("-") Then
+                        If lhsValue.Contains(" ") Then
                             namesFromFields.DateSystem = ParseDate(lhsValue)
                         Else
                             Dim timeInSeconds As Long
@@ -1525,7 +1532,7 @@ Namespace DiscUtils
 
                     Case "compressiontype"
                         namesFromFields.Compression = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "password"
+                    Case "p"
                         namesFromFields.PasswordHash = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
                 End Select
             Next
@@ -1558,41 +1565,41 @@ Namespace DiscUtils
             For i As Integer = 0 To lhsList.FileObjects(0).RecordFileObjects(0).Values.Count - 1
                 Dim lhsName As String = lhsList.FileObjects(0).Fields(i)
                 Select Case lhsName
-                    Case "case_description" 'description
+                    Case "a" 'description
                         namesFromFields.Description = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "case_number" 'case_number
+                    Case "c" 'case_number
                         namesFromFields.CaseNumber = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "evidence_number" 'evidence_number
+                    Case "n" 'evidence_number
                         namesFromFields.EvidenceNumber = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "examiner" 'examiner
+                    Case "e" 'examiner
                         namesFromFields.Examiner = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "notes" 'notes
+                    Case "t" 'notes
                         namesFromFields.Notes = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "acquiry_software_version" 'acquiry_software_version
+                    Case "av" 'acquiry_software_version
                         namesFromFields.AcquisitionVersion = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "acquiry_operating_system" 'acquiry_operating_system
+                    Case "ov" 'acquiry_operating_system
                         namesFromFields.OSVersion = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "date_acquired" 'date_acquired
+                    Case "m" 'date_acquired
                         Dim timeInSeconds As Long
                         Long.TryParse(lhsList.FileObjects(0).RecordFileObjects(0).Values(i), timeInSeconds)
                         If timeInSeconds > 0 Then
                             namesFromFields.DateAcquired = DateConverter.FromUnixSeconds(timeInSeconds)
                         End If
-                    Case "system_date" 'system_date
+                    Case "u" 'system_date
                         Dim timeInSeconds As Long
                         Long.TryParse(lhsList.FileObjects(0).RecordFileObjects(0).Values(i), timeInSeconds)
                         If timeInSeconds > 0 Then
                             namesFromFields.DateSystem = DateConverter.FromUnixSeconds(timeInSeconds)
                         End If
-                    Case "model"
+                    Case "md"
                         namesFromFields.Model = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "serial_number"
+                    Case "sn"
                         namesFromFields.SerialNumber = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "device_label"
+                    Case "l"
                         namesFromFields.DeviceLabel = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "password"
+                    Case "p"
                         namesFromFields.PasswordHash = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
-                    Case "process_identifier"
+                    Case "pid"
                         namesFromFields.ProcessId = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)
                     Case "os_plugin"
                         namesFromFields.OSPlugin = lhsList.FileObjects(0).RecordFileObjects(0).Values(i)

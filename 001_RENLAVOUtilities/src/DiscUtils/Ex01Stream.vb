@@ -60,6 +60,8 @@ Namespace DiscUtils
             FinalInfo = 14
             Done = 15
             AnalyticalData = 16
+            SHA256Data = 18
+            SHA512Data = 19
             LEF2Type32 = 32
             LEF2Type33 = 33
             LEF2Type34 = 34
@@ -93,6 +95,7 @@ Namespace DiscUtils
             Public Name As String
             Public Examiner As String
             Public Notes As String
+            Public Application As String
             Public AppVersion As String
             Public OSVersion As String
             Public TargetTime As DateTime
@@ -216,6 +219,8 @@ Namespace DiscUtils
         Private _caseInfo As CaseInfo = Nothing
         Private _md5Hash As Byte()
         Private _sha1Hash As Byte()
+        Private _sha256Hash As Byte()
+        Private _sha512Hash As Byte()
         Private _linksAndAccessesData As List(Of LEF2LinkAndAccessData) = Nothing
 
 #End Region
@@ -562,6 +567,20 @@ Namespace DiscUtils
             End Get
         End Property
 
+        ''' <summary>
+        ''' The acquiring application's name. The case data key that holds it is hidden in the
+        ''' other copy of this class, so no case below sets it and it stays empty.
+        ''' </summary>
+        Public ReadOnly Property Application As String
+            Get
+                If Not String.IsNullOrEmpty(Me._caseInfo.Application) Then
+                    Return Me._caseInfo.Application.Trim
+                Else
+                    Return String.Empty
+                End If
+            End Get
+        End Property
+
         Public ReadOnly Property AppVersion As String
             Get
                 If Not String.IsNullOrEmpty(Me._caseInfo.AppVersion) Then
@@ -651,6 +670,26 @@ Namespace DiscUtils
                     strSHA1Hash = String.Empty
                 End If
                 Return strSHA1Hash
+            End Get
+        End Property
+
+        Public ReadOnly Property SHA256Hash As String
+            Get
+                If Not Me._sha256Hash Is Nothing Then
+                    Return BitConverter.ToString(Me._sha256Hash)
+                Else
+                    Return String.Empty
+                End If
+            End Get
+        End Property
+
+        Public ReadOnly Property SHA512Hash As String
+            Get
+                If Not Me._sha512Hash Is Nothing Then
+                    Return BitConverter.ToString(Me._sha512Hash)
+                Else
+                    Return String.Empty
+                End If
             End Get
         End Property
 
@@ -921,6 +960,14 @@ Namespace DiscUtils
                     Case CInt(LinkTag.SHA1Data)
                         br.BaseStream.Seek(CLng(fileOffset - lastSection.DataSize), SeekOrigin.Begin)
                         Me._sha1Hash = Me.ReadSHA1Data(br)
+
+                    Case CInt(LinkTag.SHA256Data)
+                        br.BaseStream.Seek(CLng(fileOffset - lastSection.DataSize), SeekOrigin.Begin)
+                        Me._sha256Hash = br.ReadBytes(32)
+
+                    Case CInt(LinkTag.SHA512Data)
+                        br.BaseStream.Seek(CLng(fileOffset - lastSection.DataSize), SeekOrigin.Begin)
+                        Me._sha512Hash = br.ReadBytes(64)
 
                     Case CInt(LinkTag.LEF2Type32)
                         br.BaseStream.Seek(CLng(fileOffset - lastSection.DataSize), SeekOrigin.Begin)

@@ -82,6 +82,16 @@ Public Class PhysicalDriveInfo
     End Property
 
     ''' <summary>
+    ''' Gets the number of the physical drive, e.g. 2 for "\\.\PHYSICALDRIVE2".
+    ''' </summary>
+    ''' <value>The number of the physical drive.</value>
+    Public ReadOnly Property DriveNumber() As Integer
+        Get
+            Return m_DiskNumber
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Gets the Win32 name of the physical drive.
     ''' </summary>
     ''' <value>The Win32 name of the physical drive.</value>
@@ -224,6 +234,21 @@ Public Class PhysicalDriveInfo
         Next
 
         Return arrPhysicalDrives
+    End Function
+
+    ''' <summary>
+    ''' Gets the length of a disk.
+    ''' </summary>
+    ''' <param name="deviceID">Specifies the device path of the disk, e.g. "\\.\PHYSICALDRIVE0".</param>
+    ''' <returns>The length of the disk in bytes, or -1 if it cannot be opened.</returns>
+    Public Shared Function GetLength(ByVal deviceID As String) As Long
+        Try
+            Using objStream As New DiskStream(deviceID)
+                Return objStream.Length
+            End Using
+        Catch exError As Exception
+            Return -1L
+        End Try
     End Function
 
     ''' <summary>

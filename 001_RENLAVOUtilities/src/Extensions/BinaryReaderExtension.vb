@@ -52,6 +52,20 @@ Namespace Extensions
             Return BitConverter.ToUInt64BigEndian(reader.ReadExactly(8), 0)
         End Function
 
+        <Extension>
+        Public Function ReadSingleBE(reader As BinaryReader) As Single
+            Dim data As Byte() = reader.ReadExactly(4)
+            Array.Reverse(data)
+            Return System.BitConverter.ToSingle(data, 0)
+        End Function
+
+        <Extension>
+        Public Function ReadDoubleBE(reader As BinaryReader) As Double
+            Dim data As Byte() = reader.ReadExactly(8)
+            Array.Reverse(data)
+            Return System.BitConverter.ToDouble(data, 0)
+        End Function
+
         ''' <summary>
         ''' Reads an unsigned big-endian integer of size bytes (1 to 8).
         ''' </summary>
