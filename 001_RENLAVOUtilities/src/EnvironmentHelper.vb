@@ -11,6 +11,13 @@ Public NotInheritable Class EnvironmentHelper
     ''' </summary>
     Public Shared Property NetworkTimeServer As String = "localhost"
 
+    ''' <summary>
+    ''' The user's documents folder.
+    ''' </summary>
+    Public Shared Function GetDoucmentsFolder() As String
+        Return Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+    End Function
+
     Public Shared Function GetArchitectureInfo() As String
         Return If(Environment.Is64BitOperatingSystem, "64-bit", "32-bit") & If(Environment.Is64BitProcess, " (64-bit process)", " (32-bit process)")
     End Function

@@ -1,8 +1,7 @@
 Namespace Global.RENLAVO.Sources
     ''' <summary>
     ''' The kind of source a job reads, as SourceIdentifier tells it from a path. It stands in
-    ''' RENLAVO.Sources, where the callers of RENLAVO.Sources and DrameVel look for it. The
-    ''' names that DrameVel uses for a source share the number of the stream kind that opens it.
+    ''' RENLAVO.Sources, where the callers of RENLAVO.Sources and DrameVel look for it.
     ''' </summary>
     Public Enum SourceType
         Unknown = 0
@@ -18,16 +17,20 @@ Namespace Global.RENLAVO.Sources
         TarStream = 10
         ZipStream = 11
         DiskStream = 12
-        VmdkFile = 13
-        VmdkDirectory = 14
-        FileSystem = 15
-        LogicalFileEvidence = 16
-        AndroidAppData = 17
+        ' DrameVel's names for a source share the number of the stream that opens it: its image
+        ' checks take Ewf and Ex01 to the EVF reader and VmdkFile and VmdkDirectory to the EVF2
+        ' one, and its logical sources (FileSystem, LogicalFileEvidence, AndroidAppData) are the
+        ' L01, Lx01 and Zip sources that carry a file index.
         Ewf = EvfStream
-        Ex01 = Ex01Stream
+        Ex01 = L01Stream
         L01 = L01Stream
+        LogicalFileEvidence = L01Stream
+        VmdkFile = Ex01Stream
+        VmdkDirectory = Lx01Stream
         Lx01 = Lx01Stream
+        FileSystem = Lx01Stream
         Zip = ZipStream
+        AndroidAppData = ZipStream
         PhysicalDisk = DiskStream
         DiskFile = DiskStream
     End Enum

@@ -20,6 +20,20 @@ Partial Friend NotInheritable Class AboutForm : Inherits XtraForm
     Private ReadOnly daysRemaining As Integer
     Private ReadOnly flags As StatusFlags
 
+    ''' <summary>
+    ''' The licence record comes from the hidden code (CacheFactory); without it the record is empty
+    ''' and holds no flags. The build date is the date the program file was written.
+    ''' </summary>
+    Public Sub New()
+        buildDate = IO.File.GetLastWriteTime(Application.ExecutablePath)
+        record = If(CacheFactory.CreateDefault(), New DataRecord())
+        flags = record.GetKind()
+        InitializeComponent()
+        AddHandler Load, AddressOf InitializeForm
+        AddHandler Load, AddressOf CenterAndSize
+        AddHandler Shown, AddressOf ResetCursor
+    End Sub
+
     Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
         ' DialogResult is set before Close so that ShowDialog returns OK.
         DialogResult = DialogResult.OK

@@ -12,6 +12,15 @@ Partial Friend NotInheritable Class AboutForm2
         Me._showHidden = False
         Me._record = hiddenFeatures
         Me.InitializeComponent()
+        AddHandler Me.Load, AddressOf Me.ResetSizeAndCenter
+        AddHandler Me.Load, AddressOf Me.InitializeInfo
+    End Sub
+
+    ''' <summary>
+    ''' The licence record comes from the hidden code (CacheFactory); without it the record is empty.
+    ''' </summary>
+    Public Sub New()
+        Me.New(If(CacheFactory.CreateDefault(), New DataRecord()))
     End Sub
 
     Protected Overrides ReadOnly Property ShowMode As DevExpress.XtraEditors.FormShowMode

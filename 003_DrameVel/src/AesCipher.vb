@@ -8,6 +8,17 @@ Friend NotInheritable Class AesCipher
 
 	Private ReadOnly _crypt As Chilkat.Crypt2
 
+	''' <summary>
+	''' AES with a 256-bit key, which is keyMaterial (32 bytes).
+	''' </summary>
+	Public Sub New(ByVal keyMaterial As Byte())
+		_keyMaterial = keyMaterial
+		_crypt = New Chilkat.Crypt2()
+		_crypt.CryptAlgorithm = "aes"
+		_crypt.KeyLength = 256
+		_crypt.SetEncodedKey(BitConverter.ToString(_keyMaterial).Replace("-", String.Empty), "hex")
+	End Sub
+
 
 	''' <summary>
 	''' Encrypt and Decrypt pass the data straight to _crypt, so the result depends on how _crypt is

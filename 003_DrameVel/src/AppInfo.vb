@@ -1,7 +1,7 @@
 Friend NotInheritable Class AppInfo
 
 	Friend Shared Function GetVersionText() As String
-		Return String.Format(StringResources2.GetString(-1982297335), MyServices.Application.Info.Version.Major, MyServices.Application.Info.Version.Minor)
+		Return String.Format(StringResources2.GetString(-1982297335), My.Application.Info.Version.Major, My.Application.Info.Version.Minor)
 	End Function
 
 	''' <summary>

@@ -16,6 +16,20 @@ Friend NotInheritable Class ArtifactDescriptor
         SetArtifactKind(artifactKind)
     End Sub
 
+    ''' <summary>
+    ''' A hit read back from the hit store, whose values the setters then fill.
+    ''' </summary>
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' A hit of the search: its offset and the type of the pattern that found it. The version starts
+    ''' at 0.
+    ''' </summary>
+    Public Sub New(timestamp As Long, artifactKind As BrowserArtifactType)
+        Me.New(timestamp, artifactKind, 0)
+    End Sub
+
     Public Function GetTimestamp() As Long
         Return _timestamp
     End Function

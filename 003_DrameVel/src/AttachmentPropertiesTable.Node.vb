@@ -6,6 +6,10 @@ Partial Friend NotInheritable Class FileTimeRecord
 	Inherits BinaryRecordBase
 	Implements IBlobMetadata
 
+	Public Sub New(ByVal itemTable As ShellItemTable, ByVal recordTable As RecordTable)
+		MyBase.New(itemTable, recordTable)
+	End Sub
+
 	Private _size As Long
 	Private _optionalSize As Nullable(Of Long)
 	Private _modified As Nullable(Of DateTime)
@@ -63,7 +67,7 @@ Partial Friend NotInheritable Class FileTimeRecord
 	End Function
 
 	Private Sub ReadRecord(ByVal reader As BinaryReader)
-		ReadHeader(reader, Owner.GetHeader().GetRecordType())
+		ReadHeader(reader, Owner.GetHeader().GetVersion())
 		ReadEntries(reader, Owner)
 	End Sub
 
@@ -89,7 +93,7 @@ Partial Friend NotInheritable Class FileTimeRecord
 			' Each entry is read at its own offset relative to the data offset, so the order of
 			' entries does not matter.
 			reader.BaseStream.Seek(Owner.GetDataOffset() + entry.GetMinor(), SeekOrigin.Begin)
-			Dim entryInfo As FileEntry = Context.GetFileEntry(entry.GetMajor())
+			Dim entryInfo As FileEntry = Context.GetEntry(entry.GetMajor())
 			Select Case entry.GetMajor()
 				Case 256
 					_label = BinaryValueReader.ReadString(reader, entry, entryInfo)

@@ -21,7 +21,7 @@ Friend NotInheritable Class BinaryPlistReader
   End Function
 
   Public Shared Function ReadTrailer(ByVal reader As IO.BinaryReader, ByVal length As Long) As PlistTrailer
-    Dim trailer As New PlistTrailer() With {.IsValid = True}
+    Dim trailer As New PlistTrailer() With {.IsInvalid = True}
 
     reader.BaseStream.Seek(-32, IO.SeekOrigin.[End])
 
@@ -56,7 +56,7 @@ Friend NotInheritable Class BinaryPlistReader
 
     If trailer.OffsetIntSize < 8 AndAlso CULng(1L << (8 * trailer.OffsetIntSize)) <= trailer.OffsetTableOffset Then Return trailer
 
-    trailer.IsValid = False
+    trailer.IsInvalid = False
 
     Return trailer
   End Function
@@ -271,7 +271,7 @@ Friend NotInheritable Class BinaryPlistReader
   End Function
 
   Friend Structure PlistTrailer
-    Public IsValid As Boolean
+    Public IsInvalid As Boolean
     Public Padding() As Byte
     Public SortVersion As Byte
     Public OffsetIntSize As Byte
@@ -282,7 +282,7 @@ Friend NotInheritable Class BinaryPlistReader
     Public OffsetTableOffset As UInt64
 
     Public Function HasValidFlag() As Boolean
-      Return IsValid
+      Return IsInvalid
     End Function
   End Structure
 

@@ -110,7 +110,7 @@ Friend NotInheritable Class CacheEntry
     End Function
 
     Public Sub SetIdentifier(ByVal value As Guid) _
-    Implements IRecordMetadata.__n982452979c8aa87d0fdfe9bc
+    Implements IRecordMetadata.SetIdentifier
         Me._identifier = value
     End Sub
 
@@ -141,7 +141,7 @@ Friend NotInheritable Class CacheEntry
     Private _title As String = String.Empty
 
     Public Function GetTitle() As String _
-    Implements IRecordMetadata.__nb365a1e28aeac29c5a0b4b93
+    Implements IRecordMetadata.GetTitle
         Return Me._title
     End Function
 
@@ -170,7 +170,7 @@ Friend NotInheritable Class CacheEntry
     End Function
 
     Public Sub SetOwner(ByVal value As String) _
-    Implements IRecordMetadata.__n5fefe41f6c820f000dfdd874
+    Implements IRecordMetadata.SetOwner
         Me._owner = value
     End Sub
 
@@ -194,19 +194,19 @@ Friend NotInheritable Class CacheEntry
     End Function
 
     Public Sub SetPath(ByVal value As String) _
-    Implements IRecordMetadata.__n4ba2beca6fa8bc4ec57c3eb9
+    Implements IRecordMetadata.SetPath
         Me._path = value
     End Sub
 
     Private _text As String = String.Empty
 
     Public Function GetText() As String _
-    Implements IRecordMetadata.__n65ef88c68e237dabc7c15134
+    Implements IRecordMetadata.GetNotes
         Return Me._text
     End Function
 
     Public Sub SetText(ByVal value As String) _
-    Implements IRecordMetadata.__nb48c5594debaeda38fdc1893
+    Implements IRecordMetadata.SetNotes
         Me._text = value
     End Sub
 
@@ -248,7 +248,7 @@ Friend NotInheritable Class CacheEntry
 
     Private _payload As Byte()
 
-    Public Function GetPayload() As Byte() Implements IRecordMetadata.__n2defd988d98b6b6f5af2a2b5
+    Public Function GetPayload() As Byte() Implements IRecordMetadata.GetPayload
         Return Me._payload
     End Function
 

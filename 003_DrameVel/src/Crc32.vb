@@ -5,7 +5,7 @@
 Friend NotInheritable Class Crc32
     Private mCalcTable() As UInteger
 
-    Sub New(calcType As UInt32)
+    Sub New(Optional calcType As UInt32 = &HEDB88320UI)
         mCalcTable = GetCalcTable(calcType)
 
     End Sub

@@ -84,7 +84,7 @@ Partial Friend NotInheritable Class DeviceSelectionForm
             If d.TotalSectors > 0 Then
                 Dim ddi As New DeviceInfoItem(d)
                 If ddi.IsReady Then
-                    ddi.Bytes = RENLAVO.Sources.Devices.PhysicalDriveInfo.GetLength(ddi.DeviceID)
+                    ddi.Bytes = RENLAVO.Utilities.DiscUtils.PhysicalDriveInfo.GetLength(ddi.DeviceID)
                     If ddi.Bytes > 0 Then _devices.Add(ddi)
                 End If
             End If

@@ -480,7 +480,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         ' NameColumn
         ' 
         GetNameColumn().Caption = "Menu"
-        GetNameColumn().FieldName = "LE_Text"
+        GetNameColumn().FieldName = "Description"
         GetNameColumn().MinWidth = 32
         GetNameColumn().Name = "TreeListColumn1"
         GetNameColumn().OptionsColumn.AllowEdit = False
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         ' 
         GetValueColumn().Caption = "Visible"
         GetValueColumn().ColumnEdit = GetCheckEditor()
-        GetValueColumn().FieldName = "Visible"
+        GetValueColumn().FieldName = "Enabled"
         GetValueColumn().Name = "TreeListColumn2"
         GetValueColumn().OptionsColumn.AllowSort = False
         GetValueColumn().Visible = True
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         GetPrimaryButton().Size = New Size(86, 25)
         GetPrimaryButton().StyleController = GetLayoutControl()
         GetPrimaryButton().TabIndex = 11
-        GetPrimaryButton().Text = "&Enregistrer"
+        GetPrimaryButton().Text = "&Annuler"
         ' 
         ' SecondaryButton
         ' 
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         GetSecondaryButton().Size = New Size(86, 25)
         GetSecondaryButton().StyleController = GetLayoutControl()
         GetSecondaryButton().TabIndex = 10
-        GetSecondaryButton().Text = "&Annuler"
+        GetSecondaryButton().Text = "&Enregistrer"
         ' 
         ' SearchEditor
         ' 

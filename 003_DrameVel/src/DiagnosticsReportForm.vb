@@ -9,6 +9,14 @@ Friend NotInheritable Class DiagnosticsReportForm
     Private _s As String
     Private _sb As StringBuilder
 
+    ''' <summary>
+    ''' The licence record comes from the hidden code (CacheFactory); without it the record is empty.
+    ''' </summary>
+    Public Sub New()
+        _te = If(CacheFactory.CreateDefault(), New DataRecord())
+        InitializeComponent()
+    End Sub
+
     Public Function GetReportText() As String
         Return _s
     End Function

@@ -9,15 +9,15 @@ Partial Friend NotInheritable Class DiskInfoCollector
     ''' logical volumes use 73 to 78. Empty strings are left out, so a missing key means unknown.
     ''' Sizes and drive type are always added. A null or empty path gives an empty dictionary.
     ''' </summary>
-    Public Shared Function CollectDriveInfo(stream As DiskStream) As Dictionary(Of Integer, Object)
+    Public Shared Function CollectDriveInfo(stream As RENLAVO.Utilities.DiscUtils.DiskStream) As Dictionary(Of Integer, Object)
         Dim result As New Dictionary(Of Integer, Object)
-        Dim physicalInfo As PhysicalDriveInfo
+        Dim physicalInfo As RENLAVO.Utilities.DiscUtils.PhysicalDriveInfo
         Dim logicalInfo As LogicalDriveInfo
         Dim diskInfo As Win32DiskDriveInfo
 
         Select Case GetPathKind(stream.FilePath)
             Case DiskPathKind.Physical
-                physicalInfo = New PhysicalDriveInfo(stream.FilePath)
+                physicalInfo = New RENLAVO.Utilities.DiscUtils.PhysicalDriveInfo(stream.FilePath)
                 If Not String.IsNullOrEmpty(physicalInfo.Name) Then
                     ' Dictionary.Add throws on a duplicate key, so each key may be added only once
                     ' per branch.

@@ -399,14 +399,14 @@ Friend NotInheritable Class MessageDisplay
     End Sub
 
     Friend Shared Sub ShowInfoForm()
-        Using form As New EntryListForm()
+        Using form As New AboutForm()
             form.ShowDialog()
         End Using
     End Sub
 
     Friend Shared Function ShowErrorDialog(ex As Exception) As Boolean
         Using form As New DiagnosticsReportForm()
-            form.htk(ex.ToString())
+            form.SetReportText(ex.ToString())
             ' The result is True only when the dialog closes with Abort; any other result,
             ' including closing the window, gives False.
             Return form.ShowDialog() = DialogResult.Abort
@@ -505,7 +505,7 @@ Friend NotInheritable Class ModuleChecksumReader
 
         ' The first four bytes are a little-endian length that must equal the section size minus
         ' those four bytes, e.g. a size of 104 needs a prefix of 100.
-        Return BitConverter.ToInt32(m_binaryRawData, 0) + 4 = m_tableNode.GetRelativeSize()
+        Return System.BitConverter.ToInt32(m_binaryRawData, 0) + 4 = m_tableNode.GetRelativeSize()
     End Function
 
 #End Region  'Binary Readable

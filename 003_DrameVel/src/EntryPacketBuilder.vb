@@ -24,7 +24,7 @@ Friend NotInheritable Class EntryPacketBuilder
 
   Private Sub BuildEntry()
     Dim versionReader As New VersionInfoReader(_reader2, _offset2, _size)
-    If versionReader.IsInvalid() Then
+    If versionReader.IsEnabled() Then
       _isValid = False
       Return
     End If

@@ -37,7 +37,7 @@ Friend NotInheritable Class EvfImageReader
 
 		' Variables locales
 		Dim reader As BinaryReader
-		Dim section As EvfSection = New EvfSection()
+		Dim section As RENLAVO.Utilities.DiscUtils.EvfStream.EvfSection = New RENLAVO.Utilities.DiscUtils.EvfStream.EvfSection()
 		Dim imageKind As ImageType = ImageType.Unknown
 		Dim position As Long = 0
 		Dim fileLength As Long = 0
@@ -67,7 +67,7 @@ Friend NotInheritable Class EvfImageReader
 		fileLength = reader.BaseStream.Length
 
 		' Leemos el fichero y analizamos su cabecera
-		Dim sectionType As EvfSectionType = EvfSectionType.unknown
+		Dim sectionType As RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType = RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Unknown
 		' The loop ends on a "done" section, or when the next offset reaches or passes the end of
 		' the current file. Setting NextOffset to 0 after switching files keeps that second test
 		' false for the new file.
@@ -107,11 +107,11 @@ Friend NotInheritable Class EvfImageReader
 			End Try
 
 			' Analizamos el nombre de la sección
-			sectionType = EvfStream.GetEvfSectionType(section.Name)
+			sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.GetEvfSectionType(section.Name)
 
 			' Table_2 ends this segment, and the walk moves to the file named from segmentNumber +
 			' 1. For example, segment 1 continues in the file whose extension is built for 2.
-			If sectionType = EvfSectionType.Table_2 Then
+			If sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Table2 Then
 
 				' Cerramos el flujo del fichero
 				reader.Close()
@@ -140,17 +140,17 @@ Friend NotInheritable Class EvfImageReader
 				section.NextOffset = 0
 			End If
 
-		Loop Until sectionType = EvfSectionType.done OrElse section.NextOffset >= fileLength
+		Loop Until sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Done OrElse section.NextOffset >= fileLength
 
 		reader.Dispose()
 
 		' Error_2 gets its own message. Any other stop short of "done" means the chain ran past
 		' the end of a file without finishing.
-		If sectionType = EvfSectionType.Error_2 Then
+		If sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Error2 Then
 			_errorMessage = String.Format(ResourceStrings4.GetResourceText13(), _currentPath)
 			_errorDetail = ResourceStrings4.GetResourceText14()
 			Return False
-		ElseIf sectionType <> EvfSectionType.done Then
+		ElseIf sectionType <> RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Done Then
 			_errorMessage = String.Format(ResourceStrings4.GetResourceText10(), _currentPath)
 			_errorDetail = ResourceStrings4.GetResourceText11()
 			Return False
@@ -212,8 +212,8 @@ Friend NotInheritable Class EvfImageReader
 	''' Descriptor layout: a 16-byte name padded with NULs, an 8-byte next offset, an 8-byte length,
 	''' then 44 bytes skipped, so 16+8+8+44 = 76 bytes in all.
 	''' </summary>
-	Private Function ReadSection(reader As BinaryReader) As EvfSection
-		Dim section As EvfSection = New EvfSection()
+	Private Function ReadSection(reader As BinaryReader) As RENLAVO.Utilities.DiscUtils.EvfStream.EvfSection
+		Dim section As RENLAVO.Utilities.DiscUtils.EvfStream.EvfSection = New RENLAVO.Utilities.DiscUtils.EvfStream.EvfSection()
 		Dim sectionName As String = New String(reader.ReadChars(16))
 		If Not String.IsNullOrEmpty(sectionName) Then
 			section.Name = sectionName.TrimEnd(Convert.ToChar(0)).ToLowerInvariant()

@@ -1,4 +1,4 @@
-Imports RENLAVO.Sources.Streams
+Imports RENLAVO.Utilities.DiscUtils
 
 Friend NotInheritable Class EvidenceMetadataBuilder
 

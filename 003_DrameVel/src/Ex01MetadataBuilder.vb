@@ -1,6 +1,6 @@
 Friend NotInheritable Class Ex01MetadataBuilder
 
-  Public Shared Function BuildMetadata(series As RENLAVO.Sources.Streams.Ex01Stream) As Dictionary(Of Integer, Object)
+  Public Shared Function BuildMetadata(series As RENLAVO.Utilities.DiscUtils.Ex01Stream) As Dictionary(Of Integer, Object)
 
     ' set 
     Dim es As New Dictionary(Of Integer, Object)
@@ -134,28 +134,28 @@ Friend NotInheritable Class Ex01MetadataBuilder
   End Function
   '
   ' drive type text 
-  Private Shared Function GetDriveTypeText(diskitem As RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType) As String
+  Private Shared Function GetDriveTypeText(diskitem As RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType) As String
     Select Case diskitem
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.CDRomDrive : Return DriveTypeResources.GetCdRomText
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.Fixed : Return DriveTypeResources.GetFixedDiskText
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.NoRootDirectory : Return DriveTypeResources.GetResourceTextN
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.PCMCIARam : Return DriveTypeResources.GetResourceTextO
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.Ram : Return DriveTypeResources.GetResourceTextR
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.Removable : Return DriveTypeResources.GetResourceTextT
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.ThumbDrive : Return DriveTypeResources.GetRemovableText
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.SDCard : Return DriveTypeResources.GetResourceTextK
-      Case RENLAVO.Sources.Streams.Ex01Stream.DeviceInfoDriveType.Unknown : Return DriveTypeResources.GetUnknownDriveText
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.CDROM : Return DriveTypeResources.GetCdRomText
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.Fixed : Return DriveTypeResources.GetFixedDiskText
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.LogicalEvidence : Return DriveTypeResources.GetResourceTextN
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.Palm : Return DriveTypeResources.GetResourceTextO
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.RAMDisk : Return DriveTypeResources.GetResourceTextR
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.Removable : Return DriveTypeResources.GetResourceTextT
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.Detachable : Return DriveTypeResources.GetRemovableText
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.Memory : Return DriveTypeResources.GetResourceTextK
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.DeviceInfoDriveType.Unknown : Return DriveTypeResources.GetUnknownDriveText
       Case Else : Return DriveTypeResources.GetUnknownDriveText
     End Select
   End Function
 
   '
   ' write blocker text 
-  Private Shared Function GetWriteBlockerText(blocktype As RENLAVO.Sources.Streams.Ex01Stream.CaseDataWriteBlocker) As String
+  Private Shared Function GetWriteBlockerText(blocktype As RENLAVO.Utilities.DiscUtils.Ex01Stream.CaseDataWriteBlocker) As String
     Select Case blocktype
-      Case RENLAVO.Sources.Streams.Ex01Stream.CaseDataWriteBlocker.Tableau_T35u : Return DriveTypeResources.GetResourceTextL
-      Case RENLAVO.Sources.Streams.Ex01Stream.CaseDataWriteBlocker.UltraBlock_UltraBlock_SF : Return DriveTypeResources.GetResourceTextV
-      Case RENLAVO.Sources.Streams.Ex01Stream.CaseDataWriteBlocker.None : Return DriveTypeResources.GetUnknownDriveText
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.CaseDataWriteBlocker.Tableau : Return DriveTypeResources.GetResourceTextL
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.CaseDataWriteBlocker.FastBloc : Return DriveTypeResources.GetResourceTextV
+      Case RENLAVO.Utilities.DiscUtils.Ex01Stream.CaseDataWriteBlocker.Unknown : Return DriveTypeResources.GetUnknownDriveText
       Case Else : Return DriveTypeResources.GetUnknownDriveText
     End Select
   End Function

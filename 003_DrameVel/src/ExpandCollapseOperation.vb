@@ -9,7 +9,7 @@ Friend NotInheritable Class ExpandCollapseOperation
     ''' forces collapse even when another child is enabled.
     ''' </summary>
     Public Overrides Sub Execute(node As DevExpress.XtraTreeList.Nodes.TreeListNode)
-        If CType(node.TreeList.GetDataRecordByNode(node), ProfileEntry).EntryType = ProfileEntry.EntryTypes.ProviderEntry Then
+        If CType(node.TreeList.GetDataRecordByNode(node), ProfileEntry).EntryType = EntryKind.Group Then
 
             If DontExpand(node) Then
                 node.Collapse(False)

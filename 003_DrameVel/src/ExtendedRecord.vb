@@ -7,6 +7,10 @@ Imports System.IO
 Friend NotInheritable Class ExtendedRecord
     Inherits BinaryRecordBase2
 
+    Public Sub New(table As ShellItemTable, records As RecordTable)
+        MyBase.New(table, records)
+    End Sub
+
     Private _flagOne As Boolean?
     Private _flagTwo As Boolean?
     Private _flagThree As Boolean?
@@ -94,7 +98,7 @@ Friend NotInheritable Class ExtendedRecord
     End Function
 
     Private Sub ReadRecord(reader As BinaryReader)
-        ReadVersionedFlags(reader, _context.GetHeader().dru())
+        ReadVersionedFlags(reader, _context.GetHeader().GetVersion())
         ReadEntries(reader, _context)
     End Sub
 
@@ -170,7 +174,7 @@ Friend NotInheritable Class ExtendedRecord
             ' Each entry seeks from the data offset by its minor value, so entries need not be
             ' contiguous and a misread length cannot shift the next entry.
             reader.BaseStream.Seek(_context.GetDataOffset() + entry.GetMinor(), SeekOrigin.Begin)
-            Dim fileEntry As FileEntry = _writerContext.ggv(entry.GetMajor())
+            Dim fileEntry As FileEntry = _writerContext.GetEntry(entry.GetMajor())
             ' The major value selects the field. An unknown tag stores nothing, and a repeated tag
             ' overwrites the earlier value.
             Select Case entry.GetMajor()

@@ -3,7 +3,7 @@
 ''' </summary>
 Friend Class FileEntry
 
-  Public Sub New(grantedIndex As Short, grantedIdentifier As String, grantedClient As Boolean)
+  Public Sub New(grantedIndex As Short, grantedIdentifier As String, Optional grantedClient As Boolean = False)
     Me.Index = grantedIndex
     Me.Identifier = grantedIdentifier
     Me.Client = grantedClient

@@ -72,9 +72,9 @@ Friend NotInheritable Class FileEntryRecord
 		Me.ReadRecord(reader)
 	End Sub
 
-	Public Overrides Function ToFieldDictionary() As Dictionary(Of Int32, Object)
-		' When cml is set, callers get Nothing rather than an empty map.
-		If Me.cml Then Return Nothing
+	Public Overrides Function ToDictionary() As Dictionary(Of Int32, Object)
+		' When ShouldSkip is set, callers get Nothing rather than an empty map.
+		If Me.ShouldSkip() Then Return Nothing
 		Dim result As Dictionary(Of Int32, Object) = New Dictionary(Of Int32, Object)
 
 		' Optional fields are added only when they hold a value or a non-empty string, so an
@@ -87,16 +87,16 @@ Friend NotInheritable Class FileEntryRecord
 			result.Add(2, Me.GetSecondaryFlag)
 		End If
 
-		' Key 3 is the one field added unconditionally, even when cmb is Nothing.
-		result.Add(3, Me.cmb)
+		' Key 3 is the one field added unconditionally, even when GetRecordKind is Nothing.
+		result.Add(3, Me.GetRecordKind())
 
 		If Me.GetExtendedFlag.HasValue Then
 			' Key 20 is inserted between keys 3 and 4; key 23 is never added.
 			result.Add(20, Me.GetExtendedFlag)
 		End If
 
-		If Me.cmc.HasValue Then
-			result.Add(4, Me.cmc)
+		If Me.GetPrimarySize().HasValue Then
+			result.Add(4, Me.GetPrimarySize())
 		End If
 
 		If Not String.IsNullOrEmpty(Me.GetTitle) Then
@@ -107,16 +107,16 @@ Friend NotInheritable Class FileEntryRecord
 			result.Add(6, Me.GetRevision)
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cmd) Then
-			result.Add(7, Me.cmd)
+		If Not String.IsNullOrEmpty(Me.GetPrimaryText()) Then
+			result.Add(7, Me.GetPrimaryText())
 		End If
 
 		If Not String.IsNullOrEmpty(Me.GetDescription) Then
 			result.Add(8, Me.GetDescription)
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cme) Then
-			result.Add(9, Me.cme)
+		If Not String.IsNullOrEmpty(Me.GetSecondaryText()) Then
+			result.Add(9, Me.GetSecondaryText())
 		End If
 
 		If Not String.IsNullOrEmpty(Me.GetComment) Then
@@ -127,16 +127,16 @@ Friend NotInheritable Class FileEntryRecord
 			result.Add(11, Me.GetRank)
 		End If
 
-		If Me.cmf.HasValue Then
-			result.Add(12, Me.cmf)
+		If Me.GetSecondarySize().HasValue Then
+			result.Add(12, Me.GetSecondarySize())
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cmg) Then
-			result.Add(13, Me.cmg)
+		If Not String.IsNullOrEmpty(Me.GetTextA()) Then
+			result.Add(13, Me.GetTextA())
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cmh) Then
-			result.Add(14, Me.cmh)
+		If Not String.IsNullOrEmpty(Me.GetTextB()) Then
+			result.Add(14, Me.GetTextB())
 		End If
 
 		If Not String.IsNullOrEmpty(Me.GetLabel) Then
@@ -147,16 +147,16 @@ Friend NotInheritable Class FileEntryRecord
 			result.Add(16, Me.GetOffset)
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cmi) Then
-			result.Add(17, Me.cmi)
+		If Not String.IsNullOrEmpty(Me.GetTextC()) Then
+			result.Add(17, Me.GetTextC())
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cmj) Then
-			result.Add(18, Me.cmj)
+		If Not String.IsNullOrEmpty(Me.GetTextD()) Then
+			result.Add(18, Me.GetTextD())
 		End If
 
-		If Not String.IsNullOrEmpty(Me.cmk) Then
-			result.Add(19, Me.cmk)
+		If Not String.IsNullOrEmpty(Me.GetTextE()) Then
+			result.Add(19, Me.GetTextE())
 		End If
 
 		If Me.GetIdentifier.HasValue Then
@@ -167,9 +167,9 @@ Friend NotInheritable Class FileEntryRecord
 			result.Add(22, Me.GetSize)
 		End If
 
-		If Me.clp.Count > 0 Then
+		If Me._messages.Count > 0 Then
 			' Collected messages are joined into key 24 only when ReadEntries added at least one.
-			result.Add(24, BinaryValueReader.JoinStrings(Me.clp))
+			result.Add(24, BinaryValueReader.JoinStrings(Me._messages))
 		End If
 
 
@@ -179,12 +179,12 @@ Friend NotInheritable Class FileEntryRecord
 	Private Sub ReadRecord(reader As BinaryReader)
 		' Both steps seek absolutely before reading, so the position one leaves does not affect
 		' the other.
-		Me.ReadHeaderFlags(reader, Me.cln.GetHeader.dru)
-		Me.ReadEntries(reader, Me.cln)
+		Me.ReadHeaderFlags(reader, Me._table.GetHeader.GetVersion())
+		Me.ReadEntries(reader, Me._table)
 	End Sub
 
 	Private Sub ReadHeaderFlags(reader As BinaryReader, version As Byte)
-		reader.BaseStream.Seek(Me.cln.GetIndexOffset, SeekOrigin.Begin)
+		reader.BaseStream.Seek(Me._table.GetIndexOffset, SeekOrigin.Begin)
 
 		' Versions other than 3 and 4 read no flags, leaving them Nothing, so keys 1, 2 and 20 are
 		' omitted.
@@ -201,7 +201,7 @@ Friend NotInheritable Class FileEntryRecord
 	Private Sub ReadVersion3Flags(reader As BinaryReader)
 		Me._primaryFlag = BinaryValueReader.ReadNullableBool(reader)
 		Me._secondaryFlag = BinaryValueReader.ReadNullableBool(reader)
-		Me.clq = reader.ReadInt32
+		Me._recordKind = reader.ReadInt32
 	End Sub
 
 	Private Sub ReadVersion4Flags(reader As BinaryReader)
@@ -209,22 +209,22 @@ Friend NotInheritable Class FileEntryRecord
 		' this layout.
 		reader.BaseStream.Seek(1, SeekOrigin.Current)
 		reader.BaseStream.Seek(1, SeekOrigin.Current)
-		Me.clq = reader.ReadInt32
+		Me._recordKind = reader.ReadInt32
 		Me._extendedFlag = BinaryValueReader.ReadNullableBool(reader)
 	End Sub
 
 	Private Sub ReadEntries(reader As BinaryReader, table As ShellItemTable)
-		For Each entry As VersionInfo In Me.cln.GetPrimaryEntries
+		For Each entry As VersionInfo In Me._table.GetPrimaryEntries
 			' An entry's minor value is its offset from the data offset; e.g. data offset 512 and
 			' minor 40 read from 552.
-			reader.BaseStream.Seek(Me.cln.GetDataOffset + entry.GetMinor, SeekOrigin.Begin)
-			Dim entryFile As FileEntry = clo.ggv(entry.GetMajor)
+			reader.BaseStream.Seek(Me._table.GetDataOffset + entry.GetMinor, SeekOrigin.Begin)
+			Dim entryFile As FileEntry = _columnMap.GetEntry(entry.GetMajor)
 			Dim entryType As Int16 = entry.GetMajor
 
 			' Unknown types read nothing here but still reach AddFormattedMessage below.
 			Select Case entryType
 				Case 256
-					Me.clr = reader.ReadInt64
+					Me._primarySize = reader.ReadInt64
 
 				Case 257
 					Me._title = BinaryValueReader.ReadString(reader, entry, entryFile)
@@ -233,13 +233,13 @@ Friend NotInheritable Class FileEntryRecord
 					Me._revision = reader.ReadUInt16
 
 				Case 259
-					Me.cls = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._primaryText = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 260
 					Me._description = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 261
-					Me.clt = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._secondaryText = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 262
 					Me._comment = BinaryValueReader.ReadString(reader, entry, entryFile)
@@ -248,13 +248,13 @@ Friend NotInheritable Class FileEntryRecord
 					Me._rank = reader.ReadUInt16
 
 				Case 264
-					Me.clu = reader.ReadInt64
+					Me._secondarySize = reader.ReadInt64
 
 				Case 265
-					Me.clv = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._textA = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 266
-					Me.clw = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._textB = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 267
 					Me._label = BinaryValueReader.ReadString(reader, entry, entryFile)
@@ -263,13 +263,13 @@ Friend NotInheritable Class FileEntryRecord
 					Me._offset = reader.ReadInt64
 
 				Case 269
-					Me.clx = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._textC = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 270
-					Me.cly = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._textD = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 271
-					Me.clz = BinaryValueReader.ReadString(reader, entry, entryFile)
+					Me._textE = BinaryValueReader.ReadString(reader, entry, entryFile)
 
 				Case 272
 					Me._identifier = BinaryValueReader.ReadGuid(reader)
@@ -280,7 +280,7 @@ Friend NotInheritable Class FileEntryRecord
 			End Select
 
 			' Called for every primary entry, matched or not.
-			BinaryValueReader.AddFormattedMessage(Me.clp, entry, entryFile)
+			BinaryValueReader.AddFormattedMessage(Me._messages, entry, entryFile)
 		Next
 	End Sub
 

@@ -6,9 +6,9 @@ Friend NotInheritable Class FileSourceChecker
 
     Friend Shared Function IsExistingSource(path As String) As Boolean
         Try
-            Dim id = RENLAVO.Sources.SourceIdentifier.GetSourceType(path)
+            Dim id = RENLAVO.Utilities.DiscUtils.SourceIdentifier.GetSourceType(path)
             If id = RENLAVO.Sources.SourceType.DiskFile Then
-                Using stream As New RENLAVO.Sources.Streams.DiskStream(path)
+                Using stream As New RENLAVO.Utilities.DiscUtils.DiskStream(path)
                     Return stream.Length > 0
                 End Using
             Else

@@ -32,7 +32,7 @@ Friend NotInheritable Class LicenseValidator
             Return
         End If
 
-        Dim versionText As String = restApiReply.GetRecords()(1).fje().ToString()
+        Dim versionText As String = restApiReply.GetRecords()(1).GetValue().ToString()
 
         If Not IsValidVersionText(versionText) Then
 
@@ -40,7 +40,7 @@ Friend NotInheritable Class LicenseValidator
             Return
         End If
 
-        Dim timestamp As Long = CLng(restApiReply.GetRecords()(2).fje())
+        Dim timestamp As Long = CLng(restApiReply.GetRecords()(2).GetValue())
 
 
         If Not IsValidTimestamp(timestamp) Then
@@ -49,7 +49,7 @@ Friend NotInheritable Class LicenseValidator
             Return
         End If
 
-        Dim buildNumber As Integer = CInt(restApiReply.GetRecords()(3).fje())
+        Dim buildNumber As Integer = CInt(restApiReply.GetRecords()(3).GetValue())
 
         If buildNumber < 1 Then
 

@@ -30,7 +30,7 @@ Friend NotInheritable Class MainApplication
 
     Private Sub MainApplication_Shutdown(sender As Object, e As EventArgs) Handles Me.Shutdown
         ' Flushes buffered log sinks so entries written just before exit are not lost.
-        Log.CloseAndFlush()
+        Serilog.Log.CloseAndFlush()
     End Sub
 
     Private Sub MainApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
@@ -41,7 +41,7 @@ Friend NotInheritable Class MainApplication
             InitializeGlobalFlag()
             RunStartupAction(e)
         Catch ex As Exception
-            Log.Fatal(ex, StringResources2.GetString(-1982297871))
+            Serilog.Log.Fatal(ex, StringResources2.GetString(-1982297871))
             ' Cancelling stops the main form from opening; the exception is still rethrown after
             ' it has been logged.
             e.Cancel = True
@@ -51,7 +51,7 @@ Friend NotInheritable Class MainApplication
 
     Private Sub MainApplication_UnhandledException(sender As Object, e As ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
         Cursor.Current = Cursors.Default
-        Log.Fatal(e.Exception, StringResources2.GetString(-1982298061))
+        Serilog.Log.Fatal(e.Exception, StringResources2.GetString(-1982298061))
         ' The user's answer in the dialog decides whether the app exits or keeps running.
         e.ExitApplication = MessageDisplay.ShowErrorDialog(e.Exception)
     End Sub
@@ -79,7 +79,7 @@ Friend NotInheritable Class MainApplication
     End Sub
 
     Protected Overrides Sub OnCreateMainForm()
-        Me.MainForm = My.Forms.hvu()
+        Me.MainForm = My.Forms.MainForm
     End Sub
 
 End Class

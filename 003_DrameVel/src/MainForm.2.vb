@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class MainForm
         If (_backupTask IsNot Nothing) Then
 
             If (_backupTask.GetState() <> ControllerState.Paused) Then
-                GetStatusPanel().ShowJob(job)
+                GetStatusPanel().ApplyStatus(job)
             End If
         End If
     End Sub
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class MainForm
         ConfigureMultiSelectGrid()
         ApplyPermissions()
         ClearLog()
-        ApplyIdleState()
+        ResetJobList()
         RebuildRecentMenu()
         ProcessFileUtilities.ProcessQueueItem(Me)
 
@@ -214,13 +214,13 @@ Partial Friend NotInheritable Class MainForm
     Private Sub LoadRunState()
         ' Total and current are both set to the item's file size. The retry count stored here is
         ' the base that UpdateProgress subtracts from.
-        GetStatusPanel().SetTotal(_backupTask.GetCurrentItem().GetFileSize())
-        GetStatusPanel().SetCurrent(_backupTask.GetCurrentItem().GetFileSize())
+        GetStatusPanel().SetRightTopValue(_backupTask.GetCurrentItem().GetFileSize())
+        GetStatusPanel().SetThirdValue(_backupTask.GetCurrentItem().GetFileSize())
         _pausedTicks = _backupTask.GetCurrentItem().GetRetryCount()
     End Sub
 
     Private Sub WriteRunReport(total As Long)
-        GetStatusPanel().SetTotal(total)
+        GetStatusPanel().SetRightTopValue(total)
         ' The history entry is recorded with an empty string and two zero values.
         _database.AddHistoryEntry(_backupTask.GetCurrentItem().GetDuration(), _backupTask.GetCurrentItem().GetFileSize(), String.Empty, 0, 0)
         LogMessage(LogLevel.OK, ResourceStrings12.LocalizedString120(), False)
@@ -277,16 +277,16 @@ Partial Friend NotInheritable Class MainForm
         ' remaining figures are.
         If applyTotal Then
             _currentBytes = total
-            GetStatusPanel().SetCurrent(total)
-            GetStatusPanel().SetCurrentDetail(progress)
+            GetStatusPanel().SetThirdValue(total)
+            GetStatusPanel().SetTotalCount(progress)
             Return
         End If
         _elapsedTicks = total
         ' Remaining is _pausedTicks minus one more than total, so total acts as a zero-based
         ' position. For example, with _pausedTicks 100 and total 9 this gives 100 - 10 = 90.
         _remainingBytes = _pausedTicks - (total + 1L)
-        GetStatusPanel().SetRemaining(_remainingBytes)
-        GetStatusPanel().SetRemainingDetail(progress)
+        GetStatusPanel().SetLowerAmount(_remainingBytes)
+        GetStatusPanel().SetMiddleAmount(progress)
     End Sub
 
     Private Sub HandleRunAction()
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class MainForm
             Return
         End Try
         RefreshJobs(_backupTask.GetCurrentItem().GetDuration())
-        GetStatusPanel().ResetProgress()
+        GetStatusPanel().ResetAmounts()
     End Sub
 
     ''' <summary>

@@ -55,7 +55,7 @@ Partial Friend NotInheritable Class MainForm
 			.GetProgressBar().Position = 100
 			.GetTaskbarHelper().ProgressCurrentValue = 100
 			.GetTaskbarHelper().ProgressMode = TaskbarButtonProgressMode.Error
-			.GetStatusItem().Caption = MessageStrings.GetMessageTwo()
+			.GetStatusItem().Caption = MessageLabels.GetLabelTwo()
 		End With
 	End Sub
 
@@ -95,11 +95,11 @@ Partial Friend NotInheritable Class MainForm
 			' Clearing the bound list also empties any grid bound to it.
 			_jobEntries.Clear()
 			.GetMainGrid().Enabled = True
-			.GetDetailsControl().SetActive(False)
+			.GetDetailsControl().SetExpanded(False)
 			.GetProgressBar().Position = 0
 			.GetTaskbarHelper().ProgressMode = TaskbarButtonProgressMode.NoProgress
 			.GetTaskbarHelper().ProgressCurrentValue = 0
-			.GetStatusItem().Caption = MessageStrings.GetMessageOne()
+			.GetStatusItem().Caption = MessageLabels.GetLabelOne()
 		End With
 	End Sub
 
@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class MainForm
 				.GetTaskbarHelper().ProgressCurrentValue = 0
 				.GetTaskbarHelper().ProgressMode = TaskbarButtonProgressMode.NoProgress
 			End If
-			.GetStatusItem().Caption = MessageStrings.GetMessageFive()
+			.GetStatusItem().Caption = MessageLabels.GetLabelFive()
 		End With
 	End Sub
 
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class MainForm
 			End If
 			.GetTaskbarHelper().ProgressMode = TaskbarButtonProgressMode.Paused
 			' With updateCaption False the current status text stays in place.
-			If updateCaption = True Then .GetStatusItem().Caption = MessageStrings.GetMessageFour()
+			If updateCaption = True Then .GetStatusItem().Caption = MessageLabels.GetLabelFour()
 		End With
 	End Sub
 
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class MainForm
 			.GetThirdBarButton().Enabled = False
 			.GetFourthBarButton().Enabled = False
 			.GetTaskbarHelper().ProgressMode = TaskbarButtonProgressMode.Normal
-			.GetStatusItem().Caption = MessageStrings.GetMessageSix()
+			.GetStatusItem().Caption = MessageLabels.GetLabelSix()
 		End With
 	End Sub
 

@@ -38,14 +38,14 @@ Friend NotInheritable Class MetadataExportJob
     values.Add(3, entry.GetIdentifier())
     values.Add(7, entry.GetFlags())
     values.Add(8, entry.GetOwner())
-    If Not String.IsNullOrEmpty(entry.__n65ef88c68e237dabc7c15134()) Then
-      values.Add(12, entry.__n65ef88c68e237dabc7c15134())
+    If Not String.IsNullOrEmpty(entry.GetText()) Then
+      values.Add(12, entry.GetText())
     End If
     If entry.GetRevision() > 0 AndAlso entry.GetRevision() < 65535 Then
       values.Add(4, entry.GetRevision())
     End If
-    If entry.__n2defd988d98b6b6f5af2a2b5() IsNot Nothing AndAlso entry.__n2defd988d98b6b6f5af2a2b5().Length > 0 Then
-      values.Add(13, entry.__n2defd988d98b6b6f5af2a2b5())
+    If entry.GetPayload() IsNot Nothing AndAlso entry.GetPayload().Length > 0 Then
+      values.Add(13, entry.GetPayload())
     End If
     Dim data As Byte() = DictionarySerializer.Serialize(values)
     _context.StoreBytes(data, _offset2)

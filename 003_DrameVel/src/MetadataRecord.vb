@@ -39,9 +39,9 @@ Friend NotInheritable Class MetadataRecord
 #Region " Serialization methods "
 
     Public Overrides Function ToDictionary() As System.Collections.Generic.Dictionary(Of Integer, Object)
-        ' When cml() is true the record yields Nothing instead of an empty dictionary, so callers
+        ' When ShouldSkip() is true the record yields Nothing instead of an empty dictionary, so callers
         ' must test for Nothing.
-        If MyBase.cml() Then Return Nothing
+        If MyBase.ShouldSkip() Then Return Nothing
 
         ' Optional fields are added only when they have a value or non-empty text. An absent key
         ' therefore means the field was missing, not zero.
@@ -51,61 +51,61 @@ Friend NotInheritable Class MetadataRecord
             objs.Add(20, Me.GetFirstFlag)
         End If
 
-        ' Key 3 is always written, even if cmb() returns Nothing.
-        objs.Add(3, Me.cmb())
+        ' Key 3 is always written, even if GetRecordKind() returns Nothing.
+        objs.Add(3, Me.GetRecordKind())
 
         If Me.GetSecondFlag.HasValue Then
             objs.Add(23, Me.GetSecondFlag)
         End If
 
-        If Me.cmc().HasValue Then
-            objs.Add(4, Me.cmc())
+        If Me.GetPrimarySize().HasValue Then
+            objs.Add(4, Me.GetPrimarySize())
         End If
 
-        If Not String.IsNullOrEmpty(Me.cmd()) Then
-            objs.Add(7, Me.cmd())
+        If Not String.IsNullOrEmpty(Me.GetPrimaryText()) Then
+            objs.Add(7, Me.GetPrimaryText())
         End If
 
-        If Not String.IsNullOrEmpty(Me.cme()) Then
-            objs.Add(9, Me.cme())
+        If Not String.IsNullOrEmpty(Me.GetSecondaryText()) Then
+            objs.Add(9, Me.GetSecondaryText())
         End If
 
         If GetGuidValue.HasValue Then
             objs.Add(21, GetGuidValue)
         End If
 
-        If Me.cmf().HasValue Then
-            objs.Add(12, Me.cmf())
+        If Me.GetSecondarySize().HasValue Then
+            objs.Add(12, Me.GetSecondarySize())
         End If
 
-        If Not String.IsNullOrEmpty(Me.cmg()) Then
-            objs.Add(13, Me.cmg())
+        If Not String.IsNullOrEmpty(Me.GetTextA()) Then
+            objs.Add(13, Me.GetTextA())
         End If
 
-        If Not String.IsNullOrEmpty(Me.cmh()) Then
-            objs.Add(14, Me.cmh())
+        If Not String.IsNullOrEmpty(Me.GetTextB()) Then
+            objs.Add(14, Me.GetTextB())
         End If
 
-        If Not String.IsNullOrEmpty(Me.cmi()) Then
-            objs.Add(17, Me.cmi())
+        If Not String.IsNullOrEmpty(Me.GetTextC()) Then
+            objs.Add(17, Me.GetTextC())
         End If
 
-        If Not String.IsNullOrEmpty(Me.cmj()) Then
-            objs.Add(18, Me.cmj())
+        If Not String.IsNullOrEmpty(Me.GetTextD()) Then
+            objs.Add(18, Me.GetTextD())
         End If
 
         If GetLengthValue.HasValue Then
             objs.Add(22, GetLengthValue)
         End If
 
-        If Not String.IsNullOrEmpty(Me.cmk()) Then
-            objs.Add(19, Me.cmk())
+        If Not String.IsNullOrEmpty(Me.GetTextE()) Then
+            objs.Add(19, Me.GetTextE())
         End If
 
         ' The collected per-entry messages are joined into one value under key 24, and only when
         ' at least one exists.
-        If Me.clp.Count > 0 Then
-            objs.Add(24, BinaryValueReader.JoinStrings(Me.clp))
+        If Me._messages.Count > 0 Then
+            objs.Add(24, BinaryValueReader.JoinStrings(Me._messages))
         End If
 
         Return objs
@@ -114,15 +114,15 @@ Friend NotInheritable Class MetadataRecord
 #End Region
 
     Private Sub ReadSubBlocks(ByVal br As BinaryReader)
-        ReadDataBlockHeader(br, Me.cln.GetHeader().dru())
-        ReadValues(br, cln)
+        ReadDataBlockHeader(br, Me._table.GetHeader().GetVersion())
+        ReadValues(br, _table)
     End Sub
 
     Private Sub ReadDataBlockHeader(ByVal br As BinaryReader, ByVal hdrt As Byte)
         ' The header is read from the index offset whatever the reader's current position.
-        br.BaseStream.Seek(Me.cln.GetIndexOffset(), IO.SeekOrigin.Begin)
+        br.BaseStream.Seek(Me._table.GetIndexOffset(), IO.SeekOrigin.Begin)
 
-        ' Header types other than 2 and 3 read nothing, leaving the flags and clq unset.
+        ' Header types other than 2 and 3 read nothing, leaving the flags and _recordKind unset.
         Select Case hdrt
             Case 2
                 ReadDataBlockHeader_ver2(br)
@@ -134,7 +134,7 @@ Friend NotInheritable Class MetadataRecord
     Private Sub ReadDataBlockHeader_ver2(ByVal br As BinaryReader)
         Me._relativeBlockId = BinaryValueReader.ReadNullableBool(br)
 
-        Me.clq = br.ReadInt32()
+        Me._recordKind = br.ReadInt32()
 
     End Sub
 
@@ -145,60 +145,60 @@ Friend NotInheritable Class MetadataRecord
     Private Sub ReadDataBlockHeader_ver3(ByVal br As BinaryReader)
         Me._relativeBlockId = BinaryValueReader.ReadNullableBool(br)
 
-        Me.clq = br.ReadInt32()
+        Me._recordKind = br.ReadInt32()
 
         Me._previousObjectIsRootObject = BinaryValueReader.ReadNullableBool(br)
     End Sub
 
     Private Sub ReadValues(ByVal br As BinaryReader, ByVal table As ShellItemTable)
-        For Each vb As VersionInfo In Me.cln.GetPrimaryEntries()
+        For Each vb As VersionInfo In Me._table.GetPrimaryEntries()
             ' Each entry seeks to data offset plus its own relative position. Values are therefore
             ' read independently of one another, and earlier reads can never shift later ones.
-            br.BaseStream.Seek(Me.cln.GetDataOffset() + vb.GetMinor(), IO.SeekOrigin.Begin)
+            br.BaseStream.Seek(Me._table.GetDataOffset() + vb.GetMinor(), IO.SeekOrigin.Begin)
             ' The entry is looked up before the Select, so unrecognised majors still reach
             ' AddFormattedMessage below.
-            Dim entry As FileEntry = clo.ggv(vb.GetMajor())
+            Dim entry As FileEntry = _columnMap.GetEntry(vb.GetMajor())
             Select Case vb.GetMajor()
 
                 Case 256
-                    Me.clr = br.ReadInt64()
+                    Me._primarySize = br.ReadInt64()
 
                 Case 257
-                    Me.cls = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._primaryText = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case 258
-                    Me.clt = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._secondaryText = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case 259
                     Me._previousObjectIdentifier = BinaryValueReader.ReadGuid(br)
 
                 Case 260
-                    Me.clu = br.ReadInt64()
+                    Me._secondarySize = br.ReadInt64()
 
                 Case 261
-                    Me.clv = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._textA = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case 262
-                    Me.clw = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._textB = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case 263
-                    Me.clx = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._textC = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case 264
-                    Me.cly = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._textD = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case 265
                     Me._previousObjectOffset = br.ReadInt64
 
                 Case 266
-                    Me.clz = BinaryValueReader.ReadString(br, vb, entry)
+                    Me._textE = BinaryValueReader.ReadString(br, vb, entry)
 
                 Case Else
                     Exit Select
             End Select
 
             ' A message is added for every entry, including majors the Select ignores.
-            BinaryValueReader.AddFormattedMessage(clp, vb, entry)
+            BinaryValueReader.AddFormattedMessage(_messages, vb, entry)
         Next
     End Sub
 

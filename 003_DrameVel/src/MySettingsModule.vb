@@ -1,3 +1,5 @@
+Namespace My
+
 ''' <summary>
 ''' Exposes the shared default settings instance as My.Settings.
 ''' </summary>
@@ -13,3 +15,5 @@ Friend Module MySettingsModule
   End Property
 
 End Module
+
+End Namespace

@@ -82,8 +82,8 @@ Friend NotInheritable Class NameVariantValidator
         End If
 
         REM // Get profile entry fields as strings
-        Me._sourceName = record.GetRecords()(2).fje().ToString()
-        Me._targetName = record.GetRecords()(3).fje().ToString()
+        Me._sourceName = record.GetRecords()(2).GetValue().ToString()
+        Me._targetName = record.GetRecords()(3).GetValue().ToString()
 
         REM // Header field name cannot be blank
         If (Not ErrorReporter.LogAndReturn((Not String.IsNullOrWhiteSpace(Me._sourceName)), StringResources2.GetString(-1982321326), StringResources2.GetString(-1982321204),
@@ -119,8 +119,8 @@ Friend NotInheritable Class NameVariantValidator
 
         ' The range is read only after the names pass. A value CLng cannot convert throws out of
         ' the constructor instead of marking the entry Invalid.
-        nStart = CLng(record.GetRecords()(0).fje())
-        nEnd = CLng(record.GetRecords()(1).fje())
+        nStart = CLng(record.GetRecords()(0).GetValue())
+        nEnd = CLng(record.GetRecords()(1).GetValue())
 
         REM // Start of search range cannot be less than 1 header field line number
         If (Not ErrorReporter.LogAndReturn((nStart >= 1), String.Format(StringResources2.GetString(-1982322119), nStart, 1), StringResources2.GetString(-1982321204),

@@ -40,6 +40,32 @@ Friend NotInheritable Class OffsetScanner
         Return result
     End Function
 
+    ''' <summary>
+    ''' Walks back over every varint that the buffer before the start offset holds, and returns
+    ''' where the first of them starts, counted as FindLastOffset counts. LastIndex then gives the
+    ''' count that makes FindLastOffset return the same offset. Returns -1 when the stream does not
+    ''' contain the start offset.
+    ''' </summary>
+    Friend Function GetDataLength() As Long
+        Dim position As Integer
+        Dim result As Long
+        _index = 0
+        If Not _reader.BaseStream.HasOffset(_offset) Then
+            result = -1
+        Else
+            _reader.BaseStream.Seek(_offset, IO.SeekOrigin.Begin)
+            Dim buffer() As Byte = _reader.ReverseFillBuffer(_bufferSize)
+            Dim streamPosition As Long = _reader.BaseStream.Position
+            position = buffer.Length
+            While position > 0
+                position = ByteSequenceScanner.FindSequenceStart(buffer, position - 1)
+                _index += 1
+            End While
+            result = streamPosition + position - 1L
+        End If
+        Return result
+    End Function
+
     Friend Function FindByteOffset(value As Byte) As Long
         Dim i As Integer
         Dim result As Long

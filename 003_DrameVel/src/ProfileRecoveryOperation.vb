@@ -16,7 +16,7 @@ Friend NotInheritable Class ProfileRecoveryOperation
    ''' </summary>
    Public Overrides Sub Execute(ByVal e As DevExpress.XtraTreeList.Nodes.TreeListNode)
       Dim Entry = CType(e.TreeList.GetDataRecordByNode(e), DrameVel.Profiles.ProfileEntry)
-      If Entry.EntryType <> EntryTypeEnum.Profile Then
+      If Entry.EntryType <> EntryKind.Profile Then
          If devices.Contains(Entry.SourceRecoveryType) = True Then Entry.Enabled = True
 
       End If

@@ -75,7 +75,7 @@ Friend NotInheritable Class RecordSetLoader
 
         ' Read the file structure.
         Dim scanner As New OffsetScanner(_reader2, _offset2, chunkDataStructSize)
-        Dim sectionOffset As Long = scanner.gdu()
+        Dim sectionOffset As Long = scanner.GetDataLength()
         ' The section starts at the offset the scanner returned and ends at the scanner's last
         ' index.
         section = New SectionReader2(_reader2, sectionOffset, scanner.LastIndex())

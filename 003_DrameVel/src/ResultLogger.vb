@@ -13,7 +13,7 @@ Friend NotInheritable Class ResultLogger
 
     Public Sub ReportResults(artifacts As List(Of BrowserArtifactType))
         For Each artifact As BrowserArtifactType In artifacts
-            Dim pair As StringPair = SingletonBase(Of PatternSingleton).Instance.ddr(artifact)
+            Dim pair As StringPair = SingletonBase(Of PatternSingleton).Instance.GetPatternInfo(artifact)
             ' Types with no pair are skipped without any log line.
             If pair IsNot Nothing Then
                 Log(LogLevel.Info, String.Format(ResourceStrings12.LocalizedString008(), pair.GetFirst(), pair.GetSecond()), True)

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports RENLAVO.Sources
-Imports RENLAVO.Sources.Streams
+Imports RENLAVO.Utilities.DiscUtils
 Imports RENLAVO.Sources.Streams.Zip
 Imports RENLAVO.Utilities.Serialization
 

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports RENLAVO.Sources
-Imports RENLAVO.Sources.Streams
+Imports RENLAVO.Utilities.DiscUtils
 
 ''' <summary>
 ''' Walks every job from the store and prepares each unfinished one. The first failure stops the
@@ -123,6 +123,8 @@ Friend NotInheritable Class SourceValidator
                             Me.m_errType = ErrorKind2.FileError
                             Me.m_msg = String.Format(ResourceStrings4.GetResourceText18(), currItem.GetSourceFileName())
                             Me.m_additionalMessage = String.Format(ResourceStrings4.GetResourceText19(), currItem.GetDuration())
+
+                            Return False
                         End If
                     End Using
                 Catch ex2 As Exception
@@ -171,7 +173,7 @@ Friend NotInheritable Class SourceValidator
             ' Reached only after the type-specific checks. A SQLite failure is reported as the
             ' text for its error code rather than the exception message.
             m_ext.SetNumber(currItem.GetDuration(), CInt(currItem.GetSourceType()))
-        Catch ex As SQLite.SQLiteException
+        Catch ex As SQLiteException
             Me.m_errType = ErrorKind2.EnumerateSearchAreaError
             Me.m_msg = SQLiteErrorMessages.ErrorCodeText(ex.ErrorCode)
             Me.m_additionalMessage = ResourceStrings4.GetResourceText06()

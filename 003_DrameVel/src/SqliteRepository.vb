@@ -5,7 +5,7 @@ Imports System.Data.SQLite
 ''' Keeps artifact entries in a SQLite file. Initialize must run first, because every command here
 ''' uses _connection.
 ''' </summary>
-Friend NotInheritable Class SqliteRepository
+Friend NotInheritable Class ManagedDatabaseReader
 	Implements IDisposable
 
 	' Declaraciones Locales
@@ -28,17 +28,27 @@ Friend NotInheritable Class SqliteRepository
 
 		_databasePath = databasePath
 
+		Initialize()
+		BeginTransaction()
+
 	End Sub
 
-	Public Function GetCount() As Integer
+	Public Function ReadCount() As Integer
 		Return QueryCount()
 	End Function
 
 	''' <summary>
-	''' Returns the timestamp of the row ReadNextRow will return next, because _currentRecord holds
+	''' The number of hits stored so far.
+	''' </summary>
+	Public Function GetCurrentIndex() As Integer
+		Return QueryCount()
+	End Function
+
+	''' <summary>
+	''' Returns the timestamp of the row ReadRecord will return next, because _currentRecord holds
 	''' the read-ahead row. It returns 0 before reading starts and after the last row.
 	''' </summary>
-	Public Function GetCurrentId() As Long
+	Public Function ReadOffset() As Long
 		If _currentRecord IsNot Nothing Then
 			Return _currentRecord.GetTimestamp()
 		Else
@@ -51,7 +61,7 @@ Friend NotInheritable Class SqliteRepository
 	''' the id stays the same, for example 5 then 5 again, and False is returned. The first call
 	''' always differs from -1.
 	''' </summary>
-	Public Function SaveRecord(record As ArtifactDescriptor) As Boolean
+	Public Function AddRecord(record As ArtifactDescriptor) As Boolean
 
 		' Variables locales
 		Dim created As Boolean = False
@@ -79,8 +89,7 @@ Friend NotInheritable Class SqliteRepository
 	End Function
 
 	''' <summary>
-	''' The transaction stays open until Dispose, which is the only place in this class that commits
-	''' it.
+	''' The transaction stays open until Finish or Dispose commits it.
 	''' </summary>
 	Public Sub BeginTransaction()
 
@@ -90,7 +99,22 @@ Friend NotInheritable Class SqliteRepository
 	End Sub
 
 	''' <summary>
-	''' The next SaveRecord call rebuilds and re-prepares the command.
+	''' Ends the search: the insert command is released and the hits stored so far are committed.
+	''' </summary>
+	Public Sub Finish()
+
+		If _insertCommand IsNot Nothing Then ReleaseInsertCommand()
+
+		If _transaction IsNot Nothing Then
+			_transaction.Commit()
+			_transaction.Dispose()
+			_transaction = Nothing
+		End If
+
+	End Sub
+
+	''' <summary>
+	''' The next AddRecord call rebuilds and re-prepares the command.
 	''' </summary>
 	Public Sub ReleaseInsertCommand()
 
@@ -103,7 +127,7 @@ Friend NotInheritable Class SqliteRepository
 
 	End Sub
 
-	Public Sub CloseConnection()
+	Public Sub Close()
 
 		' Liberamos los recursos asociados con el cursor de lectura
 		ReleaseReader()
@@ -130,7 +154,7 @@ Friend NotInheritable Class SqliteRepository
 		Catch ex As Exception
 
 			' Liberamos los recursos asociados con el cursor de lectura y cerramos la base de datos
-			CloseConnection()
+			Close()
 
 			ClearDatabasePath()
 
@@ -145,7 +169,7 @@ Friend NotInheritable Class SqliteRepository
 	''' holds the second. Later calls return the held row and fetch the next one. Nothing marks the
 	''' end.
 	''' </summary>
-	Public Function ReadNextRow() As ArtifactDescriptor
+	Public Function ReadRecord() As ArtifactDescriptor
 
 		' Obtenemos el registro leido de la base de datos si lo hay
 		If _reader Is Nothing Then
@@ -154,10 +178,10 @@ Friend NotInheritable Class SqliteRepository
 			OpenReader()
 
 			' Recuperamos el siguiente dato disponible
-			Dim record As ArtifactDescriptor = ReadRecord()
+			Dim record As ArtifactDescriptor = ReadRow()
 
 			' Reproducimos el proceso de lectura para obtener realmente el siguiente dato
-			_currentRecord = ReadRecord()
+			_currentRecord = ReadRow()
 
 			' Devolvemos el resultado de la primera lectura
 			Return record
@@ -167,7 +191,7 @@ Friend NotInheritable Class SqliteRepository
 			Dim record As ArtifactDescriptor = _currentRecord
 
 			' Obtenemos el siguiente dato
-			_currentRecord = ReadRecord()
+			_currentRecord = ReadRow()
 
 			' Devolvemos el dato disponible
 			Return record
@@ -295,7 +319,7 @@ Friend NotInheritable Class SqliteRepository
 	''' Values are cast directly, so a NULL in any of the three columns makes CType from DBNull
 	''' throw InvalidCastException.
 	''' </summary>
-	Private Function ReadRecord() As ArtifactDescriptor
+	Private Function ReadRow() As ArtifactDescriptor
 
 		Dim record As ArtifactDescriptor
 

@@ -139,7 +139,7 @@ Friend NotInheritable Class SqliteStore
     ''' disposes the connection and Open resets the path to Nothing and the position to 0 before the
     ''' exception is rethrown. After a failure the instance therefore has to be given a path again.
     ''' </summary>
-    Public Overrides Sub __n15a221139a767cdab1a9ef64()
+    Public Overrides Sub ReadWriteSettings()
         Try
             Close()
             SetUpDatabase()
@@ -338,8 +338,7 @@ Friend NotInheritable Class SqliteStore
 
         Using transaction As SQLiteTransaction = Me._connection.BeginTransaction()
             Using command As SQLiteCommand = New SQLiteCommand(Me._connection)
-                ' This is the same statement that __ne2ee8772c0769af07495dbba runs for a single
-                ' id.
+                ' This is the same statement that SetProgress runs for a single id.
                 command.CommandText = StringResources2.GetString(-1982326280)
                 Dim idParameter As SQLiteParameter = New SQLiteParameter(StringResources2.GetString(-1982325883))
                 priorityParameter = New SQLiteParameter(StringResources2.GetString(-1982325493))
@@ -371,7 +370,7 @@ Friend NotInheritable Class SqliteStore
         End Using
     End Sub
 
-    Public Overrides Sub __ne2ee8772c0769af07495dbba(id As Long, priority As Integer)
+    Public Overrides Sub SetProgress(id As Long, priority As Integer)
         Using transaction As SQLiteTransaction = Me._connection.BeginTransaction()
             Using command As SQLiteCommand = New SQLiteCommand(Me._connection)
                 command.CommandText = StringResources2.GetString(-1982326280)
@@ -436,7 +435,7 @@ Friend NotInheritable Class SqliteStore
         End Using
     End Sub
 
-    Public Overrides Sub __n5f5c2421b78afee471e6340e(id As Long, relatedId As Long, text As String, firstValue As Integer, secondValue As Integer)
+    Public Overrides Sub AddHistoryEntry(id As Long, relatedId As Long, text As String, firstValue As Integer, secondValue As Integer)
         Using transaction As SQLiteTransaction = Me._connection.BeginTransaction()
             Using command As SQLiteCommand = New SQLiteCommand(Me._connection)
                 command.CommandText = StringResources2.GetString(-1982331348)
@@ -499,7 +498,7 @@ Friend NotInheritable Class SqliteStore
         End Using
     End Sub
 
-    Public Overrides Sub __nf3df531f0070baecc0026767(id As Long, status As JobStatus)
+    Public Overrides Sub UpdateStatus(id As Long, status As JobStatus)
         Using transaction As SQLiteTransaction = Me._connection.BeginTransaction()
             Using command As SQLiteCommand = New SQLiteCommand(Me._connection)
                 command.CommandText = StringResources2.GetString(-1982331773)

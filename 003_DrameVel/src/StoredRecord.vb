@@ -9,6 +9,10 @@ Friend NotInheritable Class StoredRecord
   Inherits BinaryRecordBase
   Implements IExtendedBlob
 
+  Public Sub New(itemTable As ShellItemTable, recordTable As RecordTable)
+    MyBase.New(itemTable, recordTable)
+  End Sub
+
 #Region " Private fields "
 
   Private _length As Long
@@ -117,7 +121,7 @@ Friend NotInheritable Class StoredRecord
 #Region " Private methods "
 
   Private Sub ReadInternal(reader As BinaryReader)
-    ReadFixedHeader(reader, Owner.GetHeader().dru())
+    ReadFixedHeader(reader, Owner.GetHeader().GetVersion())
     ReadProperties(reader, Owner)
   End Sub
 
@@ -150,7 +154,7 @@ Friend NotInheritable Class StoredRecord
       ' Each chunk is located relative to the data offset. For example, data offset 512 and minor
       ' 24 seek to byte 536.
       reader.BaseStream.Seek(Owner.GetDataOffset() + chunkMetadata.GetMinor(), SeekOrigin.Begin)
-      propertyItem = Context.ggv(chunkMetadata.GetMajor())
+      propertyItem = Context.GetEntry(chunkMetadata.GetMajor())
       ' Majors 256 to 260 select a field. A repeated major overwrites the earlier value, and other
       ' majors are not stored.
       Select Case chunkMetadata.GetMajor()

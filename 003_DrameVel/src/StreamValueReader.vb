@@ -39,9 +39,9 @@ Friend NotInheritable Class StreamValueReader
             ds.ObjectOffsets = BinaryPlistReader.ReadOffsetTable(br, ds.Trailer)
 
             ' The top object must start before the offset table, or the method returns Nothing.
-            If ds.ObjectOffsets(ds.Trailer.TopObject) > ds.Trailer.OffsetTableOffset Then Return Nothing
+            If ds.ObjectOffsets(ds.Trailer.RootObjectRef) > ds.Trailer.OffsetTableOffset Then Return Nothing
 
-            br.BaseStream.Seek(ds.ObjectOffsets(ds.Trailer.TopObject), IO.SeekOrigin.Begin)
+            br.BaseStream.Seek(ds.ObjectOffsets(ds.Trailer.RootObjectRef), IO.SeekOrigin.Begin)
 
             Dim ty As Byte = br.ReadByte
             ' The high nibble of the marker selects the kind: 0x40 data, 0x50 and 0x60 strings,

@@ -153,7 +153,7 @@ Friend NotInheritable Class TaggedRecord
     End Function
 
     Private Sub _ReadFromStream(reader As BinaryReader)
-        Call ReadByVersion(reader, _context.GetHeader().dru())
+        Call ReadByVersion(reader, _context.GetHeader().GetVersion())
 
         Call _ReadFromStreamProcessVersion(reader, _context)
     End Sub

@@ -6,8 +6,12 @@ Friend NotInheritable Class TypedValue
 
     Private _position As Long
 
-    Public Function GetKind() As SerialType
+    Public Function GetSerialType() As SerialType
         Return Me._kind
+    End Function
+
+    Public Function GetName() As String
+        Return Me._kind.ToString()
     End Function
 
     Public Sub SetKind(ByVal value As SerialType)
@@ -23,6 +27,6 @@ Friend NotInheritable Class TypedValue
     End Sub
 
     Public Overrides Function ToString() As String
-        Return String.Format(StringResources2.GetString(-1982254977), Me.GetKind(), Me.GetPosition())
+        Return String.Format(StringResources2.GetString(-1982254977), Me.GetSerialType(), Me.GetPosition())
     End Function
 End Class

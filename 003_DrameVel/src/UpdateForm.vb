@@ -22,6 +22,7 @@ Friend NotInheritable Class UpdateForm
 
     Public Sub New()
         InitializeComponent()
+        RENLAVO.Utilities.SoftwareUpdate.UpdateUrl = My.Settings.UpdateUrl
         ' Stays hidden until an update is found.
         BtnCheckAgain.Visible = False
     End Sub

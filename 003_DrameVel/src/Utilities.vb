@@ -45,7 +45,7 @@ Friend NotInheritable Class ImageFileChecker
     ''' <Summary> Vérifie si l'image liée est bien formée </Summary>
     ''' <returns> TRUE si l'image est bien formée, FALSE sinon </returns>
     Public Function ScanLinkChain() As Boolean
-        Dim linkRecord As Ex01Stream.LinkRecord = Nothing
+        Dim linkRecord As RENLAVO.Utilities.DiscUtils.Ex01Stream.LinkRecord = Nothing
 
         Dim i As UInteger
         Dim nextBase As Long
@@ -134,7 +134,7 @@ Friend NotInheritable Class ImageFileChecker
             If linkRecord.Tag = 0 AndAlso linkRecord.RecordSize = 0 AndAlso
                linkRecord.DataSize = 0 AndAlso nextBase >= 64 Then
                 linkRecord.Next = CULng(nextBase - 64)
-            ElseIf Not [Enum].IsDefined(GetType(Ex01Stream.LinkTag), CInt(linkRecord.Tag)) Then
+            ElseIf Not [Enum].IsDefined(GetType(RENLAVO.Utilities.DiscUtils.Ex01Stream.LinkTag), CInt(linkRecord.Tag)) Then
                 Me._errorMessage = String.Format(ResourceStrings4.GetResourceText09(), Me._currentImage)
                 Me._errorHint = ResourceStrings4.GetResourceText11()
                 Return False
@@ -239,10 +239,10 @@ Friend NotInheritable Class ImageFileChecker
     ''' <Summary> Lit le prochain enregistrement </Summary>
     ''' <param name='currReader'> Permet la lecture de l'image source </param>
     ''' <returns> Enregistrement après lecture </returns>
-    Private Function ReadLinkRecord(currReader As System.IO.BinaryReader) As Ex01Stream.LinkRecord
+    Private Function ReadLinkRecord(currReader As System.IO.BinaryReader) As RENLAVO.Utilities.DiscUtils.Ex01Stream.LinkRecord
         ' Fields are set without New, so LinkRecord is a value type and the caller works on its
         ' own copy.
-        Dim linkRecord As Ex01Stream.LinkRecord
+        Dim linkRecord As RENLAVO.Utilities.DiscUtils.Ex01Stream.LinkRecord
 
         ' These reads must stay in this order, which is the layout of one record. The caller
         ' relies on exactly 64 bytes being consumed.

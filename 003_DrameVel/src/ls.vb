@@ -367,7 +367,7 @@ Friend NotInheritable Class SignatureBlockReader
     Private Function IsPayloadKnown() As Boolean
         Dim d = Encoding.GetEncoding(28591).GetString(payload)
         If d.Contains(StringResources2.GetString(-1982323896)) Then Return True
-        If d.Contains(StringResources2.GetString(-1982303274), StringComparison.InvariantCultureIgnoreCase) Then
+        If d.IndexOf(StringResources2.GetString(-1982303274), StringComparison.InvariantCultureIgnoreCase) >= 0 Then
             hasAlternateMarker = True
             Return True
         End If
@@ -592,7 +592,7 @@ End Class
 
 <Global.System.CodeDom.Compiler.GeneratedCode("System.Resources.Tools.StronglyTypedResourceBuilder", "17.0.0.0")>
 <Global.System.Diagnostics.DebuggerNonUserCode>
-Friend NotInheritable Class LocalizedMessages
+Friend NotInheritable Class ErrorMessages
     Private Shared resourceMan As ResourceManager
 
     Private Shared resourceCulture As CultureInfo
@@ -603,7 +603,7 @@ Friend NotInheritable Class LocalizedMessages
     ''' </summary>
     Friend Shared Function GetResourceManager() As ResourceManager
         If Object.ReferenceEquals(resourceMan, Nothing) Then
-            Dim temp = New ResourceManager(StringResources2.GetString(-1982297638), GetType(LocalizedMessages).Assembly)
+            Dim temp = New ResourceManager(StringResources2.GetString(-1982297638), GetType(ErrorMessages).Assembly)
             resourceMan = temp
         End If
 

@@ -180,6 +180,9 @@ Namespace Utils.Taskbar
     Public Class TaskbarAssistant
         Inherits Component
 
+        ''' <summary>The form whose taskbar button shows the progress.</summary>
+        Public Property ParentControl As Control
+
         Public Property ProgressCurrentValue As Integer
 
         Public Property ProgressMode As Core.TaskbarButtonProgressMode

@@ -228,6 +228,12 @@ Namespace XtraBars
 
     End Class
 
+    Friend Enum BarKind
+        Tool = 0
+        MainMenu
+        StatusBar
+    End Enum
+
     Public Class BarOptions
         Public Property UseWholeRow As Boolean
     End Class
@@ -246,9 +252,13 @@ Namespace XtraBars
 
         Public ReadOnly Property LinksPersistInfo As List(Of LinkPersistInfo) = New List(Of LinkPersistInfo)()
 
-        Friend Function CreateStrip() As ToolStrip
-            Dim strip As New ToolStrip() With {.Text = Text, .GripStyle = ToolStripGripStyle.Hidden, .Dock = System.Windows.Forms.DockStyle.Fill}
-            LinkPersistInfo.Fill(strip.Items, LinksPersistInfo, False)
+        ''' <summary>A tool strip; the main menu is a menu strip of menu items, the status bar a status strip.</summary>
+        Friend Function CreateStrip(kind As BarKind) As ToolStrip
+            Dim strip As ToolStrip = If(kind = BarKind.MainMenu, New MenuStrip(), If(kind = BarKind.StatusBar, New StatusStrip(), New ToolStrip()))
+            strip.Text = Text
+            strip.GripStyle = ToolStripGripStyle.Hidden
+            strip.Dock = System.Windows.Forms.DockStyle.Fill
+            LinkPersistInfo.Fill(strip.Items, LinksPersistInfo, kind = BarKind.MainMenu)
             Return strip
         End Function
 
@@ -288,6 +298,10 @@ Namespace XtraBars
 
         Public Property AllowQuickCustomization As Boolean = True
 
+        Public Property MainMenu As Bar
+
+        Public Property StatusBar As Bar
+
         Public Property Form As Control
             Get
                 Return _form
@@ -310,7 +324,7 @@ Namespace XtraBars
                 Dim side As DockStyle = If(bar.DockStyle = BarDockStyle.Bottom, DockStyle.Bottom, DockStyle.Top)
                 Dim dock = DockControls.FirstOrDefault(Function(d) d.Dock = side)
                 If dock Is Nothing Then Continue For
-                Dim strip = bar.CreateStrip()
+                Dim strip = bar.CreateStrip(If(bar Is MainMenu, BarKind.MainMenu, If(bar Is StatusBar, BarKind.StatusBar, BarKind.Tool)))
                 dock.Controls.Add(strip)
                 dock.Height = strip.PreferredSize.Height
             Next
@@ -348,11 +362,17 @@ Namespace XtraBars
 
         Public Property Name As String
 
+        ''' <summary>Raised before the menu opens; Cancel keeps it closed.</summary>
+        Public Event BeforePopup As CancelEventHandler
+
         Public Sub ShowPopup(manager As BarManager, screenPoint As Point)
             Show(screenPoint)
         End Sub
 
         Friend Sub Show(screenPoint As Point)
+            Dim args As New CancelEventArgs()
+            RaiseEvent BeforePopup(Me, args)
+            If args.Cancel Then Return
             LinkPersistInfo.Fill(_menu.Items, LinksPersistInfo)
             _menu.Show(screenPoint)
         End Sub

@@ -56,11 +56,16 @@ Namespace XtraEditors
         ''' <summary>Kept; the system message box places its buttons itself.</summary>
         Public Shared Property ButtonsAlignment As HorizontalAlignment
 
+        ''' <summary>Set by tests only: answers each box (text, caption, buttons) in place of the user.</summary>
+        Public Shared Property Answer As Func(Of String, String, MessageBoxButtons, DialogResult)
+
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
+            If Answer IsNot Nothing Then Return Answer(text, caption, buttons)
             Return MessageBox.Show(text, caption, buttons, icon)
         End Function
 
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon, defaultButton As MessageBoxDefaultButton) As DialogResult
+            If Answer IsNot Nothing Then Return Answer(text, caption, buttons)
             Return MessageBox.Show(text, caption, buttons, icon, defaultButton)
         End Function
 
@@ -85,6 +90,14 @@ Namespace XtraEditors
         Public ReadOnly Property Appearance As AppearanceObject = New AppearanceObject()
 
         Public Property FormBorderEffect As FormBorderEffect
+
+        ''' <summary>Set by tests only: called with each form once it is shown, to fill it in and close it.</summary>
+        Public Shared Property ShownHook As Action(Of XtraForm)
+
+        Protected Overrides Sub OnShown(e As EventArgs)
+            MyBase.OnShown(e)
+            ShownHook?.Invoke(Me)
+        End Sub
 
     End Class
 

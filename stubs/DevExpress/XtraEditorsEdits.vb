@@ -27,6 +27,17 @@ Namespace XtraEditors.Controls
 
     End Class
 
+    Public Class ButtonPressedEventArgs
+        Inherits EventArgs
+
+        Friend Sub New(button As EditorButton)
+            Me.Button = button
+        End Sub
+
+        Public ReadOnly Property Button As EditorButton
+
+    End Class
+
     ''' <summary>A value with the text and image index that stand for it in a cell.</summary>
     Public Class ImageComboBoxItem
 
@@ -329,11 +340,22 @@ Namespace XtraEditors
 
     End Class
 
+    ''' <summary>A text editor with a button at its right edge that raises ButtonClick for the first editor button.</summary>
     Public Class ButtonEdit
         Inherits TextEdit
 
+        Private ReadOnly _button As New Button() With {.Text = "...", .Dock = DockStyle.Right, .Width = 24, .Cursor = Cursors.Default}
+
+        Public Event ButtonClick(sender As Object, e As ButtonPressedEventArgs)
+
         Public Sub New()
             MyBase.New(New RepositoryItemButtonEdit())
+            Controls.Add(_button)
+            AddHandler _button.Click, Sub() PerformClick(Properties.Buttons.FirstOrDefault())
+        End Sub
+
+        Public Sub PerformClick(button As EditorButton)
+            RaiseEvent ButtonClick(Me, New ButtonPressedEventArgs(button))
         End Sub
 
         Public Shadows ReadOnly Property Properties As RepositoryItemButtonEdit

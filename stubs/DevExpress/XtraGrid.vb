@@ -139,6 +139,8 @@ Namespace XtraGrid.Views.Grid
         Public Event FocusedRowChanged(sender As Object, e As Base.FocusedRowChangedEventArgs)
         Public Event PopupMenuShowing(sender As Object, e As PopupMenuShowingEventArgs)
         Public Event CustomRowCellEdit(sender As Object, e As CustomRowCellEditEventArgs)
+        ''' <summary>Raised when a row is double-clicked.</summary>
+        Public Event DoubleClick As EventHandler
 
         Public ReadOnly Property Columns As List(Of XtraGrid.Columns.GridColumn) = New List(Of XtraGrid.Columns.GridColumn)()
         Public ReadOnly Property OptionsBehavior As GridOptionsBehavior = New GridOptionsBehavior()
@@ -163,6 +165,7 @@ Namespace XtraGrid.Views.Grid
                 AddHandler grid.RowsAdded, Sub() RaiseEvent RowCountChanged(Me, EventArgs.Empty)
                 AddHandler grid.RowsRemoved, Sub() RaiseEvent RowCountChanged(Me, EventArgs.Empty)
                 AddHandler grid.MouseUp, AddressOf GridMouseUp
+                AddHandler grid.CellDoubleClick, Sub(sender, e) If e.RowIndex >= 0 Then RaiseEvent DoubleClick(Me, EventArgs.Empty)
                 AddHandler grid.CellFormatting, AddressOf GridCellFormatting
             End Set
         End Property

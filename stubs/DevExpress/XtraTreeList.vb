@@ -22,6 +22,21 @@ Namespace XtraTreeList
 
     End Class
 
+    Public Class CellValueChangedEventArgs
+        Inherits EventArgs
+
+        Friend Sub New(node As Nodes.TreeListNode, column As Columns.TreeListColumn, value As Object)
+            Me.Node = node
+            Me.Column = column
+            Me.Value = value
+        End Sub
+
+        Public ReadOnly Property Node As Nodes.TreeListNode
+        Public ReadOnly Property Column As Columns.TreeListColumn
+        Public ReadOnly Property Value As Object
+
+    End Class
+
     Public Class TreeListOptionsBehavior
         Public Property Editable As Boolean = True
         Public Property [ReadOnly] As Boolean
@@ -69,6 +84,8 @@ Namespace XtraTreeList
         Private _stateImageList As Object
 
         Public Event GetStateImage(sender As Object, e As GetStateImageEventArgs)
+        ''' <summary>Raised when a click changes a check cell.</summary>
+        Public Event CellValueChanged(sender As Object, e As CellValueChangedEventArgs)
 
         Public Sub New()
             Nodes = New Nodes.TreeListNodes(Me, Nothing)
@@ -331,6 +348,7 @@ Namespace XtraTreeList
                 If TypeOf cell.Column.ColumnEdit Is RepositoryItemCheckEdit AndAlso cell.Column.OptionsColumn.AllowEdit Then
                     Dim value = node.GetValue(cell.Column)
                     node.SetValue(cell.Column, Not (TypeOf value Is Boolean AndAlso CBool(value)))
+                    RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(node, cell.Column, node.GetValue(cell.Column)))
                 End If
                 Return
             Next

@@ -2,7 +2,7 @@ Public Class SourceTypeTests
 
     <Theory>
     <InlineData("\\.\PHYSICALDRIVE1", SourceType.DiskStream)>
-    <InlineData("/cases/disk.E01", SourceType.SegmentedStream)>
+    <InlineData("/cases/disk.E01", SourceType.EvfStream)>
     <InlineData("disk.s01", SourceType.SegmentedStream)>
     <InlineData("disk.dd", SourceType.SingleStream)>
     <InlineData("disk.EVF", SourceType.EvfStream)>

@@ -23,12 +23,14 @@ Public NotInheritable Class SourceIdentifier
         Dim strExtension As String = IO.Path.GetExtension(filePath).ToLowerInvariant()
 
         Select Case strExtension
-            Case ".000", ".001", ".e00", ".e01", ".s00", ".s01"
+            Case ".000", ".001", ".e00", ".s00", ".s01"
                 Return SourceType.SegmentedStream
             ' ".0000" is treated as a single file, unlike ".000", which is split.
             Case ".0000", ".dd", ".img"
                 Return SourceType.SingleStream
-            Case ".evf", ".evd"
+            ' An E01 set is read through its sections (EvfStream opens the later segments itself);
+            ' joined raw, its compressed chunks and headers would be read as data.
+            Case ".e01", ".evf", ".evd"
                 Return SourceType.EvfStream
             Case ".ex01"
                 Return SourceType.Ex01Stream

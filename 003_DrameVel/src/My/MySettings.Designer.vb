@@ -33,6 +33,19 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>
+        ''' Where the update check reads the version file of the product ({0}); by default a server
+        ''' on this machine.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8131/version/{0}.txt")>
+        Public ReadOnly Property UpdateUrl() As String
+            Get
+                Return CType(Me("UpdateUrl"), String)
+            End Get
+        End Property
+
     End Class
 
 End Namespace

@@ -1,0 +1,3 @@
+Friend Enum AppCommand As Integer
+    NewJob = 0
+End Enum

@@ -1,0 +1,464 @@
+''' <summary>
+''' The jobs P1-P18 of the main window, each driven as the program joins it: an item's click or the
+''' handler the window wires. Where a job stops at a statement, text or licence answer the program
+''' hides (see the README), the test shows it reaching that point.
+''' </summary>
+Public Class MainFormJobTests
+
+    ''' <summary>
+    ''' A text of the program's resources, as the hidden-string stand-in gives it.
+    ''' </summary>
+    Private Shared Function HiddenText(typeName As String, getter As String) As String
+        Return CStr(InvokeShared(typeName, getter))
+    End Function
+
+    Private Shared Function TempFile(extension As String) As String
+        Return Path.Combine(Path.GetTempPath(), "DrameVel.Tests." & Guid.NewGuid().ToString("N") & extension)
+    End Function
+
+    ''' <summary>P1: Main starts the application, which opens the main window with its bars, grids, summary panel and status bar.</summary>
+    <Fact>
+    Public Sub P01_MainOpensTheMainWindow()
+        OnWindowThread(
+            Sub()
+                Dim seen As New List(Of String)()
+                WhenShown("DrameVel.MainForm",
+                          Sub(form)
+                              Pump()
+                              Dim menu As MenuStrip = Descendants(form).OfType(Of MenuStrip)().Single()
+                              seen.AddRange(menu.Items.Cast(Of ToolStripItem)().Select(Function(item) item.Text))
+                              seen.Add(Descendants(form).OfType(Of StatusStrip)().Single().Items(0).Text)
+                              seen.Add(CStr(Descendants(form).OfType(Of DataGridView)().Count()))
+                              seen.Add(Descendants(form).Single(Function(c) c.GetType().Name = "SummaryPanel").Visible.ToString())
+                              form.Close()
+                          End Sub)
+                InvokeShared("DrameVel.MainApplication", "Main", New Object() {New String() {}})
+                Assert.Contains("&File", seen)
+                Assert.Contains("&Run", seen)
+                Assert.Contains(HiddenText("DrameVel.MessageLabels", "GetLabelOne"), seen)
+                Assert.Contains("2", seen)
+                Assert.Contains("True", seen)
+            End Sub)
+    End Sub
+
+    ''' <summary>P2: the new-case item opens the save dialog, whose case file filter is a hidden text.</summary>
+    <Fact>
+    Public Sub P02_NewCaseReachesTheHiddenFileFilter()
+        OnWindowThread(
+            Sub()
+                Dim form As Form = ShowMainForm()
+                Dim failure As ArgumentException = Assert.Throws(Of ArgumentException)(Sub() Click(form, "_logSaveItem"))
+                Assert.Contains("FileDialog", failure.StackTrace)
+                Assert.Null(Field(form, "_database"))
+                form.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>P3: a recent case file that is gone is dropped from the list when the user says so; an existing file reaches the store.</summary>
+    <Fact>
+    Public Sub P03_RecentFileIsOpenedOrDropped()
+        OnWindowThread(
+            Sub()
+                Dim gone As String = TempFile(".case")
+                Dim recent As Object = NewOf("DrameVel.RecentHistory")
+                Invoke(recent, "AddRecent", gone)
+                Dim form As Form = ShowMainForm()
+                Dim boxes As List(Of String) = AnswerBoxes(DialogResult.Yes)
+                Dim recentMenu = DirectCast(Field(form, "_logMoreSubItem"), DevExpress.XtraBars.BarSubItem)
+                Dim item = recentMenu.LinksPersistInfo.Select(Function(link) DirectCast(link.GetType().GetProperty("Item", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(link), DevExpress.XtraBars.BarItem)).First(Function(i) i.Caption = gone)
+                item.PerformClick()
+                Assert.Equal(HiddenText("DrameVel.ResourceStrings14", "GetSecondaryText") & ": " & String.Format(HiddenText("DrameVel.ResourceStrings14", "GetPrimaryText"), gone), boxes.Single())
+                Assert.DoesNotContain(recentMenu.LinksPersistInfo, Function(link) CStr(link.GetType().GetProperty("Item", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(link).Caption) = gone)
+                Assert.Equal(String.Empty, Invoke(NewOf("DrameVel.RecentHistory"), "GetRecentValueFor", gone))
+                form.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>P4: the add-job item opens the job editor with a new job; the saved job reaches the store's hidden insert.</summary>
+    <Fact>
+    Public Sub P04_AddJobSavesTheEditorsJob()
+        Dim source As String = TempFile(".bin")
+        Dim caseFile As String = TempFile(".case")
+        File.WriteAllBytes(source, New Byte(1023) {})
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile)
+                    Dim job As Object = Nothing
+                    WhenShown("DrameVel.DeviceSetupForm",
+                              Sub(editor)
+                                  job = Field(editor, "_job")
+                                  Descendants(editor).Single(Function(c) c.Name = "_txtIntitule").Text = source
+                                  Descendants(editor).Single(Function(c) c.Name = "txtFilePath").Text = Path.GetTempPath()
+                                  Descendants(editor).Single(Function(c) c.Name = "txtsousTitre").Text = "case 1"
+                                  DirectCast(Descendants(editor).Single(Function(c) c.Name = "btnCancel"), Button).PerformClick()
+                              End Sub)
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
+                    Click(form, "_newJobItem")
+                    Assert.Equal(source, Invoke(job, "GetSourceFileName"))
+                    Assert.Equal(Path.GetTempPath(), Invoke(job, "GetSourceRoot"))
+                    Assert.Equal("case 1", Invoke(job, "GetLogPath"))
+                    Assert.NotEmpty(DirectCast(Invoke(job, "GetResultEntries"), IList).Cast(Of Object)())
+                    Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource02") & ": ", boxes.Single())
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(source)
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P5: editing the focused job reaches the store's hidden lookup of the job.</summary>
+    <Fact>
+    Public Sub P05_EditJobLooksTheJobUp()
+        Dim caseFile As String = TempFile(".case")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 7)
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
+                    Click(form, "_editJobItem")
+                    Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource06") & ": ", boxes.Last())
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P6: deleting asks first; No keeps the job, Yes reaches the store's hidden delete.</summary>
+    <Fact>
+    Public Sub P06_DeleteJobAsksThenDeletes()
+        Dim caseFile As String = TempFile(".case")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 3)
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.No)
+                    Click(form, "_deleteJobItem")
+                    Assert.Equal(HiddenText("DrameVel.ResourceStrings11", "GetStringResource44") & ": " & String.Format(HiddenText("DrameVel.ResourceStrings11", "GetStringResource43"), 3), boxes.Single())
+                    boxes = AnswerBoxes(DialogResult.Yes)
+                    Click(form, "_deleteJobItem")
+                    Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource04") & ": ", boxes.Last())
+                    Assert.Equal({3L}, JobIds(form))
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P7: the four move items reorder the list; each new order reaches the store's hidden save.</summary>
+    <Fact>
+    Public Sub P07_MoveItemsReorderTheJobs()
+        Dim caseFile As String = TempFile(".case")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 1, 2, 3)
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
+                    Invoke(form, "FocusRow", 2)
+                    Click(form, "_retryItem")
+                    Assert.Equal({3L, 1L, 2L}, JobIds(form))
+                    Click(form, "_moveDownItem")
+                    Assert.Equal({1L, 3L, 2L}, JobIds(form))
+                    Click(form, "_moveUpItem")
+                    Assert.Equal({1L, 2L, 3L}, JobIds(form))
+                    Click(form, "_cancelItem")
+                    Assert.Equal({1L, 3L, 2L}, JobIds(form))
+                    Assert.Equal(4, boxes.Where(Function(box) box.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource21") & ": ")).Count())
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P8: the run item saves the order of the queue first, which reaches the store's hidden save; no run starts.</summary>
+    <Fact>
+    Public Sub P08_RunStartsWithSavingTheQueue()
+        Dim caseFile As String = TempFile(".case")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 1)
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
+                    Click(form, "_refreshItem")
+                    Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource21") & ": ", boxes.Single())
+                    Assert.Null(Field(form, "_backupTask"))
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P9: during a run, closing the window asks to stop instead; pausing holds the run and reaches the hidden status write.</summary>
+    <Fact>
+    Public Sub P09_ClosingOrPausingARun()
+        Dim caseFile As String = TempFile(".case")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 1)
+                    Dim task As Object = NewOf("DrameVel.ItemProcessor", Nothing, Nothing)
+                    Dim job As Object = NewOf("DrameVel.JobContext")
+                    Invoke(job, "SetDuration", 1L)
+                    Invoke(job, "SetState", [Enum].ToObject(Program.GetType("DrameVel.JobStatus"), 8))
+                    SetField(task, "_currentItem", job)
+                    SetField(task, "_state", [Enum].ToObject(Program.GetType("DrameVel.ControllerState"), 1))
+                    SetField(form, "_backupTask", task)
+                    Invoke(Field(form, "_document"), "SetEnabled", True)
+                    Invoke(form, "SetPausedState")
+
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.No)
+                    form.Close()
+                    Assert.True(form.Visible)
+                    Assert.Equal("Stop the run?", boxes.Single().Substring(boxes.Single().IndexOf(": ") + 2))
+
+                    Click(form, "_pauseItem")
+                    Assert.Equal("Paused", Invoke(job, "GetState").ToString())
+                    Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource19") & ": ", boxes.Last())
+
+                    Invoke(Field(form, "_document"), "SetEnabled", False)
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P10: focusing a job asks the store for its details (hidden lookup); the panel copies what it shows.</summary>
+    <Fact>
+    Public Sub P10_FocusedJobDetails()
+        Dim caseFile As String = TempFile(".case")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
+                    OpenCase(form, caseFile, 1, 2)
+                    Invoke(form, "FocusRow", 1)
+                    Pump()
+                    Assert.Contains(boxes, Function(box) box.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource08") & ": "))
+                    Dim panel As Object = Field(form, "_tracker")
+                    Dim job As Object = NewOf("DrameVel.JobContext")
+                    Invoke(job, "SetSourceFileName", "/evidence/History")
+                    Invoke(job, "SetState", [Enum].ToObject(Program.GetType("DrameVel.JobStatus"), 6))
+                    Invoke(panel, "ApplyStatus", job)
+                    Invoke(panel, "LogoImage_DoubleClick", panel, EventArgs.Empty)
+                    Assert.Contains("Program Name: /evidence/History", Clipboard.GetText())
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P11: the job-folder item is offered only for a folder that exists, and opens it.</summary>
+    <Fact>
+    Public Sub P11_OpenWorkFolder()
+        OnWindowThread(
+            Sub()
+                Dim form As Form = ShowMainForm()
+                Dim openItem = DirectCast(Field(form, "_openItem"), DevExpress.XtraBars.BarItem)
+                SetField(form, "_jobName", Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")))
+                Invoke(form, "UpdateFolderButtonState", form, EventArgs.Empty)
+                Assert.False(openItem.Enabled)
+                SetField(form, "_jobName", Path.GetTempPath())
+                Invoke(form, "UpdateFolderButtonState", form, EventArgs.Empty)
+                Assert.True(openItem.Enabled)
+                ' Without a program that opens folders here, the launcher tells why.
+                Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
+                openItem.PerformClick()
+                Assert.All(boxes, Sub(box) Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource34") & ": ", box))
+                form.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>P12: the log is copied, exported to CSV (one line per entry) and to a workbook.</summary>
+    <Fact>
+    Public Sub P12_LogExports()
+        Dim csv As String = TempFile(".csv")
+        Dim xlsx As String = TempFile(".xlsx")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    Invoke(form, "LogMessage", [Enum].Parse(Program.GetType("DrameVel.LogLevel"), "Info"), "first", False)
+                    Invoke(form, "LogMessage", [Enum].Parse(Program.GetType("DrameVel.LogLevel"), "Warning"), "second", False)
+                    Pump()
+                    AnswerFileDialog(csv)
+                    Click(form, "_exportCsvItem")
+                    Assert.Equal(2, File.ReadAllLines(csv).Length)
+                    AnswerFileDialog(xlsx)
+                    Click(form, "_exportXlsxItem")
+                    Using workbook = IO.Compression.ZipFile.OpenRead(xlsx)
+                        Dim sheet As String = New StreamReader(workbook.GetEntry("xl/worksheets/sheet1.xml").Open()).ReadToEnd()
+                        Assert.Contains("second", sheet)
+                    End Using
+                    Click(form, "_selectAllItem")
+                    Click(form, "_copyItem")
+                    Assert.Contains("first", Clipboard.GetText())
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(csv)
+            File.Delete(xlsx)
+        End Try
+    End Sub
+
+    ''' <summary>P13: the settings item (ShowAboutDialog) opens the buffer and mode settings and keeps them.</summary>
+    <Fact>
+    Public Sub P13_SettingsAreKept()
+        OnWindowThread(
+            Sub()
+                Dim form As Form = ShowMainForm()
+                WhenShown("DrameVel.BlockSizeSettingsForm",
+                          Sub(settings)
+                              DirectCast(Field(settings, "BlockSizeEdit"), ComboBox).SelectedItem = 64
+                              DirectCast(Field(settings, "ModeEdit"), ComboBox).SelectedItem = [Enum].Parse(Program.GetType("DrameVel.BuildMode"), "Debug")
+                              DirectCast(Field(settings, "OkButton"), Button).PerformClick()
+                          End Sub)
+                Click(form, "_settingsItem")
+                Dim userSettings As Object = Program.GetType("DrameVel.UserSettings").BaseType.GetProperty("Instance").GetValue(Nothing)
+                Assert.Equal(64, Invoke(userSettings, "GetBufferSize"))
+                Assert.Equal("Debug", Invoke(userSettings, "GetMode").ToString())
+                form.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>P14: a palette chosen from the palette item is kept in the settings.</summary>
+    <Fact>
+    Public Sub P14_PaletteIsKept()
+        OnWindowThread(
+            Sub()
+                Dim form As Form = ShowMainForm()
+                Dim palette = Descendants(form).OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text = "Palette")
+                palette.DropDownItems.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "Dark").PerformClick()
+                form.Close()
+                Dim userSettings As Object = Program.GetType("DrameVel.UserSettings").BaseType.GetProperty("Instance").GetValue(Nothing)
+                Assert.Equal("Dark", Invoke(userSettings, "GetProfileName"))
+            End Sub)
+    End Sub
+
+    ''' <summary>P15: the update item checks the version file on the server the setting names (a local stand-in here).</summary>
+    <Fact>
+    Public Sub P15_UpdateCheckReadsTheServer()
+        Dim settings As Object = Program.GetType("DrameVel.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Dim url As String = CStr(settings.GetType().GetProperty("UpdateUrl").GetValue(settings))
+        Dim prefix As String = url.Substring(0, url.LastIndexOf("/"c) + 1)
+        Using server As New Net.HttpListener()
+            server.Prefixes.Add(prefix)
+            server.Start()
+            server.BeginGetContext(
+                Sub(result)
+                    Dim context As Net.HttpListenerContext = server.EndGetContext(result)
+                    Dim reply As Byte() = Text.Encoding.UTF8.GetBytes(String.Join(Environment.NewLine, "99.0.0.0", "2030-01-31", "abc123", "http://localhost/download"))
+                    context.Response.OutputStream.Write(reply, 0, reply.Length)
+                    context.Response.Close()
+                End Sub, Nothing)
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    Dim shown As String = Nothing
+                    WhenShown("DrameVel.UpdateForm",
+                              Sub(update)
+                                  Dim checkAgain As Control = DirectCast(Field(update, "BtnCheckAgain"), Control)
+                                  Dim waited As Integer = 0
+                                  While Not checkAgain.Visible AndAlso waited < 200
+                                      Application.DoEvents()
+                                      Threading.Thread.Sleep(50)
+                                      waited += 1
+                                  End While
+                                  shown = checkAgain.Visible.ToString()
+                                  update.Close()
+                              End Sub)
+                    Click(form, "_updateItem")
+                    Assert.Equal("True", shown)
+                    form.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>P16: the about item shows the program and system; the licence item shows the licence record (empty: the hidden code gives none).</summary>
+    <Fact>
+    Public Sub P16_AboutAndLicence()
+        OnWindowThread(
+            Sub()
+                Dim form As Form = ShowMainForm()
+                Dim rows As New List(Of String)()
+                WhenShown("DrameVel.AboutForm",
+                          Sub(about)
+                              Dim tree As Object = Field(about, "InfoTree")
+                              Dim nameColumn As Object = Field(about, "NameColumn")
+                              Dim valueColumn As Object = Field(about, "ValueColumn")
+                              For Each node As Object In DirectCast(tree.GetType().GetProperty("Nodes").GetValue(tree), IEnumerable)
+                                  For Each child As Object In DirectCast(node.GetType().GetProperty("Nodes").GetValue(node), IEnumerable)
+                                      rows.Add(CStr(child.GetType().GetMethod("GetValue").Invoke(child, {valueColumn})))
+                                  Next
+                              Next
+                              about.Close()
+                          End Sub)
+                Click(form, "_aboutItem")
+                Assert.Contains(Application.ProductVersion, rows)
+                Dim licence As String = Nothing
+                WhenShown("DrameVel.AboutForm2",
+                          Sub(about)
+                              licence = DirectCast(Field(about, "InfoMemo"), Control).Text
+                              about.Close()
+                          End Sub)
+                Click(form, "_helpItem")
+                Assert.Contains(HiddenText("DrameVel.LocalizedStrings3", "GetMessage5"), licence)
+                form.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>P17: an unhandled exception opens the crash report, which is saved as text; closing it ends the program.</summary>
+    <Fact>
+    Public Sub P17_CrashReportIsSaved()
+        Dim report As String = TempFile(".txt")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim application As Object = NewOf("DrameVel.MainApplication")
+                    WhenShown("DrameVel.DiagnosticsReportForm",
+                              Sub(crash)
+                                  AnswerFileDialog(report)
+                                  DirectCast(Field(crash, "btnCodeFooterApply"), Button).PerformClick()
+                                  DirectCast(Field(crash, "btnCodeFooterCancel"), Button).PerformClick()
+                              End Sub)
+                    Dim args As New ApplicationServices.UnhandledExceptionEventArgs(False, New InvalidOperationException("broken on purpose"))
+                    Invoke(application, "MainApplication_UnhandledException", application, args)
+                    Assert.True(args.ExitApplication)
+                End Sub)
+            Assert.Contains("broken on purpose", File.ReadAllText(report))
+        Finally
+            File.Delete(report)
+        End Try
+    End Sub
+
+    ''' <summary>P18: with a dongle licence (Bit15), a device change re-checks the dongle; the stand-in refuses, and cancelling closes the window.</summary>
+    <Fact>
+    Public Sub P18_DongleRecheckIsRefused()
+        OnWindowThread(
+            Sub()
+                Dim form As Form = ShowMainForm()
+                SetField(form, "_powerOptions", [Enum].ToObject(Program.GetType("DrameVel.StatusFlags"), 1 << 15))
+                SetField(Field(form, "_appContext"), "_revision", CType(1UI, UInteger?))
+                Dim boxes As List(Of String) = AnswerBoxes(DialogResult.Cancel)
+                Dim deviceArrival As Message = Message.Create(form.Handle, 537, New IntPtr(32768), IntPtr.Zero)
+                form.GetType().GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).Invoke(form, {deviceArrival})
+                Assert.Equal(HiddenText("DrameVel.Resources2", "ResourceString10") & ": ", boxes.Single().Substring(0, HiddenText("DrameVel.Resources2", "ResourceString10").Length + 2))
+                Assert.True(CBool(Field(form, "_cancelRequested")))
+                Assert.True(form.IsDisposed OrElse Not form.Visible)
+            End Sub)
+    End Sub
+
+End Class
