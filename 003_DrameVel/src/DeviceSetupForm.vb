@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
     Private Shared Function CreateProfiles() As List(Of Profiles.ProfileEntry)
         Const Prefix As String = "DrameVelV4"
         Dim profiles As New List(Of Profiles.ProfileEntry)()
-        Dim artifacts = [Enum].GetNames(GetType(BrowserArtifactType)).Where(Function(n) n.StartsWith(Prefix)).
+        Dim artifacts = [Enum].GetNames(GetType(BrowserArtifactType)).Where(Function(n) n.StartsWith(Prefix) AndAlso n.Length > Prefix.Length).
             Select(Function(n) DirectCast([Enum].Parse(GetType(BrowserArtifactType), n), BrowserArtifactType)).Distinct()
         For Each block In artifacts.GroupBy(Function(a) CInt(a) \ 40).OrderBy(Function(g) g.Key)
             Dim names As List(Of String) = block.Select(Function(a) a.ToString().Substring(Prefix.Length)).ToList()

@@ -2,9 +2,9 @@
 ''' Zero means success; the rest are negative because a failing HRESULT sets the top bit.
 ''' </summary>
 Enum HResultCode As Integer
-    FailureCode00 = 0
+    Success = 0
     FailureCode01 = -2146762496
-    FailureCode02 = -2146869232
+    TrustBadDigest = -2146869232
     FailureCode03 = -2146762751
     FailureCode04 = -2146762487
     FailureCode05 = -2146762479

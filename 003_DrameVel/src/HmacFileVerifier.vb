@@ -4,7 +4,7 @@ Imports RENLAVO.Utilities.Extensions
 Friend NotInheritable Class HmacFileVerifier
 
    Friend Shared Function VerifyHash(ByVal keyData As KeyDerivationData) As HResultCode
-      Dim key As Byte() = keyData.ToDerivedKeySpec().isp(keyData.KeySize)
+      Dim key As Byte() = keyData.ToDerivedKeySpec().DeriveKey(keyData.KeySize)
       Using stream As New IO.FileStream(keyData.FilePath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
          stream.Position = 0L
          Using hmac As New HMACSHA256(key)

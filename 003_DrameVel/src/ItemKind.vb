@@ -2,6 +2,6 @@
 ''' Only 0 and 17 are defined. Special must keep the explicit value 17.
 ''' </summary>
 Friend Enum ItemKind As Integer
-    None = 0
+    Success = 0
     Special = 17
 End Enum

@@ -31,7 +31,7 @@ Friend NotInheritable Class LicenseResolver
     End Function
 
     Private Function LoadTokenStore() As LicenseTokenStore
-        Dim rv As New LicenseTokenStore(hashedPath)
+        Dim rv As New LicenseTokenStore(Nothing, hashedPath)
 
         If rv.HasRegistryKey() Then
             If rv.IsHashValid() Then

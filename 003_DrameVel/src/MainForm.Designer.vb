@@ -138,9 +138,7 @@ Partial Friend NotInheritable Class MainForm
         Me._mainBar.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
         Me._mainBar.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me._jobsMenu),
             New DevExpress.XtraBars.LinkPersistInfo(Me._newJobItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me._editJobItem),
-            New DevExpress.XtraBars.LinkPersistInfo(Me._deleteJobItem), New DevExpress.XtraBars.LinkPersistInfo(Me._retryItem, True),
-            New DevExpress.XtraBars.LinkPersistInfo(Me._cancelItem), New DevExpress.XtraBars.LinkPersistInfo(Me._moveDownItem),
-            New DevExpress.XtraBars.LinkPersistInfo(Me._moveUpItem), New DevExpress.XtraBars.LinkPersistInfo(Me._refreshItem, True),
+            New DevExpress.XtraBars.LinkPersistInfo(Me._deleteJobItem), New DevExpress.XtraBars.LinkPersistInfo(Me._refreshItem, True),
             New DevExpress.XtraBars.LinkPersistInfo(Me._pauseItem), New DevExpress.XtraBars.LinkPersistInfo(Me._stopItem),
             New DevExpress.XtraBars.LinkPersistInfo(Me._openItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me._exportSubMenu),
             New DevExpress.XtraBars.LinkPersistInfo(Me._logSubItem), New DevExpress.XtraBars.LinkPersistInfo(Me._skinPaletteItem)})

@@ -326,7 +326,7 @@ Namespace XtraBars
                 If dock Is Nothing Then Continue For
                 Dim strip = bar.CreateStrip(If(bar Is MainMenu, BarKind.MainMenu, If(bar Is StatusBar, BarKind.StatusBar, BarKind.Tool)))
                 dock.Controls.Add(strip)
-                dock.Height = strip.PreferredSize.Height
+                dock.Height = Math.Max(strip.PreferredSize.Height, strip.Height)
             Next
         End Sub
 

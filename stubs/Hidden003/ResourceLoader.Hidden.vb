@@ -18,8 +18,11 @@ Friend NotInheritable Class ActionRunner
     Public Sub Execute(ByVal stream As IO.Stream, ByVal token As String, ByVal args As Object())
     End Sub
 
-    ''' <summary>Runs nothing; answers Nothing.</summary>
+    ''' <summary>Runs nothing; answers the default of the calling method's return type.</summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Public Function bcy(ByVal stream As IO.Stream, ByVal token As String, ByVal args As Object()) As Object
+        Dim caller As Reflection.MethodInfo = TryCast(New Diagnostics.StackFrame(1).GetMethod(), Reflection.MethodInfo)
+        If caller IsNot Nothing AndAlso caller.ReturnType.IsValueType AndAlso caller.ReturnType IsNot GetType(Void) Then Return Activator.CreateInstance(caller.ReturnType)
         Return Nothing
     End Function
 

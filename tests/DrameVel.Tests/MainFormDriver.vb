@@ -17,26 +17,48 @@ Friend Module MainFormDriver
     End Sub
 
     ''' <summary>
-    ''' Runs the test on a thread that may own windows, and hands on what it throws.
+    ''' The one thread that owns the tests' windows, as the program has one window thread (Mono's
+    ''' window message marshalling stays with the first thread that uses it).
+    ''' </summary>
+    Private ReadOnly WindowThreadWork As New Concurrent.BlockingCollection(Of Action)()
+
+    Private ReadOnly WindowThread As Threading.Thread = StartWindowThread()
+
+    Private Function StartWindowThread() As Threading.Thread
+        Dim thread As New Threading.Thread(
+            Sub()
+                Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                For Each work As Action In WindowThreadWork.GetConsumingEnumerable()
+                    work()
+                Next
+            End Sub) With {.IsBackground = True}
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        Return thread
+    End Function
+
+    ''' <summary>
+    ''' Runs the test on the window thread, and hands on what it throws.
     ''' </summary>
     Friend Sub OnWindowThread(test As Action)
         Dim failure As Exception = Nothing
-        Dim thread As New Threading.Thread(
-            Sub()
-                Try
-                    ' No box is left waiting for a user.
-                    AnswerBoxes(DialogResult.OK)
-                    test()
-                Catch ex As Exception
-                    failure = ex
-                Finally
-                    XtraMessageBox.Answer = Nothing
-                    XtraForm.ShownHook = Nothing
-                End Try
-            End Sub)
-        thread.SetApartmentState(Threading.ApartmentState.STA)
-        thread.Start()
-        thread.Join()
+        Using done As New Threading.ManualResetEventSlim()
+            WindowThreadWork.Add(
+                Sub()
+                    Try
+                        ' No box is left waiting for a user.
+                        AnswerBoxes(DialogResult.OK)
+                        test()
+                    Catch ex As Exception
+                        failure = ex
+                    Finally
+                        XtraMessageBox.Answer = Nothing
+                        XtraForm.ShownHook = Nothing
+                        done.Set()
+                    End Try
+                End Sub)
+            done.Wait()
+        End Using
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -157,8 +179,9 @@ Friend Module MainFormDriver
     ''' </summary>
     Friend Function OpenStore(fileName As String) As Object
         Dim store As Object = NewOf("DrameVel.SqliteStore", fileName)
-        Dim connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & fileName)
-        connection.Open()
+        Dim connectionType As Type = store.GetType().GetField("_connection", Members).FieldType
+        Dim connection As Object = Activator.CreateInstance(connectionType, "Data Source=" & fileName, True)
+        connectionType.GetMethod("Open").Invoke(connection, Nothing)
         SetField(store, "_connection", connection)
         Return store
     End Function

@@ -41,37 +41,51 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P2: the new-case item opens the save dialog, whose case file filter is a hidden text.</summary>
+    ''' <summary>P2: the new-case item asks where the case file goes and opens its store there, whose connection text is hidden.</summary>
     <Fact>
-    Public Sub P02_NewCaseReachesTheHiddenFileFilter()
+    Public Sub P02_NewCaseReachesTheStore()
+        Dim caseFile As String = TempFile(".db")
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
-                Dim failure As ArgumentException = Assert.Throws(Of ArgumentException)(Sub() Click(form, "_logSaveItem"))
-                Assert.Contains("FileDialog", failure.StackTrace)
-                Assert.Null(Field(form, "_database"))
+                AnswerFileDialog(caseFile)
+                Dim opening As ArgumentException = Assert.Throws(Of ArgumentException)(Sub() Click(form, "_logSaveItem"))
+                Assert.Contains(caseFile, opening.Message)
+                Assert.Null(Field(form, "_document"))
                 form.Close()
             End Sub)
     End Sub
 
-    ''' <summary>P3: a recent case file that is gone is dropped from the list when the user says so; an existing file reaches the store.</summary>
+    ''' <summary>P3: a recent case file is opened through the store, whose connection text is hidden; one that is gone is dropped from the list when the user says so.</summary>
     <Fact>
     Public Sub P03_RecentFileIsOpenedOrDropped()
-        OnWindowThread(
-            Sub()
-                Dim gone As String = TempFile(".case")
-                Dim recent As Object = NewOf("DrameVel.RecentHistory")
-                Invoke(recent, "AddRecent", gone)
-                Dim form As Form = ShowMainForm()
-                Dim boxes As List(Of String) = AnswerBoxes(DialogResult.Yes)
-                Dim recentMenu = DirectCast(Field(form, "_logMoreSubItem"), DevExpress.XtraBars.BarSubItem)
-                Dim item = recentMenu.LinksPersistInfo.Select(Function(link) DirectCast(link.GetType().GetProperty("Item", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(link), DevExpress.XtraBars.BarItem)).First(Function(i) i.Caption = gone)
-                item.PerformClick()
-                Assert.Equal(HiddenText("DrameVel.ResourceStrings14", "GetSecondaryText") & ": " & String.Format(HiddenText("DrameVel.ResourceStrings14", "GetPrimaryText"), gone), boxes.Single())
-                Assert.DoesNotContain(recentMenu.LinksPersistInfo, Function(link) CStr(link.GetType().GetProperty("Item", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(link).Caption) = gone)
-                Assert.Equal(String.Empty, Invoke(NewOf("DrameVel.RecentHistory"), "GetRecentValueFor", gone))
-                form.Close()
-            End Sub)
+        Dim gone As String = TempFile(".case")
+        Dim existing As String = TempFile(".case")
+        File.WriteAllText(existing, String.Empty)
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim recent As Object = NewOf("DrameVel.RecentHistory")
+                    Invoke(recent, "AddRecent", gone)
+                    Invoke(recent, "AddRecent", existing)
+                    Dim form As Form = ShowMainForm()
+                    Dim recentMenu = DirectCast(Field(form, "_logMoreSubItem"), DevExpress.XtraBars.BarSubItem)
+                    Dim recentItem As Func(Of String, DevExpress.XtraBars.BarItem) =
+                        Function(caption) recentMenu.LinksPersistInfo.Select(Function(link) DirectCast(Field(link, "Item"), DevExpress.XtraBars.BarItem)).FirstOrDefault(Function(item) item.Caption = caption)
+
+                    Dim opening As ArgumentException = Assert.Throws(Of ArgumentException)(Sub() recentItem(existing).PerformClick())
+                    Assert.Contains(existing, opening.Message)
+
+                    Dim boxes As List(Of String) = AnswerBoxes(DialogResult.Yes)
+                    recentItem(gone).PerformClick()
+                    Assert.Equal(HiddenText("DrameVel.ResourceStrings14", "GetSecondaryText") & ": " & String.Format(HiddenText("DrameVel.ResourceStrings14", "GetPrimaryText"), gone), boxes.Single())
+                    Assert.Null(recentItem(gone))
+                    Assert.Equal(String.Empty, Invoke(NewOf("DrameVel.RecentHistory"), "GetRecentValueFor", gone))
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(existing)
+        End Try
     End Sub
 
     ''' <summary>P4: the add-job item opens the job editor with a new job; the saved job reaches the store's hidden insert.</summary>
@@ -377,11 +391,11 @@ Public Class MainFormJobTests
                                       Threading.Thread.Sleep(50)
                                       waited += 1
                                   End While
-                                  shown = checkAgain.Visible.ToString()
+                                  shown = checkAgain.Visible.ToString() & "|" & DirectCast(Field(update, "Memo"), Control).Text
                                   update.Close()
                               End Sub)
                     Click(form, "_updateItem")
-                    Assert.Equal("True", shown)
+                    Assert.StartsWith("True|", shown)
                     form.Close()
                 End Sub)
         End Using

@@ -14,6 +14,14 @@ Namespace Extensions
         End Function
 
         ''' <summary>
+        ''' True when value holds text under the given comparison.
+        ''' </summary>
+        <Extension>
+        Public Function Contains(value As String, text As String, comparison As StringComparison) As Boolean
+            Return value.IndexOf(text, comparison) >= 0
+        End Function
+
+        ''' <summary>
         ''' Turns escape sequences such as \n, \t and \uXXXX into the characters they stand for.
         ''' </summary>
         <Extension>
