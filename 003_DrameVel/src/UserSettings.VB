@@ -102,7 +102,7 @@ Friend NotInheritable Class UserSettings
 
     Public Sub SetMode(max As BuildMode)
         _searchMax = max
-        _xmlCfg.SetValue(StringResources2.GetString(-1982328764), _searchMax)
+        _xmlCfg.SetValue(StringResources2.GetString(-1982328764), CInt(_searchMax))
     End Sub
 
     Public Function GetAutoSave() As Boolean
