@@ -109,9 +109,9 @@ Friend NotInheritable Class EvfImageReader
 			' Analizamos el nombre de la sección
 			sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.GetEvfSectionType(section.Name)
 
-			' Table_2 ends this segment, and the walk moves to the file named from segmentNumber +
+			' Next ends this segment, and the walk moves to the file named from segmentNumber +
 			' 1. For example, segment 1 continues in the file whose extension is built for 2.
-			If sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Table2 Then
+			If sectionType = RENLAVO.Utilities.DiscUtils.EvfStream.EvfSectionType.Next Then
 
 				' Cerramos el flujo del fichero
 				reader.Close()

@@ -160,6 +160,170 @@ Public Class ParserTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TravelLogEntryIsStoredWithItsUrlAndTitle()
+        ' An ID list rooted at Internet Explorer with one site item (type, flag, code page, URL, no
+        ' fragment) and its terminator, then the entry's title.
+        Dim url As Byte() = Encoding.Unicode.GetBytes("https://example.com/" & ChrW(0))
+        Dim entry As New MemoryStream()
+        Using writer As New BinaryWriter(entry)
+            writer.Write(New Byte(9) {})
+            writer.Write(CUShort(32 + url.Length)) : writer.Write(20US) : writer.Write(New Byte() {&H1F, 0})
+            writer.Write(New Guid("871C5380-42A0-1069-A2EA-08002B30309D").ToByteArray())
+            writer.Write(CUShort(10 + url.Length)) : writer.Write(New Byte() {&H61, 0}) : writer.Write(65001) : writer.Write(url) : writer.Write(0S)
+            writer.Write(0S) : writer.Write(14) : writer.Write(Encoding.Unicode.GetBytes("Example"))
+        End Using
+        Using reader As New BinaryReader(New MemoryStream(entry.ToArray()))
+            ' The hit lies on the first item; the match step steps back over the list's length.
+            Dim descriptor As Object = NewOf("DrameVel.ArtifactDescriptor", 12L, Kind("DrameVelV4InternetExplorerTravelLog"))
+            Assert.True(CBool(InvokeShared("DrameVel.MetadataExportJob", "TryAdjustOffset", reader, Nothing, descriptor)))
+            Dim record = Assert.Single(Run("DrameVelV4InternetExplorerTravelLog", reader, "MetadataExportJob", reader, CLng(Invoke(descriptor, "GetTimestamp")), 0L))
+            Assert.Equal(10L, record.Item2)
+            Assert.Equal("871c5380-42a0-1069-a2ea-08002b30309d", CStr(record.Item3("3")))
+            Assert.Equal("https://example.com/", CStr(record.Item3("8")))
+            Assert.Equal(65001L, CLng(record.Item3("4")))
+            Assert.Equal("Example", CStr(record.Item3("12")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IndexDatUrlRecordIsStoredWholeByItsBlockCount()
+        ' A "URL " record of two 128-byte blocks in a file of 1 KB.
+        Dim bytes(1023) As Byte
+        Encoding.ASCII.GetBytes("URL ").CopyTo(bytes, 256) : BitConverter.GetBytes(2).CopyTo(bytes, 260)
+        Encoding.ASCII.GetBytes("https://example.com/").CopyTo(bytes, 256 + &H68)
+        Using reader As New BinaryReader(New MemoryStream(bytes))
+            Dim record = Assert.Single(Run("DrameVelV4InternetExplorerV5Url", reader, "SectionReader", reader, 256L, 0L))
+            Assert.Equal(256L, record.Item2)
+            Assert.Equal(bytes.Skip(256).Take(256).ToArray(), Convert.FromBase64String(CStr(record.Item3("0"))))
+        End Using
+    End Sub
+
+    Private Shared Sub WriteBigEndian(writer As BinaryWriter, ParamArray values As UInteger())
+        For Each value As UInteger In values
+            writer.Write(BitConverter.GetBytes(value).Reverse().ToArray())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FirefoxCache2EntryIsStoredWithKeyAndElements()
+        Dim key As Byte() = Encoding.ASCII.GetBytes("a,:https://example.com/a")
+        Dim entry As New MemoryStream()
+        Using writer As New BinaryWriter(entry)
+            writer.Write(New Byte(15) {})
+            ' Version, fetch count, last fetched, last modified, frecency, expiration, key size, flags.
+            WriteBigEndian(writer, 3UI, 5UI, 1700000000UI, 1690000000UI, 256UI, &HFFFFFFFFUI, CUInt(key.Length), 0UI)
+            writer.Write(key) : writer.Write(CByte(0))
+            writer.Write(Encoding.ASCII.GetBytes("request-method" & ChrW(0) & "GET" & ChrW(0) & "net-response-time-onstart" & ChrW(0) & "12" & ChrW(0)))
+            WriteBigEndian(writer, 16UI)
+        End Using
+        Using reader As New BinaryReader(New MemoryStream(entry.ToArray()))
+            Dim descriptor As Object = NewOf("DrameVel.ArtifactDescriptor", 16L, Kind("DrameVelV4MozillaBasedV2Cache"))
+            Assert.True(CBool(InvokeShared("DrameVel.EntryExporter", "TryExport", reader, Nothing, descriptor)))
+            Dim version As Integer = CInt(Invoke(descriptor, "GetVersion"))
+            Assert.Equal(32 + key.Length + 1, version)
+            Dim record = Assert.Single(Run("DrameVelV4MozillaBasedV2Cache", reader, "EntryExporter", reader, 16L, 0L, version))
+            Assert.Equal(3L, CLng(record.Item3("2")))
+            Assert.Equal(1700000000L, CLng(record.Item3("4")))
+            Assert.Equal("a,:https://example.com/a", CStr(record.Item3("10")))
+            Assert.Equal("GET", CStr(record.Item3("11")("request-method")))
+            Assert.Equal("12", CStr(record.Item3("11")("net-response-time-onstart")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FirefoxCache1EntryIsStoredWithKeyAndMetadata()
+        Dim key As Byte() = Encoding.ASCII.GetBytes("HTTP:http://example.com/" & ChrW(0))
+        Dim metadata As Byte() = Encoding.ASCII.GetBytes("request-method" & ChrW(0) & "GET" & ChrW(0))
+        Dim entry As New MemoryStream()
+        Using writer As New BinaryWriter(entry)
+            writer.Write(New Byte(127) {})
+            ' Version, meta location, fetch count, last fetched and modified, expiration, data, key
+            ' and metadata sizes.
+            WriteBigEndian(writer, &H1000CUI, 0UI, 3UI, 1700000000UI, 1690000000UI, 0UI, 4096UI, CUInt(key.Length), CUInt(metadata.Length))
+            writer.Write(key) : writer.Write(metadata)
+        End Using
+        Using reader As New BinaryReader(New MemoryStream(entry.ToArray()))
+            Dim record = Assert.Single(Run("DrameVelV4MozillaBasedV1Cache", reader, "EntrySerializeTask", reader, 128L, 0L, 36 + key.Length + metadata.Length))
+            Assert.Equal(&H1000CL, CLng(record.Item3("0")))
+            Assert.Equal(4096L, CLng(record.Item3("6")))
+            Assert.Equal(key, Convert.FromBase64String(CStr(record.Item3("9"))))
+            Assert.Equal(metadata, Convert.FromBase64String(CStr(record.Item3("10"))))
+        End Using
+    End Sub
+
+    ' An ESE data record 20 bytes into the file: last fixed and last variable column ids, offset of
+    ' the variable data, fixed columns, then (no variable columns) the tagged column entries and values.
+    Private Shared Function CreateEseRecord(lastFixedColumn As Byte, fixedColumns As Byte(), ParamArray tagged As Byte()()) As Byte()
+        Dim record As New MemoryStream()
+        Using writer As New BinaryWriter(record)
+            writer.Write(New Byte(19) {})
+            writer.Write(lastFixedColumn) : writer.Write(CByte(127)) : writer.Write(CUShort(4 + fixedColumns.Length))
+            writer.Write(fixedColumns)
+            Dim offset As Integer = 4 * tagged.Length
+            For index As Integer = 0 To tagged.Length - 1
+                writer.Write(CShort(256 + index)) : writer.Write(CShort(offset))
+                offset += tagged(index).Length
+            Next
+            For Each value As Byte() In tagged
+                writer.Write(value)
+            Next
+        End Using
+        Return record.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub WebCacheAppCacheRecordIsStoredWithItsColumns()
+        ' Fixed columns: an Int64, two UInt32, a FILETIME and an Int64 size.
+        Dim fixedColumns(31) As Byte
+        BitConverter.GetBytes(4096L).CopyTo(fixedColumns, 0) : BitConverter.GetBytes(123456L).CopyTo(fixedColumns, 24)
+        Dim bytes As Byte() = CreateEseRecord(5, fixedColumns, Encoding.Unicode.GetBytes("Example App" & ChrW(0)), Encoding.Unicode.GetBytes("Offline pages"))
+        Using reader As New BinaryReader(New MemoryStream(bytes))
+            Dim record = Assert.Single(Run("DrameVelV4ESEDatabaseBasedAppCache", reader, "EntryPacketBuilder", reader, 20L, 0L))
+            Assert.Equal(0L, record.Item2) ' 20 bytes before the record
+            Assert.Equal(4096L, CLng(record.Item3("0")))
+            Assert.Equal(123456L, CLng(record.Item3("4")))
+            Assert.Equal("Example App", CStr(record.Item3("5")))
+            Assert.Equal("Offline pages", CStr(record.Item3("6")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EdgeTopSitesRecordIsStoredByColumnId()
+        Dim url As Byte() = Encoding.Unicode.GetBytes("https://example.com/")
+        Dim title As Byte() = Encoding.Unicode.GetBytes("Example")
+        Using reader As New BinaryReader(New MemoryStream(CreateEseRecord(1, BitConverter.GetBytes(42L), url, title)))
+            Dim record = Assert.Single(Run("DrameVelV4MicrosoftEdgeTopSites", reader, "DictionaryLoader", reader, 20L, 0L))
+            Assert.Equal(20L, record.Item2)
+            Assert.Equal(BitConverter.GetBytes(42L), Convert.FromBase64String(CStr(record.Item3("0"))))
+            Assert.Equal(url, Convert.FromBase64String(CStr(record.Item3("256"))))
+            Assert.Equal(title, Convert.FromBase64String(CStr(record.Item3("257"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MftRecordWithResidentMaxStreamIsStoredAndTornOneRefused()
+        ' A file record at 1 KB: update sequence 1 at 0x30 (both sector ends hold it), a resident
+        ' $DATA attribute named $Max at 0x38, the end marker.
+        Dim bytes(2047) As Byte
+        Encoding.ASCII.GetBytes("FILE").CopyTo(bytes, 1024)
+        Dim fields As Integer() = {4, &H30, 6, 3, &H14, &H38, &H16, 1, &H30, 1, 510, 1, 1022, 1, &H38, &H80, &H3C, &H30, &H41, &H1804, &H48, 8, &H4C, &H20}
+        For index As Integer = 0 To fields.Length - 1 Step 2
+            BitConverter.GetBytes(CUShort(fields(index + 1))).CopyTo(bytes, 1024 + fields(index))
+        Next
+        Encoding.Unicode.GetBytes("$Max").CopyTo(bytes, 1024 + &H50)
+        BitConverter.GetBytes(&HFFFFFFFFUI).CopyTo(bytes, 1024 + &H68)
+        Using reader As New BinaryReader(New MemoryStream(bytes, True))
+            Dim record = Assert.Single(Run("DrameVelV4UrlZone", reader, "MftRecordScanTask", reader, 1024L + &H50))
+            Assert.Equal(1024L, record.Item2)
+            Assert.Equal(bytes.Skip(1024).Take(1024).ToArray(), Convert.FromBase64String(CStr(record.Item3("2"))))
+
+            ' A sector end that no longer holds the update sequence number is a torn write.
+            reader.BaseStream.Position = 1024 + 510 : reader.BaseStream.WriteByte(7)
+            Assert.Empty(Run("DrameVelV4UrlZone", reader, "MftRecordScanTask", reader, 1024L + &H50))
+        End Using
+    End Sub
+
     Private Shared Function IndexOf(bytes As Byte(), pattern As Byte()) As Integer
         For index As Integer = 0 To bytes.Length - pattern.Length
             If bytes.Skip(index).Take(pattern.Length).SequenceEqual(pattern) Then Return index
