@@ -174,6 +174,17 @@ Friend Module MainFormDriver
     End Function
 
     ''' <summary>
+    ''' The text the hidden-string stand-in gives for an id, as the program's error messages name it.
+    ''' </summary>
+    Friend Function Hidden(id As Integer) As String
+        Return CStr(InvokeShared("DrameVel.StringResources2", "GetString", id))
+    End Function
+
+    Friend Function TempFile(extension As String) As String
+        Return Path.Combine(Path.GetTempPath(), "DrameVel.Tests." & Guid.NewGuid().ToString("N") & extension)
+    End Function
+
+    ''' <summary>
     ''' A case file store whose connection is open on a new file; the store's own statements then run
     ''' against it (the connection text, like the statements, is hidden, see the README).
     ''' </summary>

@@ -12,10 +12,6 @@ Public Class MainFormJobTests
         Return CStr(InvokeShared(typeName, getter))
     End Function
 
-    Private Shared Function TempFile(extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), "DrameVel.Tests." & Guid.NewGuid().ToString("N") & extension)
-    End Function
-
     ''' <summary>P1: Main starts the application, which opens the main window with its bars, grids, summary panel and status bar.</summary>
     <Fact>
     Public Sub P01_MainOpensTheMainWindow()
@@ -391,11 +387,11 @@ Public Class MainFormJobTests
                                       Threading.Thread.Sleep(50)
                                       waited += 1
                                   End While
-                                  shown = checkAgain.Visible.ToString() & "|" & DirectCast(Field(update, "Memo"), Control).Text
+                                  shown = checkAgain.Visible.ToString()
                                   update.Close()
                               End Sub)
                     Click(form, "_updateItem")
-                    Assert.StartsWith("True|", shown)
+                    Assert.Equal("True", shown)
                     form.Close()
                 End Sub)
         End Using

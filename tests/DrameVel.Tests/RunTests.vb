@@ -20,10 +20,6 @@ Public Class RunTests
         Directory.Delete(_folder, True)
     End Sub
 
-    Private Shared Function Hidden(id As Integer) As String
-        Return CStr(InvokeShared("DrameVel.StringResources2", "GetString", id))
-    End Function
-
     Private Function Acquire(data As Byte()) As String
         Dim start As New ProcessStartInfo("ewfacquirestream", "-C C-17 -q -t " & Path.Combine(_folder, "image")) With {
             .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}

@@ -5,18 +5,14 @@
 ''' </summary>
 Public Class StoreTests
 
-    Private Shared Function Token(id As Integer) As String
-        Return CStr(InvokeShared("DrameVel.StringResources2", "GetString", id))
-    End Function
-
     Private Shared Sub StopsAt(id As Integer, work As Action)
-        Assert.Contains(Token(id), Assert.ThrowsAny(Of Exception)(work).Message)
+        Assert.Contains(Hidden(id), Assert.ThrowsAny(Of Exception)(work).Message)
     End Sub
 
     ''' <summary>P2-P7 in the store: schema set-up, insert, find, update, reorder and delete each reach their hidden statement.</summary>
     <Fact>
     Public Sub CaseStoreJobsReachTheirStatements()
-        Dim caseFile As String = Path.Combine(Path.GetTempPath(), "DrameVel.Tests." & Guid.NewGuid().ToString("N") & ".case")
+        Dim caseFile As String = TempFile(".case")
         Try
             Dim store As Object = OpenStore(caseFile)
             Dim job As Object = NewOf("DrameVel.JobContext")
@@ -39,13 +35,13 @@ Public Class StoreTests
     ''' <summary>P8's hits database: the file is opened, then the hidden schema statement stops it with the program's DatabaseException.</summary>
     <Fact>
     Public Sub HitsDatabaseStopsAtItsSchema()
-        Dim hitsFile As String = Path.Combine(Path.GetTempPath(), "DrameVel.Tests." & Guid.NewGuid().ToString("N") & ".db")
+        Dim hitsFile As String = TempFile(".db")
         Try
             Dim failure As Exception = Assert.ThrowsAny(Of Exception)(Sub() NewOf("DrameVel.ManagedDatabaseReader", hitsFile))
             failure = failure.InnerException
             Assert.Equal("DrameVel.DatabaseException", failure.GetType().FullName)
-            Assert.Equal(Token(-1982328498), failure.Message)
-            Assert.Contains(Token(-1982324862), failure.InnerException.Message)
+            Assert.Equal(Hidden(-1982328498), failure.Message)
+            Assert.Contains(Hidden(-1982324862), failure.InnerException.Message)
             Assert.True(File.Exists(hitsFile))
         Finally
             File.Delete(hitsFile)
