@@ -1,5 +1,5 @@
 ''' <summary>
-''' The job editor: the source (a file or image, a drive, or the browser files of a folder), the
+''' The job editor: the source (a file or image, or a drive), the
 ''' output folder, the case and evidence references and notes, and the tree of artifact profiles
 ''' the job searches for. The designer builds its controls through the Get/Set pairs below.
 ''' </summary>
@@ -13,11 +13,6 @@ Partial Friend NotInheritable Class DeviceSetupForm
     Private _filterText As String = String.Empty
     Private _isConfirmed As Boolean
     Private ReadOnly _profiles As List(Of Profiles.ProfileEntry) = CreateProfiles()
-    ''' <summary>
-    ''' The jobs of a folder's browser files beyond the first, which the model itself takes.
-    ''' </summary>
-    Private ReadOnly _collectedJobs As New List(Of JobContext)()
-    Private ReadOnly _folderItem As New DevExpress.XtraBars.BarButtonItem() With {.Caption = "Folder..."}
     Private _printButton As DevExpress.XtraBars.BarButtonItem
     Private _undoButton As DevExpress.XtraBars.BarButtonItem
     Private _redoButton As DevExpress.XtraBars.BarButtonItem
@@ -47,10 +42,8 @@ Partial Friend NotInheritable Class DeviceSetupForm
 
     Public Sub New()
         InitializeComponent()
-        GetContextMenu().LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(_folderItem))
         AddHandler GetBrowseItem().ItemClick, AddressOf ChooseFile
         AddHandler GetChooseDeviceItem().ItemClick, AddressOf ChooseDrive
-        AddHandler _folderItem.ItemClick, AddressOf ChooseFolder
         AddHandler Load, AddressOf ShowJob
     End Sub
 
@@ -89,10 +82,6 @@ Partial Friend NotInheritable Class DeviceSetupForm
     ''' </summary>
     Public Function GetIsConfirmed() As Boolean
         Return _isConfirmed
-    End Function
-
-    Public Function GetCollectedJobs() As List(Of JobContext)
-        Return _collectedJobs
     End Function
 
     ''' <summary>
@@ -192,7 +181,6 @@ Partial Friend NotInheritable Class DeviceSetupForm
         Using dialog As New OpenFileDialog()
             If dialog.ShowDialog(Me) = DialogResult.OK Then
                 SetSource(dialog.FileName, RENLAVO.Utilities.DiscUtils.SourceIdentifier.GetSourceType(dialog.FileName))
-                _collectedJobs.Clear()
             End If
         End Using
     End Sub
@@ -201,29 +189,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         Using selection As New DeviceSelectionForm()
             If selection.ShowDialog(Me) = DialogResult.OK AndAlso selection.SelectedDevice IsNot Nothing Then
                 SetSource(selection.SelectedDevice.DeviceID, RENLAVO.Sources.SourceType.PhysicalDisk)
-                _collectedJobs.Clear()
             End If
-        End Using
-    End Sub
-
-    ''' <summary>
-    ''' Every browser file the folder holds becomes a job: the first is this one, with the profile
-    ''' of its artifact checked; the others are added with it.
-    ''' </summary>
-    Private Sub ChooseFolder(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
-        Using dialog As New FolderBrowserDialog()
-            If dialog.ShowDialog(Me) <> DialogResult.OK Then Return
-            Dim collector As New FileCollector()
-            collector.ScanDirectory(dialog.SelectedPath)
-            Dim found As List(Of JobContext) = collector.GetEntries()
-            If found.Count = 0 Then
-                DevExpress.XtraEditors.XtraMessageBox.Show(String.Format("No browser files were found in {0}.", dialog.SelectedPath), Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Return
-            End If
-            SetSource(found(0).GetSourceFileName(), RENLAVO.Utilities.DiscUtils.SourceIdentifier.GetSourceType(found(0).GetSourceFileName()))
-            ShowProfiles(found(0).GetResultEntries())
-            _collectedJobs.Clear()
-            _collectedJobs.AddRange(found.Skip(1))
         End Using
     End Sub
 
@@ -260,10 +226,6 @@ Partial Friend NotInheritable Class DeviceSetupForm
         _job.SetHostName(GetThirdTextEdit().Text)
         _job.SetResultEntries(selected)
         _job.SetState(JobStatus.Queued)
-        For Each found As JobContext In _collectedJobs
-            found.SetSourceType(RENLAVO.Utilities.DiscUtils.SourceIdentifier.GetSourceType(found.GetSourceFileName()))
-            found.SetSourceRoot(GetPathEditor().Text)
-        Next
         RENLAVO.Utilities.Patterns.SingletonBase(Of UserSettings).Instance.SetOutputFolder(GetPathEditor().Text)
         RENLAVO.Utilities.Patterns.SingletonBase(Of UserSettings).Instance.SetEnabled(GetUseDefaultsCheck().Checked)
 

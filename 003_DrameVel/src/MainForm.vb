@@ -452,13 +452,6 @@ Partial Friend NotInheritable Class MainForm
                         j.SetDuration(_database.GetPosition())
                         AddJobEntry(j, False)
                         LogMessage(LogLevel.OK, String.Format(ResourceStrings12.LocalizedString091(), j.GetDuration()), False)
-                        ' The other browser files of a chosen folder are added as jobs of their own.
-                        For Each found As JobContext In setupForm.GetCollectedJobs()
-                            _database.Insert(found)
-                            found.SetDuration(_database.GetPosition())
-                            AddJobEntry(found, False)
-                            LogMessage(LogLevel.OK, String.Format(ResourceStrings12.LocalizedString091(), found.GetDuration()), False)
-                        Next
 
                     Catch exS As SQLiteException
                         ' The cursor is reset before the error box so the box does not appear

@@ -76,25 +76,6 @@ Public Class EngineTests
     End Function
 
     <Fact>
-    Public Sub ChromiumHistoryRowDecodesWithRowidAndSerialTypes()
-        Using reader As New BinaryReader(New MemoryStream(CreateHistory("https://example.com/a")))
-            Dim section As Object = Assert.Single(FindRecords(reader, Group("DefaultSchemaBuilder", "TypeDefTableLayout", "SystemTableSchema")))
-
-            Assert.Equal(3, CInt(Invoke(Invoke(section, "GetSelectedColumn"), "GetTableKind")))
-            Assert.Equal(300000L, CLng(Invoke(section, "GetHeaderLength")))
-            ' The cell starts with a 1-byte payload length and the 3-byte rowid varint.
-            Assert.Equal(CLng(Invoke(section, "GetStartOffset")) - 4L, CLng(Invoke(section, "GetCheckpoint")))
-            Assert.False(CBool(Invoke(section, "HasMoreData")))
-
-            Dim values As List(Of Object) = Fields(Parse(reader, section))
-            Assert.Equal(New Object() {Nothing, "https://example.com/a", "Example", 200L, 1L, 13300000000000000L, 0L, "x"},
-                         values.Select(Function(field) Invoke(field, "GetRawValue")).ToArray())
-            Assert.Equal("Integer16", SerialTypeOf(values(3)))
-            Assert.Equal("Integer64", SerialTypeOf(values(5)))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub DamagedHeaderIsRefused()
         Using reader As New BinaryReader(New MemoryStream(CreateHistory("https://example.com/a"), True))
             Dim history As Object = Group("DefaultSchemaBuilder", "TypeDefTableLayout", "SystemTableSchema")

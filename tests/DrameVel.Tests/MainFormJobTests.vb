@@ -271,9 +271,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P11: the job-folder item is offered only for a folder that exists, and opens it.</summary>
+    ''' <summary>P11: the job-folder item is offered only for a folder that exists, and opens it; the log-folder item opens the log folder.</summary>
     <Fact>
-    Public Sub P11_OpenWorkFolder()
+    Public Sub P11_OpenWorkAndLogFolders()
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
@@ -288,6 +288,26 @@ Public Class MainFormJobTests
                 Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK)
                 openItem.PerformClick()
                 Assert.All(boxes, Sub(box) Assert.StartsWith(HiddenText("DrameVel.ResourceStrings11", "GetStringResource34") & ": ", box))
+                ' The log folder's path, hidden, is started: here a program of that name on the PATH notes that it ran.
+                Dim bin As String = TempFile(String.Empty)
+                Directory.CreateDirectory(bin)
+                Dim logFolder As String = Path.Combine(bin, HiddenText("DrameVel.MessageLabels", "GetLabelOne"))
+                File.WriteAllText(logFolder, "#!/bin/sh" & vbLf & "touch " & logFolder & ".started" & vbLf)
+                Process.Start("chmod", "+x " & logFolder).WaitForExit()
+                Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+                Environment.SetEnvironmentVariable("PATH", bin & ":" & searchPath)
+                Try
+                    Click(form, "_logFolderItem")
+                    Dim waited As Integer = 0
+                    While Not File.Exists(logFolder & ".started") AndAlso waited < 100
+                        Threading.Thread.Sleep(50)
+                        waited += 1
+                    End While
+                    Assert.True(File.Exists(logFolder & ".started"))
+                Finally
+                    Environment.SetEnvironmentVariable("PATH", searchPath)
+                    Directory.Delete(bin, True)
+                End Try
                 form.Close()
             End Sub)
     End Sub
@@ -324,7 +344,7 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P13: the settings item (ShowAboutDialog) opens the buffer and mode settings and keeps them.</summary>
+    ''' <summary>P13: the settings item (ShowAboutDialog) opens the buffer and mode settings and keeps them in the settings file.</summary>
     <Fact>
     Public Sub P13_SettingsAreKept()
         OnWindowThread(
@@ -337,7 +357,8 @@ Public Class MainFormJobTests
                               DirectCast(Field(settings, "OkButton"), Button).PerformClick()
                           End Sub)
                 Click(form, "_settingsItem")
-                Dim userSettings As Object = Program.GetType("DrameVel.UserSettings").BaseType.GetProperty("Instance").GetValue(Nothing)
+                ' Read back from the settings file by a new instance.
+                Dim userSettings As Object = NewOf("DrameVel.UserSettings")
                 Assert.Equal(64, Invoke(userSettings, "GetBufferSize"))
                 Assert.Equal("Debug", Invoke(userSettings, "GetMode").ToString())
                 form.Close()
@@ -361,9 +382,14 @@ Public Class MainFormJobTests
     ''' <summary>P15: the update item checks the version file on the server the setting names (a local stand-in here).</summary>
     <Fact>
     Public Sub P15_UpdateCheckReadsTheServer()
-        Dim settings As Object = Program.GetType("DrameVel.My.MySettings").GetProperty("Default").GetValue(Nothing)
-        Dim url As String = CStr(settings.GetType().GetProperty("UpdateUrl").GetValue(settings))
-        Dim prefix As String = url.Substring(0, url.LastIndexOf("/"c) + 1)
+        Dim settings As System.Configuration.ApplicationSettingsBase = DirectCast(Program.GetType("DrameVel.My.MySettings").GetProperty("Default").GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+        Dim url As String = CStr(settings("UpdateUrl"))
+        ' The setting is pointed at a loopback port that nothing holds.
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim prefix As String = "http://localhost:" & DirectCast(free.LocalEndpoint, Net.IPEndPoint).Port & "/version/"
+        free.Stop()
+        settings("UpdateUrl") = prefix & url.Substring(url.LastIndexOf("/"c) + 1)
         Using server As New Net.HttpListener()
             server.Prefixes.Add(prefix)
             server.Start()
@@ -395,6 +421,7 @@ Public Class MainFormJobTests
                     form.Close()
                 End Sub)
         End Using
+        settings("UpdateUrl") = url
     End Sub
 
     ''' <summary>P16: the about item shows the program and system; the licence item shows the licence record (empty: the hidden code gives none).</summary>

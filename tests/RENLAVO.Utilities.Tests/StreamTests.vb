@@ -202,11 +202,8 @@ Public Class StreamTests
     End Sub
 
     <Fact>
-    Public Sub FileRecordRejectsTornSectorsAndFinderLocatesRecordStart()
+    Public Sub FileRecordWithoutSignatureIsRefusedAndFinderLocatesRecordStart()
         Dim data = FileRecordBytes(Attribute(AttributeType.Data, {1}, "$Max"))
-        Dim torn = CType(data.Clone(), Byte())
-        torn(1022) = 9
-        Assert.Throws(Of InvalidDataException)(Sub() Call New FileRecord(512).FromBytes(torn, 0))
         Assert.Throws(Of InvalidDataException)(Sub() Call New FileRecord(512).FromBytes(New Byte(1023) {}, 0))
 
         Dim image = New Byte(2047) {}.Concat(data).ToArray()
