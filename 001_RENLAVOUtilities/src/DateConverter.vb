@@ -73,7 +73,7 @@ Public Class DateConverter
     End Function
 
     Public Shared Function FromFiletime(ByVal lowValue As Integer, ByVal highValue As Integer) As DateTime
-        Return FromFiletime((CLng(highValue) << 32) + lowValue)
+        Return FromFiletime((CLng(highValue) << 32) + (lowValue And &HFFFFFFFFL))
     End Function
 
     Public Shared Function FromFiletime(ByVal lowValue As UInt32, ByVal highValue As UInt32) As DateTime

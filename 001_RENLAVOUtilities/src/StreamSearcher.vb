@@ -111,10 +111,9 @@ Public Class StreamSearcher
             ' the next window start.
             stream.Seek(position, SeekOrigin.Begin)
 
-            ' When the range ends at the stream end, the final pass at start + length reads
-            ' nothing and stops the loop. A zero length stops it at once, and the method
-            ' returns -1.
-            bufferReadLength = stream.Read(buffer, 0, buffer.Count())
+            ' No read goes past start + length, so the final pass there reads nothing and stops
+            ' the loop. A zero length stops it at once, and the method returns -1.
+            bufferReadLength = stream.Read(buffer, 0, CInt(Math.Min(buffer.Count(), start + length - position)))
 
             ' If we the read fails, then stop the searching.
             If bufferReadLength = 0 Then Exit For

@@ -64,7 +64,15 @@ Public Class UTF8Validator
             End If
         Catch excp As DecoderFallbackException
             utf8EncodeException = True
-            FindEncodeMatch(buffer, excp.Index)
+            ' Index is the first bad byte, or (Mono) that less the bad byte count: then the bytes
+            ' before the bad ones still decode.
+            Dim index As Integer = excp.Index + excp.BytesUnknown.Length
+            Try
+                validator.GetString(buffer, 0, index)
+            Catch
+                index = excp.Index
+            End Try
+            FindEncodeMatch(buffer, index)
         End Try
     End Sub
 

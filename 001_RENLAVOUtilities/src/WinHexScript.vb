@@ -47,7 +47,7 @@ Public Class WinHexScript
                 ' The path is put between quotes without escaping, so it must not contain a double
                 ' quote.
                 writer.WriteLine("OpenFileNP(""" & filePath & """)")
-                writer.WriteLine("Jump(" & offset)
+                writer.WriteLine("Jump(" & offset & ")")
             End Using
             ' When binaryFullPath is empty, Process.Start throws because it has no file name.
             Dim info As New ProcessStartInfo With {.WindowStyle = ProcessWindowStyle.Normal,

@@ -11,11 +11,11 @@ Friend Module BlockDevices
     ''' <summary>
     ''' The instances of className, or of every class when className is Nothing. Disks are the
     ''' entries of /sys/block that have a device behind them (not loop, RAM or mapper devices), in
-    ''' name order, Index counting from 0; a disk's DeviceID is its device file, /dev/name, which
-    ''' DiskStream opens. A partition is "Disk #n, Partition #m", m counting its disk's partitions
-    ''' from 0. Win32_LogicalDisk stands for a volume with a drive letter, which Linux does not
-    ''' give, so there are no logical disks and no Win32_LogicalDiskToPartition links; the mounted
-    ''' volumes are what DriveInfo lists.
+    ''' name order, Index counting from 0; a disk's DeviceID is \\.\PHYSICALDRIVE and its Index, as on
+    ''' Windows, which DiskStream opens as the device file /dev/name. A partition is "Disk #n,
+    ''' Partition #m", m counting its disk's partitions from 0. Win32_LogicalDisk stands for a
+    ''' volume with a drive letter, which Linux does not give, so there are no logical disks and no
+    ''' Win32_LogicalDiskToPartition links; the mounted volumes are what DriveInfo lists.
     ''' </summary>
     Friend Function GetInstances(className As String) As List(Of ManagementObject)
         Dim instances As New List(Of ManagementObject)
@@ -32,7 +32,7 @@ Friend Module BlockDevices
             Dim link As String = ReadLink(disk)
             Dim partitions As List(Of String) = Directory.GetDirectories(disk).Where(Function(part) File.Exists(IO.Path.Combine(part, "partition"))).OrderBy(Function(part) ReadNumber(part, "partition", 0)).ToList()
 
-            Dim deviceID As String = "/dev/" & name
+            Dim deviceID As String = "\\.\PHYSICALDRIVE" & diskIndex
             Dim drive As New ManagementObject("Win32_DiskDrive", ObjectPath(host, "Win32_DiskDrive", deviceID))
             drive("DeviceID") = deviceID
             drive("Name") = deviceID

@@ -8,10 +8,15 @@ Public Class DeviceTests
         Dim disks As List(Of String) = Directory.GetDirectories("/sys/block").Where(Function(disk) Directory.Exists(Path.Combine(disk, "device"))).Select(Function(disk) Path.GetFileName(disk)).OrderBy(Function(name) name, StringComparer.Ordinal).ToList()
         Dim drives As List(Of Win32DiskDrive) = Win32Devices.GetDiskDrives()
 
-        Assert.Equal(disks.Select(Function(name) "/dev/" & name), drives.Select(Function(drive) drive.DeviceID))
+        Assert.Equal(drives.Where(Function(drive) PhysicalDriveInfo.GetLength("/dev/" & disks(CInt(drive.Index))) > 0).Select(Function(drive) drive.DeviceID), PhysicalDriveInfo.GetDrives().Select(Function(drive) drive.Win32Name))
         For Each drive As Win32DiskDrive In drives
             Dim sysBlock As String = Path.Combine("/sys/block", disks(CInt(drive.Index)))
             Assert.Equal(CULng(File.ReadAllText(Path.Combine(sysBlock, "size"))) * 512UL, drive.Size)
+            ' A sandbox may refuse to open the device file even to root; the drive is then in error.
+            Dim info As New PhysicalDriveInfo(drive.DeviceID)
+            Assert.Equal(drive.DeviceID, info.Win32Name)
+            Assert.Equal(If(PhysicalDriveInfo.GetLength("/dev/" & disks(CInt(drive.Index))) < 0, 0L, CLng(drive.Size)), info.TotalSize)
+            Assert.Equal(SourceType.DiskStream, SourceIdentifier.GetSourceType(drive.DeviceID))
             Assert.Equal(drive.Model, Win32Devices.GetDiskInfo(CInt(drive.Index)).Model)
             Assert.Equal(CUInt(Directory.GetDirectories(sysBlock).Count(Function(part) File.Exists(Path.Combine(part, "partition")))), drive.Partitions)
         Next

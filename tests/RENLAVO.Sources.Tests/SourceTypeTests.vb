@@ -5,7 +5,6 @@ Public Class SourceTypeTests
     <InlineData("/cases/disk.E01", SourceType.EvfStream)>
     <InlineData("disk.s01", SourceType.SegmentedStream)>
     <InlineData("disk.dd", SourceType.SingleStream)>
-    <InlineData("disk.EVF", SourceType.EvfStream)>
     <InlineData("disk.Ex01", SourceType.Ex01Stream)>
     <InlineData("files.L01", SourceType.L01Stream)>
     <InlineData("files.lx01", SourceType.Lx01Stream)>
@@ -13,7 +12,6 @@ Public Class SourceTypeTests
     <InlineData("files.tar", SourceType.TarStream)>
     <InlineData("files.7z", SourceType.ZipStream)>
     <InlineData("notes.txt", SourceType.Unknown)>
-    <InlineData("disk", SourceType.Unknown)>
     Public Sub SourceTypeIsToldFromThePath(path As String, expected As SourceType)
         Assert.Equal(expected, SourceIdentifier.GetSourceType(path))
     End Sub

@@ -35,6 +35,7 @@ Public Class ConversionTests
         Dim epoch As New Date(1970, 1, 1)
         Assert.Equal(epoch, DateConverter.FromFiletime(116444736000000000L))
         Assert.Equal(116444736000000000L, DateConverter.ToFiletime(epoch))
+        Assert.Equal(New Date(2023, 11, 14, 22, 13, 20), DateConverter.FromFiletime(&HC66D0000, &H1DA1747))
         Assert.Equal(epoch.AddSeconds(1700000000), DateConverter.FromUnixSeconds(1700000000L))
         Assert.Equal(1700000000123L, DateConverter.ToUnixMilliSeconds(DateConverter.FromUnixMilliseconds(1700000000123L)))
         Assert.Equal(New Date(1601, 1, 1, 0, 0, 1), DateConverter.FromGoogleTime(1000000L))
@@ -58,13 +59,12 @@ Public Class ConversionTests
     <Theory>
     <InlineData(New Byte() {&H61, &HC3, &HA9}, False, "aé", 3)>
     <InlineData(New Byte() {&H41, &H42, 0, &H43}, False, "AB", 2)>
-    <InlineData(New Byte() {&H41, &H42, &HFF, &H43}, True, "AB", 2)>
+    <InlineData(New Byte() {&H41, &H42, &HE2, &H82, &H43}, True, "AB", 2)>
     Public Sub Utf8ValidatorDecodesCutsAtNulAndStopsAtBadByte(bytes As Byte(), bad As Boolean, text As String, length As Integer)
         Dim validator As New UTF8Validator(bytes)
         Assert.Equal(bad, validator.DecoderException)
-        Assert.StartsWith(validator.Value, text)
-        Assert.Equal(If(bad, Encoding.UTF8.GetByteCount(validator.Value), length), validator.Length)
-        If Not bad Then Assert.Equal(text, validator.Value)
+        Assert.Equal(text, validator.Value)
+        Assert.Equal(length, validator.Length)
         Assert.Equal(bytes.Length, validator.OriginalLength)
     End Sub
 
@@ -96,6 +96,7 @@ Public Class ConversionTests
         Assert.True(flake.IsValid)
         Assert.Equal(DateConverter.FromUnixMilliseconds(1288834975657L), flake.Timestamp)
         Assert.Equal(3, flake.DataCenterId)
+        Assert.Equal(5, flake.WorkerId)
         Assert.Equal(7, flake.SequenceNumber)
     End Sub
 
@@ -114,6 +115,23 @@ Public Class ConversionTests
             Assert.Equal("02 03 04 05 06 07 # 4", IO.File.ReadAllText(file).TrimEnd())
         Finally
             IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' WinHex.exe is not installed here, so LoadFile throws on starting it, after the script is
+    ''' written.
+    ''' </summary>
+    <Fact>
+    Public Sub WinHexScriptOpensTheFileAndJumpsToTheOffset()
+        Dim before As String() = Directory.GetFiles(Path.GetTempPath(), "*.whs")
+        Assert.Throws(Of InvalidOperationException)(Sub() Call New WinHexScript().LoadFile("/cases/disk.dd", 4096))
+        Dim script As String = Directory.GetFiles(Path.GetTempPath(), "*.whs").Except(before).Single()
+        Try
+            Assert.Equal({"OpenFileNP(""/cases/disk.dd"")", "Jump(4096)"}, IO.File.ReadAllLines(script))
+        Finally
+            IO.File.Delete(script)
+            IO.File.Delete(Path.ChangeExtension(script, Nothing))
         End Try
     End Sub
 

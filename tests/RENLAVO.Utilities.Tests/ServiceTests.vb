@@ -6,7 +6,7 @@ Imports RENLAVO.Utilities.Cryptography
 Public Class ServiceTests
 
     <Fact>
-    Public Sub XmlConfigStoresDefaultsValuesAndSurvivesACorruptFile()
+    Public Sub XmlConfigStoresValuesSurvivesACorruptFileAndMakesMissingMembers()
         Dim config As New XmlConfig()
         Try
             Assert.Equal(5, config.GetInt32("Blocks", 5))
@@ -20,6 +20,9 @@ Public Class ServiceTests
 
             IO.File.WriteAllText(config.FilePath, "<doc><members>")
             Assert.Equal(3, config.GetInt32("Blocks", 3))
+            IO.File.WriteAllText(config.FilePath, "<doc><assembly /></doc>")
+            config.SetValue("Blocks", 9)
+            Assert.Equal(9, config.GetInt32("Blocks", 3))
         Finally
             Directory.Delete(Path.GetDirectoryName(config.FilePath), True)
         End Try

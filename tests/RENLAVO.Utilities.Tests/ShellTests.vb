@@ -48,7 +48,7 @@ Public Class ShellTests
     End Function
 
     <Fact>
-    Public Sub IdListUnderMyComputerGivesPathTimesAndAttributes()
+    Public Sub IdListsUnderMyComputerAndNetworkGivePathTimesAndAttributes()
         Dim bytes = IdList(Item(&H1F, &H50, ShellFolder.CLSIDMyComputer.ToByteArray()), Item(&H2F, "C:\", 0, New Byte(18) {}),
                            FileItem(&H31, "Users"), FileItem(&H32, "notes.txt"))
         Dim list = ReadList(bytes)
@@ -56,12 +56,16 @@ Public Class ShellTests
         reader.ReadFromIDList(list.Items)
 
         Assert.Equal(4, list.Items.Count)
-        Assert.Equal("C:\Users" & Path.DirectorySeparatorChar & "notes.txt", reader.FullPath)
+        Assert.Equal("C:\Users\notes.txt", reader.FullPath)
         Assert.Equal(New Date(2025, 1, 1, 4, 0, 0), reader.LastModified)
         Assert.Equal(New Date(2025, 1, 1, 4, 0, 0), reader.Created)
         Assert.Equal(IO.FileAttributes.Archive, reader.Attributes)
         Assert.Equal("My Computer", ShellFolder.GetDisplayName(reader.ClsId))
         Assert.Equal(bytes, ToPIDLBytes(list))
+
+        reader.ReadFromIDList(ReadList(IdList(Item(&H1F, &H50, ShellFolder.CLSIDNetworkComputersAndDevices.ToByteArray()), Item(&HC3, 1, 0, "\\server\share", 0, "net", 0, "desc", 0),
+                                              FileItem(&H31, "Docs 2024"), FileItem(&H32, "a.txt"))).Items)
+        Assert.Equal("\\server\share\Docs 2024\a.txt", reader.FullPath)
     End Sub
 
     <Fact>

@@ -23,7 +23,7 @@ Public Class StreamTests
 
         Dim searcher As New StreamSearcher(stream, 40, 299960) With {.BufferLength = 100000, .Overlap = 8}
         Assert.Equal(262140L, searcher.FindPattern("ne+dle"))
-        Assert.Equal(-1L, New StreamSearcher(stream, 40, 100).FindPattern("needle"))
+        Assert.Equal(-1L, New StreamSearcher(stream, 40, 262100) With {.BufferLength = 100000, .Overlap = 8}.FindPattern("needle"))
         Assert.Equal(30, New BufferedStreamSearcher(stream).IndexOfSequence(Encoding.ASCII.GetBytes("needle")))
 
         Dim advanced As New AdvancedStreamSearcher(New Regex("needle"), stream)
@@ -91,6 +91,14 @@ Public Class StreamTests
                 Assert.Equal(0, part.Read(buffer, 0, 5))
                 Assert.Throws(Of ArgumentException)(Function() New SubStream(joined, 295, 10))
             End Using
+            For Each name In {"a.s00", "a.s01", "b.S01", "b.S02"}
+                IO.File.WriteAllBytes(Path.Combine(folder, name), New Byte(9) {})
+            Next
+            For Each first In {"a.s00", "b.S01"}
+                Using joined As New SegmentedStream(Path.Combine(folder, first))
+                    Assert.Equal(20L, joined.Length)
+                End Using
+            Next
         Finally
             Directory.Delete(folder, True)
         End Try
@@ -105,6 +113,8 @@ Public Class StreamTests
         Assert.Equal(145, data(0))
         Assert.Equal(0, view.Read(50, data, 0, 1))
         Assert.Equal(50, DiscUtils.Utilities.ReadAll(view).Length)
+        Assert.Equal(12L, DiscUtils.Utilities.RoundUp(10L, 4L))
+        Assert.Equal(12, DiscUtils.Utilities.RoundUp(10, 4))
         Assert.Throws(Of ArgumentException)(Function() New SubBuffer(parent, 180, 50))
 
         Dim extents As New StreamExtents From {New Global.DiscUtils.Streams.StreamExtent(0, 100), New Global.DiscUtils.Streams.StreamExtent(100, 50)}

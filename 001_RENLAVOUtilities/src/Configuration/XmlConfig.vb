@@ -260,7 +260,7 @@ Namespace Configuration
                     If _node Is Nothing Then
                         _node = _xmlDocument.DocumentElement.SelectSingleNode("assembly")
                         _node.AppendChild(_xmlDocument.CreateElement("name"))
-                        _node = _xmlDocument.DocumentElement.SelectSingleNode("members")
+                        _node = _xmlDocument.DocumentElement.AppendChild(_xmlDocument.CreateElement("members"))
                     End If
                     _node.AppendChild(_memberElement)
                 End If

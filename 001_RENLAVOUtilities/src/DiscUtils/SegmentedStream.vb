@@ -279,9 +279,9 @@ ProcessExtent:
             Case ".e01"
                 strRet = (iSegmentNumber + 1).ToString("\e00")
             Case ".s00"
-                strRet = (iSegmentNumber).ToString("s00")
+                strRet = (iSegmentNumber).ToString("\s00")
             Case ".S01"
-                strRet = (iSegmentNumber + 1).ToString("s00")
+                strRet = (iSegmentNumber + 1).ToString("\S00")
         End Select
 
         Return strRet

@@ -87,13 +87,13 @@ Public Class Utilities
     End Function
 
     Public Shared Function RoundUp(value As Long, unit As Long) As Long
-        ' For example, RoundUp(10, 4) = 13 \ 4 * 4 = 12. A value already on a unit boundary is
+        ' For example, RoundUp(10, 4) = (13 \ 4) * 4 = 12. A value already on a unit boundary is
         ' unchanged.
-        Return (value + (unit - 1)) \ unit * unit
+        Return ((value + (unit - 1)) \ unit) * unit
     End Function
 
     Public Shared Function RoundUp(value As Integer, unit As Integer) As Integer
-        Return (value + (unit - 1)) \ unit * unit
+        Return ((value + (unit - 1)) \ unit) * unit
     End Function
 
     Public Shared Function ToGuidLittleEndian(buffer As Byte(), offset As Integer) As Guid

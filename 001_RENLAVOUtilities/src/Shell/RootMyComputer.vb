@@ -101,7 +101,7 @@ Namespace Shell
                 ' An empty long name adds neither the name nor a separator.
                 If (String.IsNullOrEmpty(componentPathDirectory.LongName) = False) Then
                     Me.mPathBuilder.Append(componentPathDirectory.LongName)
-                    Me.mPathBuilder.Append(Path.DirectorySeparatorChar)
+                    Me.mPathBuilder.Append("\"c)
                 End If
             Catch ex As Exception
             End Try

@@ -119,7 +119,7 @@ Namespace Shell
                 ' earlier ones.
                 If (String.IsNullOrEmpty(networkShare.Name) = False) Then
                     Me.mPathBuilder.Append(networkShare.Name)
-                    Me.mPathBuilder.Append(Path.DirectorySeparatorChar)
+                    Me.mPathBuilder.Append("\"c)
                 End If
 
                 Me.mNetworkType = networkShare.NetworkType
@@ -136,7 +136,7 @@ Namespace Shell
                 ' An empty long name adds neither the name nor a separator.
                 If (String.IsNullOrEmpty(componentPathDirectory.LongName) = False) Then
                     Me.mPathBuilder.Append(componentPathDirectory.LongName)
-                    Me.mPathBuilder.Append(Path.DirectorySeparatorChar)
+                    Me.mPathBuilder.Append("\"c)
                 End If
             Catch ex As Exception
             End Try

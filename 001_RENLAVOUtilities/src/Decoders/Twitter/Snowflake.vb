@@ -67,8 +67,8 @@ Namespace Decoders.Twitter
                 ' never negative.
                 _milliseconds = (id And 9223372036850581504) >> 22
                 _datacenterId = (id And 4063232) >> 17
-                ' This covers bits 12 to 21, so the top five bits of WorkerId equal DataCenterId.
-                _workerId = (id And 4190208) >> 12
+                ' Bits 12 to 16, range 0 to 31.
+                _workerId = (id And 126976) >> 12
                 ' The low 12 bits, range 0 to 4095.
                 _sequenceNumber = (id And 4095)
                 _timestamp = FromMillis(_milliseconds)
