@@ -189,7 +189,6 @@ Partial Friend NotInheritable Class MainForm
         Dim job As JobContext = _backupTask?.GetCurrentItem()
         Select Case kind
             Case FileKind.ProcessStarted
-                job.GetTimestampedJobName()
                 IO.Directory.CreateDirectory(job.GetWorkingDirectory())
                 _jobName = job.GetWorkingDirectory()
                 _document.SetEnabled(True)

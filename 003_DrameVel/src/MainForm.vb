@@ -573,6 +573,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
 
         Try
+            _database?.Dispose()
             _database = New SqliteStore(filePath)
             _database.SetVersion(My.Application.Info.Version.ToString())
             _database.ReadWriteSettings()
@@ -596,6 +597,8 @@ Partial Friend NotInheritable Class MainForm
         LogMessage(LogLevel.OK, String.Format(ResourceStrings12.LocalizedString096(), _document.GetFileStem()), True)
         _fileStore.AddRecent(filePath)
         RebuildRecentMenu()
+        RefreshJobs(0)
+        SetCompletedState(False)
     End Sub
 
     Private Sub DeleteSelectedJob()

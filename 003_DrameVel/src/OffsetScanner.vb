@@ -18,13 +18,15 @@ Friend NotInheritable Class OffsetScanner
 
     ''' <summary>
     ''' Returns -1 when the stream does not contain the start offset. Otherwise the loop runs count
-    ''' + 1 times, and each scan starts just before the previous hit, so count = 0 gives one scan.
+    ''' + 1 times, or until it reaches the buffer's start, and each scan starts just before the
+    ''' previous hit, so count = 0 gives one scan; LastIndex then gives the scans less one.
     ''' The result is relative to the stream position after the reverse fill, minus one.
     ''' </summary>
     Friend Function FindLastOffset(count As Integer) As Long
         Dim position As Integer
         Dim i As Integer
         Dim result As Long
+        _index = 0
         If Not _reader.BaseStream.HasOffset(_offset) Then
             result = -1
         Else
@@ -33,7 +35,9 @@ Friend NotInheritable Class OffsetScanner
             Dim streamPosition As Long = _reader.BaseStream.Position
             position = buffer.Length
             For i = count To 0 Step -1
+                If position = 0 Then Exit For
                 position = ByteSequenceScanner.FindSequenceStart(buffer, position - 1)
+                _index += 1
             Next
             result = streamPosition + position - 1L
         End If
@@ -47,23 +51,7 @@ Friend NotInheritable Class OffsetScanner
     ''' contain the start offset.
     ''' </summary>
     Friend Function GetDataLength() As Long
-        Dim position As Integer
-        Dim result As Long
-        _index = 0
-        If Not _reader.BaseStream.HasOffset(_offset) Then
-            result = -1
-        Else
-            _reader.BaseStream.Seek(_offset, IO.SeekOrigin.Begin)
-            Dim buffer() As Byte = _reader.ReverseFillBuffer(_bufferSize)
-            Dim streamPosition As Long = _reader.BaseStream.Position
-            position = buffer.Length
-            While position > 0
-                position = ByteSequenceScanner.FindSequenceStart(buffer, position - 1)
-                _index += 1
-            End While
-            result = streamPosition + position - 1L
-        End If
-        Return result
+        Return FindLastOffset(Integer.MaxValue)
     End Function
 
     Friend Function FindByteOffset(value As Byte) As Long

@@ -18,6 +18,7 @@ Friend NotInheritable Class SectionReader2
     Private _localSize As Long
     Private _rowId As Long = -1L
     Private _checkpoint As Long = -1L
+    Private ReadOnly _lastIndex As Integer
     Private _isValid As Boolean
     Private _hasMoreData As Boolean
     Private _selected As TableSchema3
@@ -33,6 +34,15 @@ Friend NotInheritable Class SectionReader2
         _reader = reader
         _startOffset = startOffset
         _reporter = New ErrorReporter2(Me, verbose)
+    End Sub
+
+    ''' <summary>
+    ''' The section an OffsetScanner walked back to: its header holds every serial type the scanner
+    ''' stepped over, up to the scanner's last index.
+    ''' </summary>
+    Public Sub New(reader As BinaryReader, startOffset As Long, lastIndex As Integer)
+        Me.New(reader, startOffset, False)
+        _lastIndex = lastIndex
     End Sub
 
     Public Function GetIsValid() As Boolean
@@ -107,10 +117,6 @@ Friend NotInheritable Class SectionReader2
         Return _localSize
     End Function
 
-    Friend Function GetReader() As BinaryReader
-        Return _reader
-    End Function
-
     ''' <summary>
     ''' Reads the header and chooses the first schema whose columns it fits with all its values; a
     ''' schema that it fits only with its older, shorter column list comes second. GetIsValid tells
@@ -162,7 +168,8 @@ Friend NotInheritable Class SectionReader2
 
     ''' <summary>
     ''' Reads the header size and the serial types. The header must be as wide as the group allows,
-    ''' hold no more types than its widest schema and end exactly where its size says.
+    ''' hold no more types than its widest schema, reach the scanner's last index and end exactly
+    ''' where its size says.
     ''' </summary>
     Private Function ReadHeader(group As RecordGroup) As Boolean
         Try
@@ -199,7 +206,7 @@ Friend NotInheritable Class SectionReader2
                 position += length
             End While
             _reporter.OnCount(_entries.Count)
-            Return _entries.Count > 0
+            Return _entries.Count > Math.Max(_lastIndex, 0)
         Catch ex As IOException
             Return False
         End Try

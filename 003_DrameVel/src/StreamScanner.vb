@@ -1,8 +1,9 @@
 Imports System.IO
 
 ''' <summary>
-''' Picks the column layout of an ESE record: the first active layout whose fixed columns end at the
-''' record's last fixed column and that defines every tagged column the record holds.
+''' Picks the column layout of an ESE record: the first active layout whose fixed columns, up to the
+''' record's last fixed column, fill the record's fixed data, and that defines every tagged column
+''' the record holds. A record may hold fewer fixed columns than its layout defines.
 ''' </summary>
 Friend NotInheritable Class StreamScanner
 
@@ -34,8 +35,9 @@ Friend NotInheritable Class StreamScanner
     End Function
 
     Private Function Fits(layout As RecordTable) As Boolean
-        Dim fixedColumns As IReadOnlyDictionary(Of Integer, FileEntry) = layout.FilterByKindOnly(CharClass.Ascii)
-        If fixedColumns.Count = 0 OrElse fixedColumns.Keys.Max() <> _table.GetHeader().GetVersion() Then
+        Dim header As RecordHeader = _table.GetHeader()
+        Dim fixedColumns As IReadOnlyDictionary(Of Integer, FileEntry) = layout.FilterUpTo(header.GetVersion())
+        If Not fixedColumns.ContainsKey(header.GetVersion()) OrElse header.GetSize() + fixedColumns.Values.Sum(Function(column) column.GetIndex()) <> header.GetLength() Then
             Return False
         End If
         For Each entry As VersionInfo In _table.GetPrimaryEntries()

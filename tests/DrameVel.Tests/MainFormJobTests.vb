@@ -52,6 +52,28 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
+    ''' <summary>P2: a new case first closes the store of the case that is open.</summary>
+    <Fact>
+    Public Sub P02_NewCaseClosesTheOpenCase()
+        Dim caseFile As String = TempFile(".case")
+        Dim newCase As String = TempFile(".db")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 1, 2)
+                    Dim previous As Object = Field(form, "_database")
+                    AnswerFileDialog(newCase)
+                    Assert.Throws(Of ArgumentException)(Sub() Click(form, "_logSaveItem"))
+                    Assert.True(CBool(Field(previous, "_disposed")))
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+            File.Delete(newCase)
+        End Try
+    End Sub
+
     ''' <summary>P3: a recent case file is opened through the store, whose connection text is hidden; one that is gone is dropped from the list when the user says so.</summary>
     <Fact>
     Public Sub P03_RecentFileIsOpenedOrDropped()
@@ -205,6 +227,35 @@ Public Class MainFormJobTests
                 End Sub)
         Finally
             File.Delete(caseFile)
+        End Try
+    End Sub
+
+    ''' <summary>P8: a started job keeps the name and folder the validator gave it; its report and Open job folder go there.</summary>
+    <Fact>
+    Public Sub P08_StartedJobKeepsItsFolder()
+        Dim caseFile As String = TempFile(".case")
+        Dim root As String = TempFile("")
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile, 1)
+                    Dim job As Object = NewOf("DrameVel.JobContext")
+                    Invoke(job, "SetDuration", 1L)
+                    Invoke(job, "SetSourceRoot", root)
+                    Invoke(job, "SetJobName", "1_validated")
+                    Dim task As Object = NewOf("DrameVel.ItemProcessor", Nothing, Nothing)
+                    SetField(task, "_currentItem", job)
+                    SetField(form, "_backupTask", task)
+                    Invoke(form, "HandleJobEvent", [Enum].Parse(Program.GetType("DrameVel.FileKind"), "ProcessStarted"), "started")
+                    Assert.Equal(Path.Combine(root, "1_validated"), Field(form, "_jobName"))
+                    Assert.True(File.Exists(Path.Combine(root, "1_validated", "Report.txt")))
+                    Invoke(Field(form, "_document"), "SetEnabled", False)
+                    form.Close()
+                End Sub)
+        Finally
+            File.Delete(caseFile)
+            If Directory.Exists(root) Then Directory.Delete(root, True)
         End Try
     End Sub
 

@@ -135,6 +135,28 @@ Public Class ParserTests
     End Sub
 
     <Fact>
+    Public Sub FirefoxCookieIsStoredWhenItsHeaderReachesTheScannersLastIndex()
+        ' Cookies of 14 and of 13 columns; each serial type takes one byte, so the scanner steps back
+        ' over the 14 bytes before the hit and lands on the header size, 15 bytes before it.
+        Dim bytes As Byte() = CreateDatabase(
+            "CREATE TABLE moz_cookies(id INTEGER PRIMARY KEY, baseDomain TEXT, originAttributes TEXT, name TEXT, value TEXT, host TEXT, path TEXT, expiry INTEGER, lastAccessed INTEGER, creationTime INTEGER, isSecure INTEGER, isHttpOnly INTEGER, appId INTEGER, inBrowserElement INTEGER)",
+            "INSERT INTO moz_cookies VALUES(1, 'example.com', '', 'sid', 'abc', '.example.com', '/', 1700000000000, 1700000000000000, 1690000000000000, 0, 1, 0, 0)",
+            "CREATE TABLE old_cookies(id INTEGER PRIMARY KEY, baseDomain TEXT, appId INTEGER, inBrowserElement INTEGER, name TEXT, value TEXT, host TEXT, path TEXT, expiry INTEGER, lastAccessed INTEGER, creationTime INTEGER, isSecure INTEGER, isHttpOnly INTEGER)",
+            "INSERT INTO old_cookies VALUES(2, 'example.org', 0, 0, 'sid', 'xyz', '.example.org', '/', 1700000000000, 1700000000000000, 1690000000000000, 0, 1)")
+        Using reader As New BinaryReader(New MemoryStream(bytes))
+            ' The hit is the first value byte, right after the 14 serial types.
+            Dim hit As Long = IndexOf(bytes, New Byte() {&HF, &H0, &H23, &HD}) + 15
+            Dim record = Assert.Single(Run("DrameVelV4MozillaBasedCookies", reader, "RecordSetLoader", reader, hit, 0L))
+            Assert.Equal("sid", CStr(record.Item3("6")))
+            Assert.Equal("abc", CStr(record.Item3("7")))
+            ' Here the header ends after 13 serial types, and the 14th byte the scanner stepped over
+            ' is the first value byte.
+            hit = IndexOf(bytes, New Byte() {&HE, &H0, &H23, &H8, &H8}) + 15
+            Assert.Empty(Run("DrameVelV4MozillaBasedCookies", reader, "RecordSetLoader", reader, hit, 0L))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SimpleCacheEntryIsStoredWithItsKeyAndStream()
         Dim key As Byte() = Encoding.ASCII.GetBytes("https://example.com/img.png")
         Dim body As Byte() = {1, 2, 3, 4, 5}
@@ -285,6 +307,28 @@ Public Class ParserTests
             Assert.Equal(123456L, CLng(record.Item3("4")))
             Assert.Equal("Example App", CStr(record.Item3("5")))
             Assert.Equal("Offline pages", CStr(record.Item3("6")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EdgeCookieRecordIsReadByTheLayoutItsFixedColumnsFill()
+        ' Six fixed columns, 40 bytes: the first six of FieldLayoutTable's seven.
+        Dim fixedColumns(39) As Byte
+        BitConverter.GetBytes(4096L).CopyTo(fixedColumns, 0) : BitConverter.GetBytes(7L).CopyTo(fixedColumns, 8) : BitConverter.GetBytes(3UI).CopyTo(fixedColumns, 16)
+        Dim tagged As Byte() = New Byte() {1}.Concat(Encoding.Unicode.GetBytes("Example" & ChrW(0))).ToArray()
+        Using reader As New BinaryReader(New MemoryStream(CreateEseRecord(6, fixedColumns, tagged)))
+            Dim record = Assert.Single(Run("DrameVelV4MicrosoftEdgeCookieEntry", reader, "SectionExtractor", reader, 20L, 0L))
+            Assert.Equal(4096L, CLng(record.Item3("1")))
+            Assert.Equal(7L, CLng(record.Item3("6")))
+            Assert.Equal(3L, CLng(record.Item3("7")))
+        End Using
+        ' Three fixed columns of 8 bytes are DescriptorTable's; FieldLayoutTable's first three take 20.
+        fixedColumns = New Byte(23) {}
+        BitConverter.GetBytes(100L).CopyTo(fixedColumns, 0) : BitConverter.GetBytes(200L).CopyTo(fixedColumns, 8)
+        Using reader As New BinaryReader(New MemoryStream(CreateEseRecord(3, fixedColumns, tagged)))
+            Dim record = Assert.Single(Run("DrameVelV4MicrosoftEdgeCookieEntry", reader, "SectionExtractor", reader, 20L, 0L))
+            Assert.Equal(100L, CLng(record.Item3("1")))
+            Assert.Equal(200L, CLng(record.Item3("2")))
         End Using
     End Sub
 
