@@ -2,7 +2,15 @@
 
 Friend Module BlockDevices
 
-    Private Const SysBlock As String = "/sys/block"
+    ''' <summary>
+    ''' /sys/block, or the sys/block of the folder that DEVICES_ROOT names, which then stands for
+    ''' the machine's root (its dev/ holds the files standing in for the disks).
+    ''' </summary>
+    Private ReadOnly Property SysBlock As String
+        Get
+            Return IO.Path.Combine(If(Environment.GetEnvironmentVariable("DEVICES_ROOT"), "/"), "sys/block")
+        End Get
+    End Property
 
     <DllImport("libc", SetLastError:=True)>
     Private Function readlink(path As String, buffer As Byte(), size As IntPtr) As IntPtr

@@ -141,6 +141,45 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
+    ''' <summary>P4: the editor's choose-device item lists the disks (WMI's stand-in; here a file stands in for one, as this sandbox opens no device); the disk chosen becomes the job's source.</summary>
+    <Fact>
+    Public Sub P04_ChosenDiskBecomesTheJobsSource()
+        Dim caseFile As String = TempFile(".case")
+        Dim root As String = TempFile(String.Empty)
+        Directory.CreateDirectory(Path.Combine(root, "sys/block/vdz/device"))
+        File.WriteAllText(Path.Combine(root, "sys/block/vdz/size"), "2048")
+        Directory.CreateDirectory(Path.Combine(root, "dev"))
+        File.WriteAllBytes(Path.Combine(root, "dev/vdz"), New Byte(1048575) {})
+        Environment.SetEnvironmentVariable("DEVICES_ROOT", root)
+        Try
+            OnWindowThread(
+                Sub()
+                    Dim form As Form = ShowMainForm()
+                    OpenCase(form, caseFile)
+                    Dim job As Object = Nothing
+                    XtraForm.ShownHook =
+                        Sub(shown)
+                            If shown.GetType().FullName = "DrameVel.DeviceSelectionForm" Then
+                                DirectCast(Field(shown, "OkButton"), Button).PerformClick()
+                            ElseIf shown.GetType().FullName = "DrameVel.DeviceSetupForm" Then
+                                job = Field(shown, "_job")
+                                DirectCast(Field(shown, "_chooseDeviceItem"), DevExpress.XtraBars.BarItem).PerformClick()
+                                Descendants(shown).Single(Function(c) c.Name = "txtFilePath").Text = Path.GetTempPath()
+                                DirectCast(Descendants(shown).Single(Function(c) c.Name = "btnCancel"), Button).PerformClick()
+                            End If
+                        End Sub
+                    Click(form, "_newJobItem")
+                    Assert.Equal("\\.\PHYSICALDRIVE0", Invoke(job, "GetSourceFileName"))
+                    Assert.Equal("PhysicalDisk", Invoke(job, "GetSourceType").ToString())
+                    form.Close()
+                End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("DEVICES_ROOT", Nothing)
+            Directory.Delete(root, True)
+            File.Delete(caseFile)
+        End Try
+    End Sub
+
     ''' <summary>P5: editing the focused job reaches the store's hidden lookup of the job.</summary>
     <Fact>
     Public Sub P05_EditJobLooksTheJobUp()

@@ -7,7 +7,8 @@ Namespace DiscUtils
     ''' A read-only stream over a raw disk. On Windows a device path (\\.\PHYSICALDRIVE0) is opened
     ''' through kernel32 and its length asked of the device; elsewhere the path (a device such as
     ''' /dev/sda, or a file standing in for a drive) is opened as a file, and \\.\PHYSICALDRIVEn is
-    ''' the nth disk of /sys/block in name order, as the WMI stand-in numbers the disks.
+    ''' the nth disk of /sys/block in name order, as the WMI stand-in numbers the disks (both read
+    ''' sys/block and dev under DEVICES_ROOT where it is set).
     ''' </summary>
     Public Class DiskStream
         Inherits Stream
@@ -36,7 +37,10 @@ Namespace DiscUtils
                     Marshal.FreeHGlobal(lengthBuffer)
                 End Try
             Else
-                If path.StartsWith("\\.\PHYSICALDRIVE", StringComparison.OrdinalIgnoreCase) Then path = "/dev/" & IO.Path.GetFileName(Directory.GetDirectories("/sys/block").Where(Function(disk) Directory.Exists(IO.Path.Combine(disk, "device"))).OrderBy(Function(disk) IO.Path.GetFileName(disk), StringComparer.Ordinal).ElementAt(Integer.Parse(path.Substring(17))))
+                If path.StartsWith("\\.\PHYSICALDRIVE", StringComparison.OrdinalIgnoreCase) Then
+                    Dim root As String = If(Environment.GetEnvironmentVariable("DEVICES_ROOT"), "/")
+                    path = IO.Path.Combine(root, "dev", IO.Path.GetFileName(Directory.GetDirectories(IO.Path.Combine(root, "sys/block")).Where(Function(disk) Directory.Exists(IO.Path.Combine(disk, "device"))).OrderBy(Function(disk) IO.Path.GetFileName(disk), StringComparer.Ordinal).ElementAt(Integer.Parse(path.Substring(17)))))
+                End If
                 _stream = New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 _length = _stream.Length
                 If _length = 0 Then
