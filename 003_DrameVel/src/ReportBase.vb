@@ -35,7 +35,7 @@ Friend MustInherit Class ReportBase
     End Function
 
     Protected Function ContainsText(report As StringBuilder, text As String) As Boolean
-        Return report.ToString().IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0
+        Return RENLAVO.Utilities.Extensions.StringExtension.Contains(report.ToString(), text, StringComparison.OrdinalIgnoreCase)
     End Function
 
 End Class
