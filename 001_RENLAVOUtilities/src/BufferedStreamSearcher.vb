@@ -27,7 +27,12 @@ Public Class BufferedStreamSearcher
         ' The stream must support seeking. Reading always starts from the beginning, whatever
         ' the current position is.
         stream.Seek(0, System.IO.SeekOrigin.Begin)
-        stream.Read(_buffer, 0, _length)
+        Dim offset As Integer = 0
+        Do While offset < _length
+            Dim bytesRead As Integer = stream.Read(_buffer, offset, _length - offset)
+            If bytesRead = 0 Then Exit Do
+            offset += bytesRead
+        Loop
     End Sub
 
 #End Region
