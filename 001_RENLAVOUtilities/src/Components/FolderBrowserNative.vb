@@ -98,6 +98,8 @@ Namespace Components
                         If ShellNativeMethods.SHCreateShellItem(IntPtr.Zero, IntPtr.Zero, ptr, shellItem) = 0 Then
                             fileDialog.MoveTo(shellItem)
                         End If
+
+                        Marshal.FreeCoTaskMem(ptr)
                     End If
                 End If
 
