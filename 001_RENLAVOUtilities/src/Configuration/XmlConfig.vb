@@ -164,6 +164,7 @@ Namespace Configuration
         Private Sub CreateSettingsFile()
             Try
                 s_mutex.WaitOne()
+                If File.Exists(m_settingsFilePath) Then Return
                 Dim _directoryName As String = Path.GetDirectoryName(m_settingsFilePath)
                 If Not Directory.Exists(_directoryName) Then
                     Directory.CreateDirectory(_directoryName)
