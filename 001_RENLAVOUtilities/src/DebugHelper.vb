@@ -44,13 +44,14 @@ Public Class DebugHelper
 	Friend Shared Sub AcceptGuid(ByVal id As System.Guid, ByVal value As UInt32)
 	End Sub
 	Public Shared Function PrintObject(obj As Object) As String
-		' The first line uses the object's ToString; every public property is then listed by name
-		' and value.
+		' The first line uses the object's ToString; every public non-indexed property is then listed
+		' by name and value.
 		If obj Is Nothing Then Return "<null>"
 		Dim props As PropertyInfo() = obj.GetType().GetProperties()
 		Dim sb As New StringBuilder()
 		sb.AppendLine(String.Format("---Dump of object {0}", obj))
 		For Each p As PropertyInfo In props
+			If p.GetIndexParameters().Length > 0 Then Continue For
 			sb.AppendLine(String.Format("    {0}: {1}", p.Name, p.GetValue(obj, Nothing)))
 		Next
 		Return sb.ToString
