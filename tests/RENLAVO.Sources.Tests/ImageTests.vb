@@ -90,6 +90,11 @@ Public Class ImageTests
                 Assert.Equal(buffer.Length, image.Read(buffer, 0, buffer.Length))
                 Assert.Equal(data.Skip(position).Take(buffer.Length), buffer)
             Next
+            ' A seek from the end, and a read after a chunk of 32 KiB that ReadChunk handed out.
+            Assert.Equal(image.Length, image.Seek(0, SeekOrigin.End))
+            Assert.Equal(data.Skip(32768).Take(32768), image.ReadChunk(1))
+            Assert.Equal(100, image.Read(buffer, 0, 100))
+            Assert.Equal(data.Skip(65536).Take(100), buffer.Take(100))
         End Using
     End Sub
 

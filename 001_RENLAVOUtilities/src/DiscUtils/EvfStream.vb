@@ -902,7 +902,7 @@ Namespace DiscUtils
                 Case SeekOrigin.Current
                     lhsPosition = Me.chunkBase + Me.chunkOffset + offset
                 Case SeekOrigin.End
-                    lhsPosition = Me.streamLength + offset - 1
+                    lhsPosition = Me.streamLength + offset
                 Case Else
 
             End Select
@@ -966,8 +966,8 @@ Namespace DiscUtils
                 Else
                     lhsCurrentChunkSize = Me.fullChunkSize
                 End If
-                Me.chunkBase = CLng(Me.currentChunk) * CLng(Me.fullChunkSize) + lhsCurrentChunkSize
-                Me.chunkOffset = 0
+                Me.chunkBase = CLng(Me.currentChunk) * CLng(Me.fullChunkSize)
+                Me.chunkOffset = lhsCurrentChunkSize
                 Return Me.chunkBuffer
 
             Else
@@ -988,8 +988,8 @@ Namespace DiscUtils
                         Else
                             lhsCurrentChunkSize = Me.fullChunkSize
                         End If
-                        Me.chunkBase = CLng(Me.currentChunk) * CLng(Me.fullChunkSize) + lhsCurrentChunkSize
-                        Me.chunkOffset = 0
+                        Me.chunkBase = CLng(Me.currentChunk) * CLng(Me.fullChunkSize)
+                        Me.chunkOffset = lhsCurrentChunkSize
                         Exit For
                     End If
                 Next
@@ -1254,6 +1254,7 @@ Namespace DiscUtils
             lhsReader = New BinaryReader(New FileStream(currentSegmentPath, FileMode.Open, FileAccess.Read, FileShare.Read))
             Dim lhsSectionType As EvfSectionType = EvfSectionType.Unknown
 
+            Try
             Do
                 lhsNextSectionOffset = lhsReader.BaseStream.Position
 
@@ -1299,7 +1300,7 @@ Namespace DiscUtils
                         Exit Select
 
                     Case EvfSectionType.XDescription
-                        Me.xDescriptionText = ReadXDescriptionSection(lhsReader, CInt(lhsSection.Length))
+                        Me.xDescriptionText = ReadXDescriptionSection(lhsReader, CInt(lhsSection.Length - 76))
                     Case EvfSectionType.Table, EvfSectionType.Table2
                         If Not (lhsSectionType = EvfSectionType.Table2 AndAlso lhsHasTable2) Then
                             lhsHasTable2 = True
@@ -1351,7 +1352,9 @@ Namespace DiscUtils
 
             Loop Until lhsSectionType = EvfSectionType.Done OrElse lhsSectionType = EvfSectionType.Incomplete
 
-            lhsReader.Close()
+            Finally
+                lhsReader.Close()
+            End Try
 
             If (caseInfo.Compression = "DEFAULT" OrElse caseInfo.Compression = "Deflate") Then
                 isCompressed = True
@@ -1621,10 +1624,14 @@ Namespace DiscUtils
             If String.IsNullOrEmpty(value) Then Return DateTime.MinValue
             If String.Equals(value, "000-00-00 00:00:00") Then Return DateTime.MinValue
 
-            Dim lhsDateTimeParts As String() = value.Split(ChrW(&H20))
+            Dim lhsDateTimeParts As String() = value.Split(New Char() {ChrW(&H20), "-"c, ":"c}, StringSplitOptions.RemoveEmptyEntries)
             Try
                 Return New DateTime(CInt(lhsDateTimeParts(0)), CInt(lhsDateTimeParts(1)), CInt(lhsDateTimeParts(2)), CInt(lhsDateTimeParts(3)), CInt(lhsDateTimeParts(4)), CInt(lhsDateTimeParts(5)))
             Catch ex As ArgumentOutOfRangeException
+                Return DateTime.MinValue
+            Catch ex As InvalidCastException
+                Return DateTime.MinValue
+            Catch ex As IndexOutOfRangeException
                 Return DateTime.MinValue
             End Try
 
@@ -1675,7 +1682,7 @@ Namespace DiscUtils
             Dim lhsCompressedData As Byte() = ReadAvailableBytes(reader, size)
             Dim lhsUncompressedData As String = String.Empty
             Try
-                lhsUncompressedData = (BitConverter.ToAnsiString(lhsCompressedData, codePage).TrimEnd(ChrW(0)))
+                lhsUncompressedData = (BitConverter.ToAnsiString(ZLib.Decompress(lhsCompressedData, 10240), codePage).TrimEnd(ChrW(0)))
             Catch
                 Return String.Empty
             End Try
