@@ -82,8 +82,9 @@ Public Class EvfStreamUtils
                     End If
                 End If
                 ' A line whose value count differs from the field count ends this object's
-                ' records; that line is consumed but not kept.
+                ' records; that line is not kept, and the step after the loop passes it.
                 If fileObject.Fields.Count <> recordFileObject.Values.Count Then
+                    inputLinePtr -= 1
                     Exit Do
                 End If
                 For fieldPtr As Integer = 0 To recordFileObject.Values.Count - 1
