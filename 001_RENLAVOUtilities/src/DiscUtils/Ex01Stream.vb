@@ -368,7 +368,7 @@ Namespace DiscUtils
                 Case System.IO.SeekOrigin.Current
                     lngPosition = Me._streamPosition + Me._activeBlockOffset + offset
                 Case System.IO.SeekOrigin.End
-                    lngPosition = Me._streamLengthEvf + offset - 1
+                    lngPosition = Me._streamLengthEvf + offset
             End Select
             If lngPosition < 0 Then
                 Throw New IOException("An attempt was made to move the position before the beginning of the stream.")
@@ -798,7 +798,7 @@ Namespace DiscUtils
             If Me._linksAndAccessesData Is Nothing OrElse Me._linksAndAccessesData.Count = 0 Then Return False
             If index < 0 OrElse index > Me._linksAndAccessesData.Count - 1 Then Return False
 
-            Return (Me._linksAndAccessesData(index).ItemFlags And 128UL).Value <> 0
+            Return Me._linksAndAccessesData(index).ItemFlags.HasValue AndAlso (Me._linksAndAccessesData(index).ItemFlags.Value And 128UL) <> 0
         End Function
 
         Public Shared Function GetEVF2Extension(segmentNumber As Integer, imageType As ImageType) As String
@@ -880,9 +880,9 @@ Namespace DiscUtils
             Dim dirName As String = Path.GetDirectoryName(Me._activeSegmentFilePath)
             Dim fileExt As String = Path.GetExtension(Me._activeSegmentFilePath).ToLowerInvariant
             Select Case fileExt
-                Case ".e01"
+                Case ".e01", ".ex01"
                     imgType = ImageType.ImageFile
-                Case ".l01"
+                Case ".l01", ".lx01"
                     imgType = ImageType.LogicalEvidence
             End Select
             Dim segmentNumber As UInt32 = 0
@@ -890,6 +890,7 @@ Namespace DiscUtils
             Dim imageSize As Integer = -1
             Me._blockMap = New List(Of SegmentFileInfo)
             br = New BinaryReader(New FileStream(Me._activeSegmentFilePath, FileMode.Open, FileAccess.Read, FileShare.Read))
+            Try
             Do
                 If fileOffset = 0 Then
                     ' Read the segment file header
@@ -1002,7 +1003,9 @@ Namespace DiscUtils
                 End If
                 If lastSection.Next = 0 AndAlso (imageSize = LinkTag.Done OrElse imageSize = LinkTag.IncrementData) Then Exit Do
             Loop
-            br.Close()
+            Finally
+                br.Close()
+            End Try
 
             ' calculate the number of bytes on the final block...
             If Me._deviceInfo.DriveType = DeviceInfoDriveType.LogicalEvidence Then
