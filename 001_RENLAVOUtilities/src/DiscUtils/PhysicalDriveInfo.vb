@@ -280,6 +280,7 @@ Public Class PhysicalDriveInfo
         Dim objKey As RegistryKey = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\Scsi\Scsi Port 0\Scsi Bus 0\Target Id 0\Logical Unit Id 0", False)
         If objKey Is Nothing = False Then
             If objKey.GetValue(m_DiskName) IsNot Nothing Then m_PNPDeviceID = objKey.GetValue(m_DiskName).ToString()
+            objKey.Close()
         End If
 
         ' Without an ID there is nothing to parse, so every descriptive field stays empty.
@@ -355,10 +356,10 @@ Public Class PhysicalDriveInfo
                 If String.IsNullOrEmpty(strSerial) Then Exit Sub
                 Dim arrSerials As New List(Of String)(strSerial.Split(New Char() {"&"c}, StringSplitOptions.RemoveEmptyEntries))
             Case "USBSTOR"
-                m_DriveType = DriveType.Fixed
-            Case "SCSI"
                 m_InterfaceType = "USB"
                 m_DriveType = DriveType.Removable
+            Case "SCSI"
+                m_DriveType = DriveType.Fixed
             ' This sets a fixed vendor text that replaces any vendor parsed from the ID.
             Case "FD"
                 m_DriveType = DriveType.Fixed
