@@ -42,7 +42,9 @@ Public NotInheritable Class Base62
     Public Shared Function Decode(input As String) As Byte()
         Dim bigInt = New BigInteger(0)
         For Each c In input
-            bigInt = bigInt * 62 + _b62Chars.IndexOf(c)
+            Dim digit As Integer = _b62Chars.IndexOf(c)
+            If digit < 0 Then Throw New System.FormatException("Input contains a character outside the Base62 alphabet.")
+            bigInt = bigInt * 62 + digit
         Next
 
         Dim output = bigInt.ToByteArray()
