@@ -124,6 +124,11 @@ Public Class ShellTests
         Assert.Equal(FormatId.SummaryInformation, store.PropertyStore(0).FormatId)
         Assert.Equal(42UI, store.PropertyStore(0).Values("4"))
         Assert.Equal(bytes.Length - 1, reader.BaseStream.Position)
+
+        ' A currency value carries four decimal places.
+        Dim currency As New TypedPropertyValue(1252)
+        Assert.True(currency.TryRead(New BinaryReader(New MemoryStream(Item(System.BitConverter.GetBytes(CUShort(PropVariantType.VT_CY)), 0, 0, System.BitConverter.GetBytes(123450L))))))
+        Assert.Equal(12.345D, currency.Value)
     End Sub
 
 End Class

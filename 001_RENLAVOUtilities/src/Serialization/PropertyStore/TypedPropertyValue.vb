@@ -48,6 +48,7 @@ Namespace Serialization.PropertyStore
 
         Public Function TryRead(reader As BinaryReader) As Boolean Implements IBinaryTryReadable.TryRead
             Try
+                System.Runtime.CompilerServices.RuntimeHelpers.EnsureSufficientExecutionStack()
                 ' The raw word is kept unmasked so that UnknownPropVariant can report it with its
                 ' flag bits.
                 Dim typerawBase = reader.ReadUInt16()
@@ -104,7 +105,7 @@ Namespace Serialization.PropertyStore
                         Case PropVariantType.VT_R8
                             _value = reader.ReadDouble()
                         Case PropVariantType.VT_CY
-                            _value = CDec(reader.ReadInt64())
+                            _value = Decimal.FromOACurrency(reader.ReadInt64())
                         Case PropVariantType.VT_DATE
                             ' FromOADate throws for doubles outside its range; the Catch below
                             ' turns that into False.
@@ -387,8 +388,8 @@ Namespace Serialization.PropertyStore
                 Case PropVariantType.VT_CY
                     Dim returnValue(CInt(elements - 1)) As Decimal
                     For i As Integer = 0 To CInt(elements - 1)
-                        ' Each Long widens implicitly to Decimal unchanged.
-                        returnValue(i) = reader.ReadInt64()
+                        ' Each Long is scaled down by ten thousand into a Decimal.
+                        returnValue(i) = Decimal.FromOACurrency(reader.ReadInt64())
                     Next
                     Return returnValue
                 Case PropVariantType.VT_DATE
