@@ -113,9 +113,10 @@ Public Class SoftwareUpdate
     Private Function CheckForUpdate() As Boolean
         Try
             Dim url As String = String.Format(UpdateUrl, _productName)
-            Dim client As WebClient = New WebClient()
-            response = client.DownloadString(url)
-            Return If(ParseUpdateInformation(response), True, False)
+            Using client As WebClient = New WebClient()
+                response = client.DownloadString(url)
+                Return If(ParseUpdateInformation(response), True, False)
+            End Using
         Catch
             Return False
         End Try
