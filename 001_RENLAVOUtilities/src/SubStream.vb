@@ -101,7 +101,7 @@ Partial Public Class SubStream
     End Function
 
     Public Overrides Sub SetLength(ByVal value As Long)
-        If value > containingStream.Length Then
+        If (startPosition + value) > containingStream.Length Then
             Throw New ArgumentException("Substream extends beyond the end of the underlying stream")
         End If
 
