@@ -44,7 +44,7 @@ Public Class PhysicalDriveInfo
 
         _name = driveName
         If _name.StartsWith("PHYSICALDRIVE", StringComparison.Ordinal) Then
-            Integer.TryParse(_name.Substring(17), _driveNumber)
+            Integer.TryParse(_name.Substring(13), _driveNumber)
             _win32Name = _name
             _name = CStr(_driveNumber)
         End If
@@ -268,6 +268,7 @@ Public Class PhysicalDriveInfo
             If reg.GetValue(_name) IsNot Nothing Then
                 Me._pnpDeviceID = reg.GetValue(_name).ToString()
             End If
+            reg.Close()
         End If
 
         ' Without a PnP ID, serial, vendor, product and revision stay empty and IsVirtual stays
