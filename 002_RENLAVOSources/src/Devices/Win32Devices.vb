@@ -177,9 +177,9 @@ Namespace Devices
     ''' <returns></returns>
     Shared Function GetPartitionMapping() As List(Of LogicalPhysicalMap)
       Dim logicalPhysicalMaps As New List(Of LogicalPhysicalMap)
-      ' No scope is given here, unlike the other searchers, so the query runs against the default
-      ' WMI path rather than naming root\cimv2.
-      Dim searcher As New ManagementObjectSearcher("select * from MSFT_PhysicalDisk")
+      ' The storage classes live in root\Microsoft\Windows\Storage rather than root\cimv2, so
+      ' that scope is named here.
+      Dim searcher As New ManagementObjectSearcher("root\Microsoft\Windows\Storage", "select * from MSFT_PhysicalDisk")
       For Each physicalDisk As ManagementObject In searcher.Get
         ' There is one entry per disk, partition and volume chain, so a volume reached from two
         ' disks is added once per disk. A partition with no volume adds nothing, and no disks
