@@ -682,7 +682,7 @@ Namespace Streams
                 Case System.IO.SeekOrigin.Current
                     longPosition = (_initialOffset + _currentOffset + offset)
                 Case System.IO.SeekOrigin.End
-                    longPosition = (_totalLength + offset) - 1
+                    longPosition = (_totalLength + offset)
             End Select
             If longPosition < 0 Then Throw New System.IO.IOException(ResourceStrings.GetString(-412211656))
 
@@ -790,8 +790,8 @@ Namespace Streams
                 ' Only one chunk read so just use the first.
                 '-------------------------------------------------------------------------
                 chunkLength = If(_currentChunk = _chunkCount, _lastChunkSize, _chunkSize)
-                _initialOffset = (CLng(_currentChunk) * _chunkSize) + chunkLength
-                _currentOffset = 0
+                _initialOffset = CLng(_currentChunk) * _chunkSize
+                _currentOffset = chunkLength
                 Return _uncompressed
             End If
 
@@ -819,8 +819,8 @@ Namespace Streams
                     ' Update position based upon chunk contents.
                     '-------------------------------------------------------------------------
                     chunkLength = If(_currentChunk = _chunkCount, _lastChunkSize, _chunkSize)
-                    _initialOffset = (CLng(_currentChunk) * _chunkSize) + chunkLength
-                    _currentOffset = 0
+                    _initialOffset = CLng(_currentChunk) * _chunkSize
+                    _currentOffset = chunkLength
 
                     Exit For
                 End If
@@ -932,7 +932,7 @@ Namespace Streams
             If index < 0 OrElse index > _fileIndex.Count - 1 Then
                 Return False
             Else
-                Return (_fileIndex(index).Flags And 128UL).Value <> 0UL
+                Return _fileIndex(index).Flags.HasValue AndAlso (_fileIndex(index).Flags And 128UL).Value <> 0UL
             End If
 
         End Function
@@ -1048,6 +1048,7 @@ Namespace Streams
                 ' Find the segment file and check if exists.
                 '-------------------------------------------------------------------------
                 binSegmentReader = New BinaryReader(New IO.FileStream(_currentFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read))
+                Try
                 enumSectionType = EvfSectionType.Unknown
                 Do
 
@@ -1103,7 +1104,7 @@ Namespace Streams
                             blnLookForSectors = True
 
                         Case EvfSectionType.XDescription
-                            _xDescription = ReadVferString(binSegmentReader, CInt(sctHeaderInfo.Length))
+                            _xDescription = ReadVferString(binSegmentReader, CInt(sctHeaderInfo.Length - 76))
 
                         Case EvfSectionType.Table, EvfSectionType.Table2
 
@@ -1184,7 +1185,9 @@ Namespace Streams
 
                     End Select
                 Loop Until enumSectionType = EvfSectionType.Done OrElse enumSectionType = EvfSectionType.Incomplete
-                binSegmentReader.Close()
+                Finally
+                    binSegmentReader.Close()
+                End Try
 
             End If
 
@@ -1215,7 +1218,7 @@ Namespace Streams
 
                     ' Set the start position of the next footer.
                     '-------------------------------------------------------------------------
-                    llnStartOffset = longNextOffset + _chunkTables(_currentChunkTable).BaseOffset
+                    llnStartOffset = longNextOffset + _chunkTables(_chunkTables.Count - 1).BaseOffset
 
 
                     ' Deduct the last sector start position from the next footer and deduct the checksum
@@ -1261,7 +1264,7 @@ Namespace Streams
 
                     ' Calculate the total length.
                     '-------------------------------------------------------------------------
-                    _totalLength = ((_chunkCount + 1) * _chunkSize)
+                    _totalLength = ((CLng(_chunkCount) + 1) * _chunkSize)
 
                 Else
                     ' Set chunk size.
@@ -1669,7 +1672,7 @@ Namespace Streams
             If String.IsNullOrEmpty(value) Then Return DateTime.MinValue
             If String.Equals(value, "0001-01-01T00:00:00") Then Return DateTime.MinValue
 
-            Dim components As String() = value.Split(Convert.ToChar(32))
+            Dim components As String() = value.Split(New Char() {"-"c, "T"c, ":"c, " "c}, StringSplitOptions.RemoveEmptyEntries)
             Dim parsedDate As Date
 
             Try
