@@ -118,8 +118,8 @@ Namespace Streams
                         End If
 
                         ' A line whose value count differs from the field count ends this object's
-                        ' records. That line is already consumed and is not stored. A blank line
-                        ' splits into one empty value.
+                        ' records. That line is consumed by the step after the loop and is not stored.
+                        ' A blank line splits into one empty value.
                         If (fileObjectElement.Fields.Count = recordFileObjectElement.Values.Count) Then
                             'Replace special symbols in string (\r - carrige return; \n - new line; \t - tabulation)
                             For n = 0 To recordFileObjectElement.Values.Count - 1
@@ -127,8 +127,11 @@ Namespace Streams
                             Next
                             fileObjectElement.RecordFileObjects.Add(recordFileObjectElement)
                         Else
+                            index -= 1
                             Exit Do
                         End If
+
+                        If (index >= fileObjectData.Count) Then Exit Do
 
                         ' Besides an empty line, a line that is a lone CR or that starts with NUL
                         ' also ends the record list.
