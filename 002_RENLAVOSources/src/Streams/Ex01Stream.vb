@@ -701,7 +701,7 @@ Namespace Streams
           newPosition = myPosition + myPositionOffset + offset
 
         Case SeekOrigin.End
-          newPosition = myLength + offset - 1
+          newPosition = myLength + offset
 
       End Select
 
@@ -947,6 +947,7 @@ Namespace Streams
 
       reader = New BinaryReader(New FileStream(Me.currentFile, FileMode.Open, FileAccess.Read, FileShare.Read))
 
+      Try
       Do
 
         If offset = 0 Then
@@ -1078,7 +1079,9 @@ Namespace Streams
 
       Loop While ((linkRecord.Next <> 0) OrElse ((lastLinkTagdefAsInt <> LinkTag.Done) AndAlso (lastLinkTagdefAsInt <> LinkTag.IncrementData)))
 
-      reader.Close()
+      Finally
+        reader.Close()
+      End Try
 
       If devInfo.DriveType2 = DeviceInfoDriveType.LogicalEvidence Then
 
