@@ -97,6 +97,7 @@ Partial Friend NotInheritable Class AboutForm2
         ' diagonally from the top left to the bottom right corner, e.g. (0,0) to (650,60).
         Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(startPoint, endPoint, Color.FromArgb(255, 0, 0, 64), Color.FromArgb(255, 0, 100, 200))
         e.Graphics.FillRectangle(brush, 0, 0, Me.HeaderPanel.Width, Me.HeaderPanel.Height)
+        brush.Dispose()
     End Sub
 
 End Class
