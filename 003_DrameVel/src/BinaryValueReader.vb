@@ -20,7 +20,8 @@ Friend NotInheritable Class BinaryValueReader
     End Function
 
     Public Shared Function IsWideCharacter(value As Short) As Boolean
-        Return value >= 256 AndAlso value <= 65248
+        Dim code As Integer = CInt(value) And 65535
+        Return code >= 256 AndAlso code <= 65248
     End Function
 
     ''' <summary>
@@ -124,8 +125,9 @@ Friend NotInheritable Class BinaryValueReader
     ''' </summary>
     Friend Shared Function JoinStrings(values As List(Of String)) As String
         Dim builder As New StringBuilder()
-        For Each item As String In values
-            If item IsNot values.Last() Then
+        For i As Integer = 0 To values.Count - 1
+            Dim item As String = values(i)
+            If i < values.Count - 1 Then
                 builder.Append(item).Append(StringResources2.GetString(-1982329212))
             Else
                 builder.Append(item)
