@@ -111,6 +111,6 @@ Partial Friend NotInheritable Class DeviceSelectionForm
         Dim ni As DeviceInfoItem = TryCast(DirectCast(s, DevExpress.XtraTreeList.TreeList).GetDataRecordByNode(e.Node), DeviceInfoItem)
         ' Uses the numeric value of DeviceType as the state image index, so the image order in
         ' ImageList must follow the DeviceType order.
-        If ni IsNot Nothing Then e.Node.StateImageIndex = CInt(ni.DeviceType)
+        If ni IsNot Nothing Then e.NodeImageIndex = CInt(ni.DeviceType)
     End Sub
 End Class

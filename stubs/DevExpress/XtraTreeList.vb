@@ -16,9 +16,12 @@ Namespace XtraTreeList
 
         Friend Sub New(node As Nodes.TreeListNode)
             Me.Node = node
+            NodeImageIndex = node.StateImageIndex
         End Sub
 
         Public ReadOnly Property Node As Nodes.TreeListNode
+        ''' <summary>The state image the node shows; a handler sets it.</summary>
+        Public Property NodeImageIndex As Integer
 
     End Class
 
@@ -177,7 +180,9 @@ Namespace XtraTreeList
         Public Function AppendNode(nodeData As Object, parentNode As Nodes.TreeListNode) As Nodes.TreeListNode
             Dim node As New Nodes.TreeListNode(Me, parentNode, nodeData)
             If parentNode Is Nothing Then Nodes.Add(node) Else parentNode.Nodes.Add(node)
-            RaiseEvent GetStateImage(Me, New GetStateImageEventArgs(node))
+            Dim e As New GetStateImageEventArgs(node)
+            RaiseEvent GetStateImage(Me, e)
+            node.StateImageIndex = e.NodeImageIndex
             Return node
         End Function
 
