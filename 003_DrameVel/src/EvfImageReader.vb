@@ -61,7 +61,17 @@ Friend NotInheritable Class EvfImageReader
 		Dim segmentNumber As Integer = 0
 
 		' Abrimos el fichero para leer
-		reader = New BinaryReader(New FileStream(_currentPath, FileMode.Open, FileAccess.Read, FileShare.Read))
+		Try
+			reader = New BinaryReader(New FileStream(_currentPath, FileMode.Open, FileAccess.Read, FileShare.Read))
+		Catch fn As FileNotFoundException
+			_errorMessage = fn.Message
+			_errorDetail = ResourceStrings4.GetResourceText08()
+			Return False
+		Catch ex As Exception
+			_errorMessage = ex.Message
+			_errorDetail = ResourceStrings4.GetResourceText21()
+			Return False
+		End Try
 
 		' Obtenemos el tamaño del fichero
 		fileLength = reader.BaseStream.Length
@@ -83,6 +93,7 @@ Friend NotInheritable Class EvfImageReader
 				Try
 					segmentNumber = ReadFileHeader(reader)
 				Catch ex As Exception
+					reader.Dispose()
 					_errorMessage = ex.Message
 					_errorDetail = ResourceStrings4.GetResourceText11()
 					Return False
@@ -97,10 +108,12 @@ Friend NotInheritable Class EvfImageReader
 			Try
 				section = ReadSection(reader)
 			Catch iie As InvalidImageException
+				reader.Dispose()
 				_errorMessage = iie.Message
 				_errorDetail = ResourceStrings4.GetResourceText11()
 				Return False
 			Catch ex As Exception
+				reader.Dispose()
 				_errorMessage = ex.Message
 				_errorDetail = ResourceStrings4.GetResourceText11()
 				Return False
