@@ -17,8 +17,8 @@ Friend NotInheritable Class RecordGroup
     End Function
 
     Public Function GetLength() As Integer
-        ' The value is cached on the first call and AddItem does not reset it, so items added
-        ' afterwards are not counted.
+        ' The value is cached on the first call and AddItem resets it, so items added
+        ' afterwards are counted.
         If m_chunksCached = -1 Then
             m_chunksCached = GetChunks()
         End If
@@ -32,6 +32,7 @@ Friend NotInheritable Class RecordGroup
 
     Public Sub AddItem(col As TableSchema3)
         Me.m_cols.Add(col)
+        m_chunksCached = -1
     End Sub
 
     ''' <summary>
