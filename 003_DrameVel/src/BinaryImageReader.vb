@@ -58,10 +58,10 @@ Friend NotInheritable Class BinaryImageReader
     End Sub
 
     ''' <summary>
-    ''' True when the entry did not read: a wrong magic, an implausible key or no matching end record.
+    ''' False when the entry did not read: a wrong magic, an implausible key or no matching end record.
     ''' </summary>
     Public Function IsValid() As Boolean
-        Return _failed
+        Return Not _failed
     End Function
 
     Public Function GetVersion() As UInteger

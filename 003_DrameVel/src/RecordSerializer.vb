@@ -40,7 +40,7 @@ Friend NotInheritable Class RecordSerializer
     End Try
 
     ' check
-    If xc.IsValid() Then
+    If Not xc.IsValid() Then
       ' exit 
       _isValid = False
 
