@@ -244,6 +244,13 @@ Friend NotInheritable Class SummaryPanel
         Me.TitleItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         Me.FirstCaptionItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         Me.SecondCaptionItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
+        Me.ThirdCaptionLabel.Visible = True
+        Me.LeftValueLabel.Visible = True
+        Me.LeftLowerLabel.Visible = True
+        Me.MidRightValueLabel.Visible = True
+        Me.RightTopCaptionLabel.Visible = True
+        Me.RightCaptionLabel.Visible = True
+        Me.RightLowerLabel.Visible = True
         Me.ThirdCaptionItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         Me.LeftValueItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         Me.LeftLowerItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
