@@ -422,7 +422,7 @@ Friend NotInheritable Class SignatureBlockReader
             End If
 
             sourceReader.BaseStream.Seek(checkPosition, SeekOrigin.Begin)
-            If HasFileSignature(checkPosition) Then
+            If Not HasFileSignature(checkPosition) Then
                 checkPosition = 0L
             End If
         Else
@@ -439,7 +439,7 @@ Friend NotInheritable Class SignatureBlockReader
                 End If
 
                 sourceReader.BaseStream.Seek(checkPosition, SeekOrigin.Begin)
-                If HasFileSignature(checkPosition) Then
+                If Not HasFileSignature(checkPosition) Then
                     checkPosition = 0L
                 End If
             End If
