@@ -253,7 +253,7 @@ Friend NotInheritable Class ImageHeaderParser
         ' The stored size is replaced when it disagrees with the bytes read, because a record is
         ' the 96-byte header, the payload and one trailing byte. Example: a seekSize of 200 gives
         ' a payload of 200 - 96 - 1 = 103.
-        If (96 + myPayloadSize + 1) <> hdBinary.Length Then
+        If myPayloadSize <> (hdBinary.Length - 96 - 1) Then
             myPayloadSize = hdBinary.Length - 96 - 1
         End If
 
