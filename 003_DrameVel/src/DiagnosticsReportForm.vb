@@ -90,6 +90,7 @@ Friend NotInheritable Class DiagnosticsReportForm
         Dim point_right = New Point(pnlCodeHeader.Width, pnlCodeHeader.Height)
         Dim Gradient = New LinearGradientBrush(point_left, point_right, Color.Maroon, Color.FromArgb(255, 255, 0, 0))
         e.Graphics.FillRectangle(Gradient, 0, 0, pnlCodeHeader.Width, pnlCodeHeader.Height)
+        Gradient.Dispose()
     End Sub
 
     Private Sub AboutAppends(sb As StringBuilder)

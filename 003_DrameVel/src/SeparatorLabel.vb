@@ -103,6 +103,7 @@ Friend NotInheritable Class SeparatorLabel
         Using g As Graphics = Me.CreateGraphics()
             g.DrawLine(myPen, New Point(0, horizontalLineYPosition), New Point(Me.Width, horizontalLineYPosition))
         End Using
+        myPen.Dispose()
     End Sub
 
 
