@@ -1079,7 +1079,7 @@ Namespace DiscUtils
                 Return False
             End If
             Dim lhsFlagsMask As ULong? = Me.ltreeEntries(index).Flags And &H80UL
-            Return CBool(lhsFlagsMask <> 0)
+            Return lhsFlagsMask.GetValueOrDefault() <> 0UL
         End Function
 
         ''' <summary>
