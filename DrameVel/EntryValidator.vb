@@ -9,19 +9,19 @@ Friend NotInheritable Class EntryValidator
         ' The first failing entry returns False. Keys not listed below are accepted unchecked, and
         ' an empty dictionary returns True.
         For Each kvp As KeyValuePair(Of Integer, Object) In n
-            ' A key with no matching ot member still converts and simply matches no Case.
-            Dim k = CType(kvp.Key, ot)
+            ' A key with no matching BucketRecordKey member still converts and simply matches no Case.
+            Dim k = CType(kvp.Key, BucketRecordKey)
             Select Case k
-                Case ot.RelativeBlockId, ot.ObjectName
+                Case BucketRecordKey.RelativeBlockId, BucketRecordKey.ObjectName
                     If Not RowValidator.IsValidName(CStr(kvp.Value)) Then Return False
 
-                Case ot.BreakerOffset
+                Case BucketRecordKey.BreakerOffset
                     If Not RowValidator.IsValidKind(CLng(kvp.Value)) Then Return False
 
-                Case ot.ContainerOffset
+                Case BucketRecordKey.ContainerOffset
                     If CLng(kvp.Value) < 0 Then Return False
 
-                Case ot.CMPTimestamp, ot.AUDTimestamp, ot.DBTimestamp
+                Case BucketRecordKey.CMPTimestamp, BucketRecordKey.AUDTimestamp, BucketRecordKey.DBTimestamp
                     If Not RowValidator.IsValidTimestamp(CLng(kvp.Value)) Then Return False
 
             End Select

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Keys of a storage bucket record that EntryValidator checks.
 ''' </summary>
-Friend Enum ot
+Friend Enum BucketRecordKey
     ObjectName = 3
     BreakerOffset = 4
     RelativeBlockId = 5
