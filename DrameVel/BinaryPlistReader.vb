@@ -4,7 +4,7 @@ Imports Serilog
 
 Friend NotInheritable Class BinaryPlistReader
   Public Shared Function ReadHeader(ByVal reader As IO.BinaryReader) As PlistHeader
-    Dim header As New PlistHeader() With {.IsMagicValid = True}
+    Dim header As New PlistHeader() With {.IsMagicInvalid = True}
 
     header.Magic = New Byte(5) {}
     header.Magic = reader.ReadBytes(6)
@@ -16,7 +16,7 @@ Friend NotInheritable Class BinaryPlistReader
 
     If Not New String(System.Text.Encoding.UTF8.GetChars(header.Version, 0, 1)) = StringResources2.GetString(-1982320308) Then Return header
 
-    header.IsMagicValid = False
+    header.IsMagicInvalid = False
     Return header
   End Function
 
@@ -281,18 +281,18 @@ Friend NotInheritable Class BinaryPlistReader
     Public RootObjectRef As UInt64
     Public OffsetTableOffset As UInt64
 
-    Public Function HasValidFlag() As Boolean
+    Public Function HasInvalidFlag() As Boolean
       Return IsInvalid
     End Function
   End Structure
 
   Friend Structure PlistHeader
-    Public IsMagicValid As Boolean
+    Public IsMagicInvalid As Boolean
     Public Magic() As Byte
     Public Version() As Byte
 
-    Public Function CheckMagicValid() As Boolean
-      Return IsMagicValid
+    Public Function CheckMagicInvalid() As Boolean
+      Return IsMagicInvalid
     End Function
   End Structure
 

@@ -31,7 +31,7 @@ Friend NotInheritable Class StreamValueReader
 
             Dim ds As BinaryPlistReader.PlistDocument
             ds.Header = BinaryPlistReader.ReadHeader(br)
-            If ds.Header.CheckMagicValid Then Return Nothing
+            If ds.Header.CheckMagicInvalid Then Return Nothing
 
             ds.Trailer = BinaryPlistReader.ReadTrailer(br, l)
             If ds.Trailer.IsInvalid Then Return Nothing
