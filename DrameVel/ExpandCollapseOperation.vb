@@ -5,8 +5,8 @@ Friend NotInheritable Class ExpandCollapseOperation
     Inherits TreeListOperation
 
     ''' <summary>
-    ''' Only provider entries are changed; other nodes keep their state. A child with Enabled False
-    ''' forces collapse even when another child is enabled.
+    ''' Only provider entries are changed; other nodes keep their state. A group expands only when
+    ''' its children are partly enabled: some Enabled False, some Enabled True.
     ''' </summary>
     Public Overrides Sub Execute(node As DevExpress.XtraTreeList.Nodes.TreeListNode)
         If CType(node.TreeList.GetDataRecordByNode(node), ProfileEntry).EntryType = EntryKind.Group Then
@@ -14,7 +14,7 @@ Friend NotInheritable Class ExpandCollapseOperation
             If DontExpand(node) Then
                 node.Collapse(False)
             Else
-                If AreAllSubNodesEnabled(node) Then
+                If IsAnySubNodeEnabled(node) Then
                     '' auto expand the node if any sub node is enabled
 
                     node.Expand(False)
@@ -31,7 +31,7 @@ Friend NotInheritable Class ExpandCollapseOperation
     ''' <summary>
     ''' True when at least one child has Enabled True. A node without children gives False.
     ''' </summary>
-    Private Function AreAllSubNodesEnabled(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode) As Boolean
+    Private Function IsAnySubNodeEnabled(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode) As Boolean
 
         For Each currentNode As DevExpress.XtraTreeList.Nodes.TreeListNode In node.Nodes
             Dim nodeIsEnabled As Boolean? = CType(node.TreeList.GetDataRecordByNode(currentNode), ProfileEntry).Enabled
@@ -46,8 +46,8 @@ Friend NotInheritable Class ExpandCollapseOperation
     End Function
 
     ''' <summary>
-    ''' True when any child has Enabled False. A child whose Enabled has no value does not count as
-    ''' disabled, and no children gives False.
+    ''' True when no child has Enabled False. A child whose Enabled has no value does not count as
+    ''' disabled, and no children gives True.
     ''' </summary>
     Private Function DontExpand(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode) As Boolean
 
