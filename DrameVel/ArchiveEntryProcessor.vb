@@ -112,14 +112,14 @@ Friend NotInheritable Class LoginStatsSchema
     Private Sub DefineColumns()
         _column = New ColumnDefinition(True, "origin_domain")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, "username_value")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, "dismissal_count")

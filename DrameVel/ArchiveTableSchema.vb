@@ -25,17 +25,17 @@ Friend NotInheritable Class ArchiveTableSchema
     m_tbDOC.GetValues().Add(SerialType.Null)
     AddColumn(m_tbDOC)
 
-    ' SetMaxValue is 0 here, where PrimaryTableSchema uses 3 for the same two keys.
+    ' SetMinValue is 0 here, where PrimaryTableSchema uses 3 for the same two keys.
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(1048569)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(1048569)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(1048569)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(1048569)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982320969))
@@ -100,85 +100,85 @@ Friend NotInheritable Class ArchiveTableSchema
     ' builds the shared keys with True.
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982321106))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(1048569)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(1048569)
     AddColumn(m_tbDOC)
 
     ' The bounds are smaller than PrimaryTableSchema's for the same keys: 57 against 127, then 70
     ' against 8185 and 80 against 255.
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982321057))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(57)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(57)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982321073))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(57)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(57)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982321055))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(70)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(70)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320704))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(45)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(45)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982321039))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(80)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(80)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320652))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(80)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(80)
     AddColumn(m_tbDOC)
 
     ' Both bounds are 36. This is the only column where they are equal.
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320865))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(36)
     m_tbDOC.SetMinValue(36)
+    m_tbDOC.SetMaxValue(36)
     AddColumn(m_tbDOC)
 
     ' Blob only, whereas PrimaryTableSchema also lets this key hold String.
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320681))
     m_tbDOC.GetValues().Add(SerialType.Blob)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320888))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
     ' Three string columns that share the largest bound used for strings in these schemas.
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320838))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(1048569)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(1048569)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320856))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(1048569)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(1048569)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320815))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(1048569)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(1048569)
     AddColumn(m_tbDOC)
 
     ' Accepts Constant0, Integer8 or Integer64. Constant1 and the widths in between are not
@@ -199,8 +199,8 @@ Friend NotInheritable Class ArchiveTableSchema
     m_tbDOC = New ColumnDefinition(False, StringResources2.GetString(-1982320770))
     m_tbDOC.GetValues().Add(SerialType.String)
     m_tbDOC.SetEnabled(True)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(10)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(10)
     AddColumn(m_tbDOC)
 
   End Sub

@@ -20,14 +20,14 @@ Friend NotInheritable Class AssemblyTableSchema
 
         _column = New ColumnDefinition(True, "Name")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, "ServiceType")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, "Disabled")
@@ -65,8 +65,8 @@ Friend NotInheritable Class AssemblyTableSchema
 
         _column = New ColumnDefinition(True, "Preceded")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
     End Sub
 

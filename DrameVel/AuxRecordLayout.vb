@@ -24,13 +24,13 @@ Friend NotInheritable Class AuxRecordLayout
         Me.AddColumn(Me._common)
         Me._common = New ColumnDefinition(True, StringResources2.GetString(-1982252222))
         Me._common.GetValues().Add(SerialType.String)
-        Me._common.SetMaxValue(8)
-        Me._common.SetMinValue(1048569)
+        Me._common.SetMinValue(8)
+        Me._common.SetMaxValue(1048569)
         Me.AddColumn(Me._common)
         Me._common = New ColumnDefinition(True, StringResources2.GetString(-1982252172))
         Me._common.GetValues().Add(SerialType.String)
-        Me._common.SetMaxValue(19)
         Me._common.SetMinValue(19)
+        Me._common.SetMaxValue(19)
         Me.AddColumn(Me._common)
     End Sub
 

@@ -29,14 +29,14 @@ Friend NotInheritable Class BlobTableSchema2
         AddColumn(column)
         column = New ColumnDefinition(True, StringResources2.GetString(-1982252222))
         column.GetValues.Add(SerialType.String)
-        column.SetMaxValue(8)
-        column.SetMinValue(1048569)
+        column.SetMinValue(8)
+        column.SetMaxValue(1048569)
         AddColumn(column)
         ' Fixed size: both bounds are 38.
         column = New ColumnDefinition(True, StringResources2.GetString(-1982252172))
         column.GetValues.Add(SerialType.String)
-        column.SetMaxValue(38)
         column.SetMinValue(38)
+        column.SetMaxValue(38)
         AddColumn(column)
     End Sub
 

@@ -23,15 +23,15 @@ Friend NotInheritable Class BlobTableSchema3
         ' schemas.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(4L)
-        _column.SetMinValue(134217721L)
+        _column.SetMinValue(4L)
+        _column.SetMaxValue(134217721L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252634))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(1L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321768))
@@ -44,15 +44,15 @@ Friend NotInheritable Class BlobTableSchema3
         ' The two blob columns share bounds 4 and 52. The second of them also admits NULL.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252593))
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(4L)
-        _column.SetMinValue(52L)
+        _column.SetMinValue(4L)
+        _column.SetMaxValue(52L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252554))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(4L)
-        _column.SetMinValue(52L)
+        _column.SetMinValue(4L)
+        _column.SetMaxValue(52L)
         AddColumn(_column)
 
         ' This nullable blob column uses bounds 7 and 1048569, unlike the 4 and 52 of the two
@@ -60,8 +60,8 @@ Friend NotInheritable Class BlobTableSchema3
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252784))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(7L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(7L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252740))

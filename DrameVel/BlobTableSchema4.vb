@@ -13,41 +13,41 @@ Friend NotInheritable Class BlobTableSchema4
         ' accepted.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982253034))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(36L)
         _column.SetMinValue(36L)
+        _column.SetMaxValue(36L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252874))
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(57L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(57L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252924))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(36L)
         _column.SetMinValue(36L)
+        _column.SetMaxValue(36L)
         AddColumn(_column)
 
         ' Uses the same name key as the fifth column of MetadataTableSchema5, but here it must be
         ' a Blob.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982302657))
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(57L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(57L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' Uses the same name key as the URI field that ExtendedLogTask reads into key 3.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982253049))
@@ -72,8 +72,8 @@ Friend NotInheritable Class BlobTableSchema4
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982252937))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(36L)
         _column.SetMinValue(36L)
+        _column.SetMaxValue(36L)
         AddColumn(_column)
     End Sub
 End Class

@@ -24,34 +24,34 @@ Friend NotInheritable Class ColumnRuleSet
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982300621))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982316550))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327437))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' The bounds match the four string columns above, except that the first bound is 1 rather
         ' than 0.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324591))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(1L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982300486))

@@ -29,8 +29,8 @@ Friend NotInheritable Class ColumnSchemaRegistry
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982327322))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(2L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(2L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     ' Integer columns also list Constant0 and Constant1, because those serial types carry the
@@ -43,8 +43,8 @@ Friend NotInheritable Class ColumnSchemaRegistry
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(64L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(64L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982327538))

@@ -35,23 +35,23 @@ Friend NotInheritable Class CompactTableSchema : Inherits TableSchema3
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252222))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(8L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(8L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         ' The two bounds are equal, which allows exactly one value of 19.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252172))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(19L)
         _column.SetMinValue(19L)
+        _column.SetMaxValue(19L)
         AddColumn(_column)
 
         ' Accepts Null or text, with bounds that apply to the text case.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982252185))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(4L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(4L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
     End Sub
 

@@ -44,13 +44,13 @@ Friend NotInheritable Class DatabaseSchema
         AddColumn(m_column)
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(1048569L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(1048569L)
         AddColumn(m_column)
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(134217721L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(134217721L)
         AddColumn(m_column)
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982323293))
         ' Only these three storage types are accepted for this column.
@@ -74,8 +74,8 @@ Friend NotInheritable Class DatabaseSchema
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         m_column.GetValues().Add(SerialType.String)
         ' Both bounds are 12, so only that one size is accepted.
-        m_column.SetMaxValue(12L)
         m_column.SetMinValue(12L)
+        m_column.SetMaxValue(12L)
         AddColumn(m_column)
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982302598))
         ' Only the constant 0 and constant 1 serial types are allowed, so the stored value is

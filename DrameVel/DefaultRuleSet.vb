@@ -21,20 +21,20 @@ Friend NotInheritable Class DefaultRuleSet
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(12)
         _column.SetMinValue(12)
+        _column.SetMaxValue(12)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(1048569)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(1048569)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982303550))

@@ -21,14 +21,14 @@ Friend NotInheritable Class DefaultSchemaBuilder
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(1048569)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(1048569)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321768))

@@ -20,14 +20,14 @@ Friend NotInheritable Class DefaultTableSchema
 
         Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         Me._column.GetValues().Add(SerialType.String)
-        Me._column.SetMaxValue(0)
-        Me._column.SetMinValue(1048569)
+        Me._column.SetMinValue(0)
+        Me._column.SetMaxValue(1048569)
         Me.AddColumn(Me._column)
 
         Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         Me._column.GetValues().Add(SerialType.String)
-        Me._column.SetMaxValue(0)
-        Me._column.SetMinValue(134217721)
+        Me._column.SetMinValue(0)
+        Me._column.SetMaxValue(134217721)
         Me.AddColumn(Me._column)
 
         Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982323293))
@@ -61,8 +61,8 @@ Friend NotInheritable Class DefaultTableSchema
         Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         Me._column.GetValues().Add(SerialType.String)
         ' This string column is bounded to exactly 12 at both ends.
-        Me._column.SetMaxValue(12)
         Me._column.SetMinValue(12)
+        Me._column.SetMaxValue(12)
         Me.AddColumn(Me._column)
 
         Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982302598))

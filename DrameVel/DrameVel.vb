@@ -35,26 +35,26 @@ Friend NotInheritable Class TableSchemaBuilder2
 
         m_field = New ColumnDefinition(True, StringResources2.GetString(-1982323849))
         m_field.GetValues().Add(SerialType.String)
-        m_field.SetMaxValue(0L)
-        m_field.SetMinValue(8185L)
+        m_field.SetMinValue(0L)
+        m_field.SetMaxValue(8185L)
         AddColumn(m_field)
 
         m_field = New ColumnDefinition(True, StringResources2.GetString(-1982324691))
         m_field.GetValues().Add(SerialType.String)
-        m_field.SetMaxValue(0L)
-        m_field.SetMinValue(8185L)
+        m_field.SetMinValue(0L)
+        m_field.SetMaxValue(8185L)
         AddColumn(m_field)
 
         m_field = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
         m_field.GetValues().Add(SerialType.String)
-        m_field.SetMaxValue(0L)
-        m_field.SetMinValue(8185L)
+        m_field.SetMinValue(0L)
+        m_field.SetMaxValue(8185L)
         AddColumn(m_field)
 
         m_field = New ColumnDefinition(True, StringResources2.GetString(-1982316550))
         m_field.GetValues().Add(SerialType.String)
-        m_field.SetMaxValue(0L)
-        m_field.SetMinValue(8185L)
+        m_field.SetMinValue(0L)
+        m_field.SetMaxValue(8185L)
         AddColumn(m_field)
 
         ' This is the only column that also accepts Blob and is enabled.
@@ -62,14 +62,14 @@ Friend NotInheritable Class TableSchemaBuilder2
         m_field.GetValues().Add(SerialType.String)
         m_field.SetEnabled(True)
         m_field.GetValues().Add(SerialType.Blob)
-        m_field.SetMaxValue(0L)
-        m_field.SetMinValue(8185L)
+        m_field.SetMinValue(0L)
+        m_field.SetMaxValue(8185L)
         AddColumn(m_field)
 
         m_field = New ColumnDefinition(True, StringResources2.GetString(-1982324591))
         m_field.GetValues().Add(SerialType.String)
-        m_field.SetMaxValue(1L)
-        m_field.SetMinValue(8185L)
+        m_field.SetMinValue(1L)
+        m_field.SetMaxValue(8185L)
         AddColumn(m_field)
 
         m_field = New ColumnDefinition(True, StringResources2.GetString(-1982324598))

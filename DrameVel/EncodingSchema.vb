@@ -43,8 +43,8 @@ Friend NotInheritable Class EncodingSchema
 
 (dd tt)")
         m_SxSpec.GetValues().Add(SerialType.String)
-        m_SxSpec.SetMaxValue(2)
-        m_SxSpec.SetMinValue(8185)
+        m_SxSpec.SetMinValue(2)
+        m_SxSpec.SetMaxValue(8185)
         AddColumn(m_SxSpec)
 
         ' FR Flag (Replace Flag)

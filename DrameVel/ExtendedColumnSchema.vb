@@ -27,20 +27,20 @@ Friend NotInheritable Class ExtendedColumnSchema
     ' Both bounds are 36 here. The other string columns in this layout set the maximum to 0.
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(36L)
     _column.SetMinValue(36L)
+    _column.SetMaxValue(36L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320969))
@@ -91,8 +91,8 @@ Friend NotInheritable Class ExtendedColumnSchema
     ' This is the only Blob column in this layout.
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320681))
     _column.GetValues().Add(SerialType.Blob)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     ' Allows Integer8 and Integer64 but not the widths between them, so a value stored as
@@ -122,86 +122,86 @@ Friend NotInheritable Class ExtendedColumnSchema
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321106))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320815))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     ' This is the only column here with SetEnabled(True).
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320770))
     _column.GetValues().Add(SerialType.String)
     _column.SetEnabled(True)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(10L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(10L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320838))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320856))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     ' Both bounds are 0 on this string column.
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320888))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
     _column.SetMinValue(0L)
+    _column.SetMaxValue(0L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321057))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(57L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(57L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321073))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321055))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(70L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(70L)
     AddColumn(_column)
 
     ' An integer column in ColumnSchemaRegistry uses the same name resource, but this one accepts
     ' only String. Whether a value matches depends on the layout, not on the name.
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320704))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(45L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(45L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321039))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(80L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(80L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320652))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(80L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(80L)
     AddColumn(_column)
 
     ' This is the only column built with False as the first constructor argument.
     _column = New ColumnDefinition(False, StringResources2.GetString(-1982321638))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(80L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(80L)
     AddColumn(_column)
 
   End Sub

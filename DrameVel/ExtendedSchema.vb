@@ -29,8 +29,8 @@ Friend NotInheritable Class ExtendedSchema
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(10L)
-        m_column.SetMinValue(134217721L)
+        m_column.SetMinValue(10L)
+        m_column.SetMaxValue(134217721L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
@@ -38,15 +38,15 @@ Friend NotInheritable Class ExtendedSchema
         ' without Null must always hold a value of a listed type.
         m_column.GetValues().Add(SerialType.Null)
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(1048569L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(1048569L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982301712))
         m_column.GetValues().Add(SerialType.Null)
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982321768))
@@ -87,8 +87,8 @@ Friend NotInheritable Class ExtendedSchema
         ' Max and min are both 12, the only column in this schema with equal bounds.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(12L)
         m_column.SetMinValue(12L)
+        m_column.SetMaxValue(12L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982301904))
@@ -110,15 +110,15 @@ Friend NotInheritable Class ExtendedSchema
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982328083))
         m_column.GetValues().Add(SerialType.Null)
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(1L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(1L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982301867))
         m_column.GetValues().Add(SerialType.Null)
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(10L)
-        m_column.SetMinValue(134217721L)
+        m_column.SetMinValue(10L)
+        m_column.SetMaxValue(134217721L)
         Me.AddColumn(m_column)
 
         ' Constant0 is not listed, so unlike the neighbouring integer columns, a value stored as
@@ -133,8 +133,8 @@ Friend NotInheritable Class ExtendedSchema
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982301827))
         m_column.GetValues().Add(SerialType.Null)
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982301843))

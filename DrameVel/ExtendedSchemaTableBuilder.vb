@@ -25,37 +25,37 @@ Friend NotInheritable Class ExtendedSchemaTableBuilder
       Me._t.GetValues().Add(SerialType.Null)
       Me._t.GetValues().Add(SerialType.String)
       ' StorageHives is either Null or a string of exactly 12.
-      Me._t.SetMaxValue(12L)
       Me._t.SetMinValue(12L)
+      Me._t.SetMaxValue(12L)
       Me.AddColumn(Me._t)
 
       '
       Me._t = New ColumnDefinition(True, "StorageHives_DIR")
       Me._t.GetValues().Add(SerialType.String)
-      Me._t.SetMaxValue(0L)
-      Me._t.SetMinValue(8185L)
+      Me._t.SetMinValue(0L)
+      Me._t.SetMaxValue(8185L)
       Me.AddColumn(Me._t)
 
       '
       Me._t = New ColumnDefinition(True, "StorageHives_DIR_IDX")
       Me._t.GetValues().Add(SerialType.String)
-      Me._t.SetMaxValue(5L)
-      Me._t.SetMinValue(8185L)
+      Me._t.SetMinValue(5L)
+      Me._t.SetMaxValue(8185L)
       Me.AddColumn(Me._t)
 
       '
       Me._t = New ColumnDefinition(True, "StorageHives_FIL")
       Me._t.GetValues().Add(SerialType.String)
-      Me._t.SetMaxValue(5L)
-      Me._t.SetMinValue(1048569L)
+      Me._t.SetMinValue(5L)
+      Me._t.SetMaxValue(1048569L)
       Me.AddColumn(Me._t)
 
       '
       Me._t = New ColumnDefinition(True, "StorageHives_FIL_IDX")
       Me._t.GetValues().Add(SerialType.Null)
       Me._t.GetValues().Add(SerialType.String)
-      Me._t.SetMaxValue(0L)
-      Me._t.SetMinValue(8185L)
+      Me._t.SetMinValue(0L)
+      Me._t.SetMaxValue(8185L)
       Me.AddColumn(Me._t)
 
       '

@@ -25,8 +25,8 @@ Friend NotInheritable Class ExtendedTableSchema2
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(10L)
-        _column.SetMinValue(134217721L)
+        _column.SetMinValue(10L)
+        _column.SetMaxValue(134217721L)
         AddColumn(_column)
 
         ' Null is listed here and in several later columns, so an absent value still matches. The
@@ -34,15 +34,15 @@ Friend NotInheritable Class ExtendedTableSchema2
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301712))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321768))
@@ -91,8 +91,8 @@ Friend NotInheritable Class ExtendedTableSchema2
         ' Strings only, with 12 passed as both bounds.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(12L)
         _column.SetMinValue(12L)
+        _column.SetMaxValue(12L)
         AddColumn(_column)
 
         ' The remaining six columns pass False as the first constructor argument, unlike the ten
@@ -114,15 +114,15 @@ Friend NotInheritable Class ExtendedTableSchema2
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982328083))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(1L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982301867))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(10L)
-        _column.SetMinValue(134217721L)
+        _column.SetMinValue(10L)
+        _column.SetMaxValue(134217721L)
         AddColumn(_column)
 
         ' Null and the constant 0 are not allowed; the smallest accepted encoding is the constant
@@ -137,8 +137,8 @@ Friend NotInheritable Class ExtendedTableSchema2
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982301827))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1L)
-        _column.SetMinValue(134217721L)
+        _column.SetMinValue(1L)
+        _column.SetMaxValue(134217721L)
         AddColumn(_column)
     End Sub
 

@@ -86,22 +86,22 @@ Friend NotInheritable Class ExtraTableSchema
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982280163))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323422))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(1)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323375))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(10)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(10)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
     End Sub
 

@@ -38,20 +38,20 @@ Friend NotInheritable Class FieldTableSchema2
         ' Max and min are both 36. The method table uses this header with both set to 12.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(36)
         sxColumnHeader.SetMinValue(36)
+        sxColumnHeader.SetMaxValue(36)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         ' Only Integer64 is allowed. The property table uses this header with Integer32 only.
@@ -103,8 +103,8 @@ Friend NotInheritable Class FieldTableSchema2
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320681))
         sxColumnHeader.GetValues().Add(SerialType.Blob)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         ' Integer8, Constant0 or Integer64. The property table uses Integer32 in place of
@@ -135,70 +135,70 @@ Friend NotInheritable Class FieldTableSchema2
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321106))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320815))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320838))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320856))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320888))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         ' From here the string columns use small min values (57, 57, 70, 45, 80, 80, 10) instead
         ' of 1048569 or 8185.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321057))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(57)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(57)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321073))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(57)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(57)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321055))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(70)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(70)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321620))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(45)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(45)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982321039))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(80)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(80)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320652))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(80)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(80)
         AddColumn(sxColumnHeader)
 
         ' The only column with SetEnabled(True). It is called after the serial type is added and
@@ -206,16 +206,16 @@ Friend NotInheritable Class FieldTableSchema2
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320770))
         sxColumnHeader.GetValues().Add(SerialType.String)
         sxColumnHeader.SetEnabled(True)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(10)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(10)
         AddColumn(sxColumnHeader)
 
         ' The only False column. It has the same limits as the enabled column above, but it is not
         ' enabled.
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982321638))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(10)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(10)
         AddColumn(sxColumnHeader)
 
     End Sub

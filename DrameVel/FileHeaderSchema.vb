@@ -30,8 +30,8 @@ Friend NotInheritable Class FileHeaderSchema
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982300422))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(3L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(3L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982300642))
@@ -50,26 +50,26 @@ Friend NotInheritable Class FileHeaderSchema
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982316550))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982327437))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(3L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(3L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324591))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(1L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(1L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982300486))

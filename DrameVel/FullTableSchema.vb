@@ -22,53 +22,53 @@ Friend NotInheritable Class FullTableSchema : Inherits TableSchema3
     Private Sub DefineColumns()
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
         _column.GetValues().Add(SerialType.String)
-        ' Text and blob columns carry SetMaxValue and SetMinValue bounds. The integer and flag
+        ' Text and blob columns carry SetMinValue and SetMaxValue bounds. The integer and flag
         ' columns below are limited only by their allowed serial types.
-        _column.SetMaxValue(12L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(12L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1536L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1536L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        ' This column has both bounds set to zero, unlike the other text columns.
         _column.SetMinValue(0L)
+        ' This column has both bounds set to zero, unlike the other text columns.
+        _column.SetMaxValue(0L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(12L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(12L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' This and the next three flag-style columns accept an 8-bit integer or the constants 0
@@ -117,8 +117,8 @@ Friend NotInheritable Class FullTableSchema : Inherits TableSchema3
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
         _column.GetValues().Add(SerialType.Blob)
         _column.GetValues().Add(SerialType.Null)
-        _column.SetMaxValue(28L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(28L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322310))
@@ -132,22 +132,22 @@ Friend NotInheritable Class FullTableSchema : Inherits TableSchema3
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322324))
         _column.GetValues().Add(SerialType.String)
         _column.GetValues().Add(SerialType.Null)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327048))
         _column.GetValues().Add(SerialType.String)
         _column.GetValues().Add(SerialType.Null)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327168))
         _column.GetValues().Add(SerialType.String)
         _column.GetValues().Add(SerialType.Null)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327063))
@@ -167,8 +167,8 @@ Friend NotInheritable Class FullTableSchema : Inherits TableSchema3
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327284))
         _column.GetValues().Add(SerialType.Blob)
         _column.GetValues().Add(SerialType.Null)
-        _column.SetMaxValue(4L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(4L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' The only column marked default. It accepts only Null, as does the first column of
@@ -196,20 +196,20 @@ Friend NotInheritable Class FullTableSchema : Inherits TableSchema3
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982326893))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(64L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(64L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982326853))
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(256L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(256L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982326868))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(64L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(64L)
         AddColumn(_column)
     End Sub
 

@@ -56,8 +56,8 @@ Friend NotInheritable Class HeaderRuleSet
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         ' This column and the next accept only Integer48, so a value stored in any other integer
@@ -73,8 +73,8 @@ Friend NotInheritable Class HeaderRuleSet
         ' Both bounds are 12, so only a value at exactly that bound passes.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(12L)
         _column.SetMinValue(12L)
+        _column.SetMaxValue(12L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301735))

@@ -22,13 +22,13 @@ Friend NotInheritable Class IndexTableSchema
         ' These two string columns use 1048569 and 134217721 as second bounds, far above the 8185
         ' used elsewhere.
         column.GetValues.Add(SerialType.String)
-        column.SetMaxValue(0)
-        column.SetMinValue(1048569)
+        column.SetMinValue(0)
+        column.SetMaxValue(1048569)
         AddColumn(column)
         column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         column.GetValues.Add(SerialType.String)
-        column.SetMaxValue(0)
-        column.SetMinValue(134217721)
+        column.SetMinValue(0)
+        column.SetMaxValue(134217721)
         AddColumn(column)
         ' This column accepts Constant1 but not Constant0, unlike the two that follow.
         column = New ColumnDefinition(True, StringResources2.GetString(-1982323293))
@@ -74,8 +74,8 @@ Friend NotInheritable Class IndexTableSchema
         ' Fixed size: both bounds are 12.
         column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         column.GetValues.Add(SerialType.String)
-        column.SetMaxValue(12)
         column.SetMinValue(12)
+        column.SetMaxValue(12)
         AddColumn(column)
         ' The last column accepts only Constant0 and Constant1.
         column = New ColumnDefinition(True, StringResources2.GetString(-1982302598))

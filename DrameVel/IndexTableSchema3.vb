@@ -29,27 +29,27 @@ Friend NotInheritable Class IndexTableSchema3
 
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982323849))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982316550))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
-    ' Same as the three string columns above, except that SetMaxValue is 1 rather than 0.
+    ' Same as the three string columns above, except that SetMinValue is 1 rather than 0.
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982324591))
     m_tbDOC.GetValues().Add(SerialType.String)
-    m_tbDOC.SetMaxValue(1)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(1)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
     ' Accepts Integer64 or Constant0 only, with no smaller widths.
@@ -95,8 +95,8 @@ Friend NotInheritable Class IndexTableSchema3
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982324720))
     m_tbDOC.GetValues().Add(SerialType.String)
     m_tbDOC.GetValues().Add(SerialType.Blob)
-    m_tbDOC.SetMaxValue(0)
-    m_tbDOC.SetMinValue(8185)
+    m_tbDOC.SetMinValue(0)
+    m_tbDOC.SetMaxValue(8185)
     AddColumn(m_tbDOC)
 
     m_tbDOC = New ColumnDefinition(True, StringResources2.GetString(-1982324652))

@@ -113,8 +113,8 @@ Friend NotInheritable Class OriginInfoSchema
     Private Sub DefineColumns()
         _column = New ColumnDefinition(True, "origin")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, "type")

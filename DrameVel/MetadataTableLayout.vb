@@ -47,52 +47,52 @@ Friend NotInheritable Class MetadataTableLayout
         ' a holder, so after construction it refers to the last column added.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(12L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(12L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
         m_column.GetValues().Add(SerialType.Blob)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(1536L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(1536L)
         AddColumn(m_column)
 
         ' Both the max and the min value are 0 here, unlike the other string columns, which pair 0
         ' or a small max with a min of 8185.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
         m_column.SetMinValue(0L)
+        m_column.SetMaxValue(0L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(8L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(8L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         ' Integer and constant columns set no max or min value; only the allowed serial types are
@@ -144,8 +144,8 @@ Friend NotInheritable Class MetadataTableLayout
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
         m_column.GetValues().Add(SerialType.Blob)
         m_column.GetValues().Add(SerialType.Null)
-        m_column.SetMaxValue(28L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(28L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322352))
@@ -158,15 +158,15 @@ Friend NotInheritable Class MetadataTableLayout
         ' The max and min are both 48, so this column is bounded to that single value.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982327215))
         m_column.GetValues().Add(SerialType.Blob)
-        m_column.SetMaxValue(48L)
         m_column.SetMinValue(48L)
+        m_column.SetMaxValue(48L)
         AddColumn(m_column)
 
         ' The max and min are both 16, so this string column is bounded to that single value.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982327169))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(16L)
         m_column.SetMinValue(16L)
+        m_column.SetMaxValue(16L)
         AddColumn(m_column)
 
         ' The same integer widths as the column defined at the Integer8, Integer32 and Integer64
@@ -182,22 +182,22 @@ Friend NotInheritable Class MetadataTableLayout
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322324))
         m_column.GetValues().Add(SerialType.String)
         m_column.GetValues().Add(SerialType.Null)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982327048))
         m_column.GetValues().Add(SerialType.String)
         m_column.GetValues().Add(SerialType.Null)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982327168))
         m_column.GetValues().Add(SerialType.String)
         m_column.GetValues().Add(SerialType.Null)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         ' Null is added first here, so the allowed values list holds Null ahead of the integer
@@ -219,8 +219,8 @@ Friend NotInheritable Class MetadataTableLayout
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982327284))
         m_column.GetValues().Add(SerialType.Blob)
         m_column.GetValues().Add(SerialType.Null)
-        m_column.SetMaxValue(4L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(4L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         ' This is the first column created with False as its first argument. It is also the only

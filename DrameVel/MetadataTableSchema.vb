@@ -22,8 +22,8 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
 #Region "Key"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(12L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(12L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
@@ -31,55 +31,55 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
 
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 
 #Region "Practice Area Group Name"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
 #Region "SR Type Group Name"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
 #Region "Title Group Name"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
 #Region "Guides"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
         field.GetValues().Add(SerialType.Blob)
-        field.SetMaxValue(0L)
-        field.SetMinValue(1536L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(1536L)
         AddColumn(field)
 #End Region
 
 #Region "Notes"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(0L)
         field.SetMinValue(0L)
+        field.SetMaxValue(0L)
         AddColumn(field)
 #End Region
 
 #Region "GUID"
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
         field.GetValues().Add(SerialType.String)
-        field.SetMaxValue(8L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(8L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
@@ -131,8 +131,8 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322410))
         field.GetValues().Add(SerialType.Blob)
         field.GetValues().Add(SerialType.Null)
-        field.SetMaxValue(4L)
-        field.SetMinValue(1024L)
+        field.SetMinValue(4L)
+        field.SetMaxValue(1024L)
         AddColumn(field)
 #End Region
 
@@ -150,8 +150,8 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
         field.GetValues().Add(SerialType.Blob)
         field.GetValues().Add(SerialType.Null)
-        field.SetMaxValue(28L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(28L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 
 #End Region
@@ -170,8 +170,8 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
         field = New ColumnDefinition(True, StringResources2.GetString(-1982322324))
         field.GetValues().Add(SerialType.String)
         field.GetValues().Add(SerialType.Null)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
@@ -179,8 +179,8 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
         field = New ColumnDefinition(True, StringResources2.GetString(-1982327048))
         field.GetValues().Add(SerialType.String)
         field.GetValues().Add(SerialType.Null)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 
@@ -188,8 +188,8 @@ Friend NotInheritable Class MetadataTableSchema : Inherits TableSchema3
         field = New ColumnDefinition(True, StringResources2.GetString(-1982327168))
         field.GetValues().Add(SerialType.String)
         field.GetValues().Add(SerialType.Null)
-        field.SetMaxValue(0L)
-        field.SetMinValue(8185L)
+        field.SetMinValue(0L)
+        field.SetMaxValue(8185L)
         AddColumn(field)
 #End Region
 

@@ -55,8 +55,8 @@ Friend NotInheritable Class MetadataTableSchema5
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321577))
@@ -68,8 +68,8 @@ Friend NotInheritable Class MetadataTableSchema5
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301806))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
         _column.SetMinValue(0L)
+        _column.SetMaxValue(0L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301820))
@@ -87,8 +87,8 @@ Friend NotInheritable Class MetadataTableSchema5
         ' No Null is allowed, and both length bounds are 12, so only strings of exactly that
         ' length fit.
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(12L)
         _column.SetMinValue(12L)
+        _column.SetMaxValue(12L)
         AddColumn(_column)
 
         ' The last two columns pass False as the first constructor argument, unlike every other

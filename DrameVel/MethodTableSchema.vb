@@ -41,8 +41,8 @@ Friend NotInheritable Class MethodTableSchema
         ' max 10 and min 134217721.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(10)
-        sxColumnHeader.SetMinValue(134217721)
+        sxColumnHeader.SetMinValue(10)
+        sxColumnHeader.SetMaxValue(134217721)
         AddColumn(sxColumnHeader)
 
         ' Created with True yet accepts Null, as do two later columns, so True does not exclude
@@ -50,8 +50,8 @@ Friend NotInheritable Class MethodTableSchema
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         sxColumnHeader.GetValues().Add(SerialType.Null)
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982306923))
@@ -105,8 +105,8 @@ Friend NotInheritable Class MethodTableSchema
         ' Max and min are both 12. The field table uses this header with both set to 36.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(12)
         sxColumnHeader.SetMinValue(12)
+        sxColumnHeader.SetMaxValue(12)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982301904))
@@ -125,15 +125,15 @@ Friend NotInheritable Class MethodTableSchema
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982328083))
         sxColumnHeader.GetValues().Add(SerialType.Null)
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(1)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(1)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982301867))
         sxColumnHeader.GetValues().Add(SerialType.Null)
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(10)
-        sxColumnHeader.SetMinValue(134217721)
+        sxColumnHeader.SetMinValue(10)
+        sxColumnHeader.SetMaxValue(134217721)
         AddColumn(sxColumnHeader)
 
         ' Accepts Constant1 but not Constant0.
@@ -162,8 +162,8 @@ Friend NotInheritable Class MethodTableSchema
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982307063))
         sxColumnHeader.GetValues().Add(SerialType.Null)
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(134217721)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(134217721)
         AddColumn(sxColumnHeader)
 
     End Sub

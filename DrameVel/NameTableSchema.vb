@@ -25,22 +25,22 @@ Friend NotInheritable Class NameTableSchema
         ' This is the only text column here whose two bounds are equal, both 36.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(36L)
         _column.SetMinValue(36L)
+        _column.SetMaxValue(36L)
         AddColumn(_column)
 
         ' Text columns with bounds 0 and 1048569. Later text columns use 8185, 255, 57 or 45
         ' instead, so each pair must stay with its own column.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         ' Admits only a 64-bit integer. Constant 0 is not listed, unlike the two columns that
@@ -93,8 +93,8 @@ Friend NotInheritable Class NameTableSchema
         ' This is the only blob column in this table.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320681))
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' Lists 8-bit and 64-bit integers and constant 0, but no 16- to 48-bit widths and no
@@ -120,8 +120,8 @@ Friend NotInheritable Class NameTableSchema
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321521))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         ' Admits only constant 0 or a 64-bit integer.
@@ -138,71 +138,71 @@ Friend NotInheritable Class NameTableSchema
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321106))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320815))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320838))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320856))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320888))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' Two columns use bounds 0 and 57; the column after them goes back to 8185.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321057))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(57L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(57L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321073))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(57L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(57L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321055))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' 45 is the smallest second bound of any text column in this table.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320704))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(45L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(45L)
         AddColumn(_column)
 
         ' The last two columns share bounds 0 and 255.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321039))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(255L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(255L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320652))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0L)
-        _column.SetMinValue(255L)
+        _column.SetMinValue(0L)
+        _column.SetMaxValue(255L)
         AddColumn(_column)
     End Sub
 

@@ -18,14 +18,14 @@ Friend NotInheritable Class PageTableSchema
 
 		Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982327487))
 		Me._column.GetValues.Add(SerialType.String)
-		Me._column.SetMaxValue(2)
-		Me._column.SetMinValue(8185)
+		Me._column.SetMinValue(2)
+		Me._column.SetMaxValue(8185)
 		Me.AddColumn(Me._column)
 
 		Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982327437))
 		Me._column.GetValues.Add(SerialType.String)
-		Me._column.SetMaxValue(0)
-		Me._column.SetMinValue(8185)
+		Me._column.SetMinValue(0)
+		Me._column.SetMaxValue(8185)
 		Me.AddColumn(Me._column)
 
 		Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982327531))
@@ -37,8 +37,8 @@ Friend NotInheritable Class PageTableSchema
 
 		Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
 		Me._column.GetValues.Add(SerialType.String)
-		Me._column.SetMaxValue(0)
-		Me._column.SetMinValue(64)
+		Me._column.SetMinValue(0)
+		Me._column.SetMaxValue(64)
 		Me.AddColumn(Me._column)
 
 		Me._column = New ColumnDefinition(True, StringResources2.GetString(-1982327538))

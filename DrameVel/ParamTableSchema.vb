@@ -39,32 +39,32 @@ Friend NotInheritable Class ParamTableSchema
         ' The five string columns have max values 3, 0, 0, 3 and 1, and all have min 8185.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982300422))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(3)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(3)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982323868))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982316550))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982327437))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(3)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(3)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982324591))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(1)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(1)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         ' Only 32- or 48-bit integers. The next two columns accept only Integer64.

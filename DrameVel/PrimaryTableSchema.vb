@@ -33,18 +33,18 @@ Friend NotInheritable Class PrimaryTableSchema
     m_tbNUM.GetValues().Add(SerialType.Null)
     AddColumn(m_tbNUM)
 
-    ' Both of these string columns call SetMaxValue(3), where ArchiveTableSchema gives the same
+    ' Both of these string columns call SetMinValue(3), where ArchiveTableSchema gives the same
     ' keys 0.
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(3)
-    m_tbNUM.SetMinValue(1048569)
+    m_tbNUM.SetMinValue(3)
+    m_tbNUM.SetMaxValue(1048569)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(3)
-    m_tbNUM.SetMinValue(1048569)
+    m_tbNUM.SetMinValue(3)
+    m_tbNUM.SetMaxValue(1048569)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982320969))
@@ -106,34 +106,34 @@ Friend NotInheritable Class PrimaryTableSchema
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321106))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(1048569)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(1048569)
     AddColumn(m_tbNUM)
 
     ' The bounds differ per string column here (127, 255, 8185). ArchiveTableSchema uses smaller
     ' values for the same keys.
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321057))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(127)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(127)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321073))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(127)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(127)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321039))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(255)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(255)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982321055))
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(8185)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(8185)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982320742))
@@ -146,15 +146,15 @@ Friend NotInheritable Class PrimaryTableSchema
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982320681))
     m_tbNUM.GetValues().Add(SerialType.String)
     m_tbNUM.GetValues().Add(SerialType.Blob)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(8185)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(8185)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982320754))
     m_tbNUM.GetValues().Add(SerialType.Null)
     m_tbNUM.GetValues().Add(SerialType.Blob)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(8185)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(8185)
     AddColumn(m_tbNUM)
 
   End Sub

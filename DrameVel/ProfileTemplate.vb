@@ -24,14 +24,14 @@ Friend NotInheritable Class ProfileTemplate
         ' column.
         _column = New ColumnDefinition(True, "rootpage")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(4)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(4)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, "type")
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1)
-        _column.SetMinValue(57)
+        _column.SetMinValue(1)
+        _column.SetMaxValue(57)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982300200))

@@ -37,16 +37,16 @@ Friend NotInheritable Class PropertyTableSchema
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320718))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         ' The method table uses this header with max 10 and min 134217721. Here it uses 0 and
         ' 1048569.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         ' Only Integer32. The field table requires Integer64 for this header.
@@ -98,8 +98,8 @@ Friend NotInheritable Class PropertyTableSchema
         ' False columns start here. Unlike those in the type table, they do not accept Null.
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982321106))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1048569)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1048569)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982321507))

@@ -24,8 +24,8 @@ Friend NotInheritable Class RecordSchema
 
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982306498))
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         ' The third and fourth columns also accept Null, so they may be empty. The second column
@@ -33,46 +33,46 @@ Friend NotInheritable Class RecordSchema
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982302740))
         o_TableDefinition.GetValues().Add(SerialType.Null)
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982306513))
         o_TableDefinition.GetValues().Add(SerialType.Null)
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982302971))
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982302935))
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982306477))
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982306437))
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(0L)
-        o_TableDefinition.SetMinValue(8185L)
+        o_TableDefinition.SetMinValue(0L)
+        o_TableDefinition.SetMaxValue(8185L)
         MyBase.AddColumn(o_TableDefinition)
 
         ' This column requires a String whose minimum and maximum are both 38.
         o_TableDefinition = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         o_TableDefinition.GetValues().Add(SerialType.String)
-        o_TableDefinition.SetMaxValue(38L)
         o_TableDefinition.SetMinValue(38L)
+        o_TableDefinition.SetMaxValue(38L)
         MyBase.AddColumn(o_TableDefinition)
 
         ' Accepts an 8-bit integer or the constant 0 and constant 1 types.

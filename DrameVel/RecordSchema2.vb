@@ -36,8 +36,8 @@ Friend NotInheritable Class RecordSchema2
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMinValue(4L)
-        _column.SetMinValue(8185L)
+        _column.SetMaxValue(4L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327685))

@@ -20,14 +20,14 @@ Friend NotInheritable Class RecordSchemaV1
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327437))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327531))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982300200))

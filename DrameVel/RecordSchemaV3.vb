@@ -16,8 +16,8 @@ Friend NotInheritable Class RecordSchemaV3
     Private Sub DefineColumns()
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323327))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323278))
@@ -39,8 +39,8 @@ Friend NotInheritable Class RecordSchemaV3
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323234))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323254))
@@ -56,8 +56,8 @@ Friend NotInheritable Class RecordSchemaV3
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323208))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982323209))

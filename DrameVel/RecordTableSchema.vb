@@ -22,14 +22,14 @@ Friend NotInheritable Class RecordTableSchema
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327322))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(6L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(6L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982327531))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(1L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         ' These two columns accept Null, the constants 0 and 1, or a 1-byte integer. A value

@@ -46,7 +46,7 @@ Friend NotInheritable Class ReportWriter
                 ' string contains one of two markers, so other columns show no bounds.
                 Dim ts As String = String.Join(StringResources2.GetString(-1982319482), ca.GetValues.ToArray)
                 If ts.Contains(StringResources2.GetString(-1982251982)) OrElse ts.Contains(StringResources2.GetString(-1982251999)) Then
-                    sa.AppendFormat(StringResources2.GetString(-1982251942), ei, ca.GetName, ca.IsRequired, ts, String.Format(StringResources2.GetString(-1982251928), ca.GetMaxValue, ca.GetMinValue))
+                    sa.AppendFormat(StringResources2.GetString(-1982251942), ei, ca.GetName, ca.IsRequired, ts, String.Format(StringResources2.GetString(-1982251928), ca.GetMinValue, ca.GetMaxValue))
                 Else
                     sa.AppendFormat(StringResources2.GetString(-1982251634), ei, ca.GetName, ca.IsRequired, ts)
                 End If

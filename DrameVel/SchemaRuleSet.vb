@@ -23,8 +23,8 @@ Friend NotInheritable Class SchemaRuleSet
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982302833))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(3L)
-        _column.SetMinValue(1048569L)
+        _column.SetMinValue(3L)
+        _column.SetMaxValue(1048569L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982322814))

@@ -28,57 +28,57 @@ Friend NotInheritable Class SchemaTable
 		' field is reassigned, so the field finally holds only the last column.
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(12)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(12)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
 		_column.GetValues().Add(SerialType.Blob)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(1536)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(1536)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(0)
 		_column.SetMinValue(0)
+		_column.SetMaxValue(0)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(8)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(8)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
@@ -127,8 +127,8 @@ Friend NotInheritable Class SchemaTable
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
 		_column.GetValues().Add(SerialType.Blob)
 		_column.GetValues().Add(SerialType.Null)
-		_column.SetMaxValue(28)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(28)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
@@ -142,39 +142,39 @@ Friend NotInheritable Class SchemaTable
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327215))
 		_column.GetValues().Add(SerialType.Blob)
-		_column.SetMaxValue(48)
-		_column.SetMinValue(127)
+		_column.SetMinValue(48)
+		_column.SetMaxValue(127)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327169))
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMaxValue(16)
-		_column.SetMinValue(127)
+		_column.SetMinValue(16)
+		_column.SetMaxValue(127)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982322324))
 		_column.GetValues().Add(SerialType.String)
 		_column.GetValues().Add(SerialType.Null)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327048))
 		_column.GetValues().Add(SerialType.String)
 		_column.GetValues().Add(SerialType.Null)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327168))
 		_column.GetValues().Add(SerialType.String)
 		_column.GetValues().Add(SerialType.Null)
-		_column.SetMaxValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(0)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
@@ -197,8 +197,8 @@ Friend NotInheritable Class SchemaTable
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327284))
 		_column.GetValues().Add(SerialType.Blob)
 		_column.GetValues().Add(SerialType.Null)
-		_column.SetMaxValue(4)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(4)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 
@@ -221,8 +221,8 @@ Friend NotInheritable Class SchemaTable
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982326823))
 		_column.GetValues().Add(SerialType.Null)
 		_column.GetValues().Add(SerialType.Blob)
-		_column.SetMaxValue(4)
-		_column.SetMinValue(8185)
+		_column.SetMinValue(4)
+		_column.SetMaxValue(8185)
 
 		AddColumn(_column)
 

@@ -31,14 +31,14 @@ Friend NotInheritable Class SchemaTableB
         _column.GetValues().Add(SerialType.String)
         ' Both text columns use bounds 3 and 8185, where the other schemas pair 0 or 1 with the
         ' larger bound.
-        _column.SetMaxValue(3L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(3L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321263))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(3L)
-        _column.SetMinValue(8185L)
+        _column.SetMinValue(3L)
+        _column.SetMaxValue(8185L)
         AddColumn(_column)
     End Sub
 

@@ -17,22 +17,22 @@ Friend NotInheritable Class SchemaTableBuilder
       Me._t = New ColumnDefinition(True, "DIRECTORY")
       ' DIRECTORY must be a string of exactly 36, because min and max are equal.
       Me._t.GetValues().Add(SerialType.String)
-      Me._t.SetMaxValue(36L)
       Me._t.SetMinValue(36L)
+      Me._t.SetMaxValue(36L)
       Me.AddColumn(Me._t)
 
       '
       Me._t = New ColumnDefinition(True, "StorageHives")
       Me._t.GetValues().Add(SerialType.Blob)
-      Me._t.SetMaxValue(57L)
-      Me._t.SetMinValue(8185L)
+      Me._t.SetMinValue(57L)
+      Me._t.SetMaxValue(8185L)
       Me.AddColumn(Me._t)
 
       '
       Me._t = New ColumnDefinition(True, "StorageHives_DIR")
       Me._t.GetValues().Add(SerialType.String)
-      Me._t.SetMaxValue(0L)
-      Me._t.SetMinValue(57L)
+      Me._t.SetMinValue(0L)
+      Me._t.SetMaxValue(57L)
       Me.AddColumn(Me._t)
 
       '

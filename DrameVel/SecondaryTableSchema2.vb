@@ -21,22 +21,22 @@ Friend NotInheritable Class SecondaryTableSchema2
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(10)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(10)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(1048569)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(1048569)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301712))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321768))
@@ -60,8 +60,8 @@ Friend NotInheritable Class SecondaryTableSchema2
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301923))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301942))
@@ -72,8 +72,8 @@ Friend NotInheritable Class SecondaryTableSchema2
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(12)
         _column.SetMinValue(12)
+        _column.SetMaxValue(12)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982301904))
@@ -92,22 +92,22 @@ Friend NotInheritable Class SecondaryTableSchema2
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982328083))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(1)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(1)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982301867))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(10)
-        _column.SetMinValue(134217721)
+        _column.SetMinValue(10)
+        _column.SetMaxValue(134217721)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982301827))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982327733))
@@ -124,8 +124,8 @@ Friend NotInheritable Class SecondaryTableSchema2
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982306669))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982306684))

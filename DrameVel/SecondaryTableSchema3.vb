@@ -44,8 +44,8 @@ Friend NotInheritable Class SecondaryTableSchema3
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
     m_tbNUM.GetValues().Add(SerialType.Null)
     m_tbNUM.GetValues().Add(SerialType.String)
-    m_tbNUM.SetMaxValue(0)
-    m_tbNUM.SetMinValue(8185)
+    m_tbNUM.SetMinValue(0)
+    m_tbNUM.SetMaxValue(8185)
     AddColumn(m_tbNUM)
 
     m_tbNUM = New ColumnDefinition(True, StringResources2.GetString(-1982257513))

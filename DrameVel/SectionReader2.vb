@@ -230,7 +230,7 @@ Friend NotInheritable Class SectionReader2
             End If
             If kind = SerialType.String OrElse kind = SerialType.Blob Then
                 Dim size As Long = _contentSizes(index)
-                If size < column.GetMaxValue() OrElse size > column.GetMinValue() Then
+                If size < column.GetMinValue() OrElse size > column.GetMaxValue() Then
                     Return False
                 End If
             End If

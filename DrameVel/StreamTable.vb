@@ -42,8 +42,8 @@ Friend NotInheritable Class StreamTable
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
 
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMinValue(4)
-		_column.SetMinValue(8185)
+		_column.SetMaxValue(4)
+		_column.SetMaxValue(8185)
 		AddColumn(_column)
 
 		' Any width from the zero constant up to a 6-byte integer (Integer48) is allowed.
@@ -79,29 +79,29 @@ Friend NotInheritable Class StreamTable
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
 
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMinValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMaxValue(0)
+		_column.SetMaxValue(8185)
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327350))
 
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMinValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMaxValue(0)
+		_column.SetMaxValue(8185)
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327303))
 
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMinValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMaxValue(0)
+		_column.SetMaxValue(8185)
 		AddColumn(_column)
 
 		_column = New ColumnDefinition(True, StringResources2.GetString(-1982327307))
 
 		_column.GetValues().Add(SerialType.String)
-		_column.SetMinValue(0)
-		_column.SetMinValue(8185)
+		_column.SetMaxValue(0)
+		_column.SetMaxValue(8185)
 		AddColumn(_column)
 
 

@@ -22,14 +22,14 @@ Friend NotInheritable Class StringTemplate
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(3)
-        _column.SetMinValue(1048569)
+        _column.SetMinValue(3)
+        _column.SetMaxValue(1048569)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(3)
-        _column.SetMinValue(1048569)
+        _column.SetMinValue(3)
+        _column.SetMaxValue(1048569)
         AddColumn(_column)
 
         ' Only the 8-byte integer type is accepted. SQLite writes each integer with the smallest
@@ -94,41 +94,41 @@ Friend NotInheritable Class StringTemplate
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321106))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(1048569)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(1048569)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321057))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(127)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(127)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321073))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(127)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(127)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982321039))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(255)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(255)
         AddColumn(_column)
 
         ' Text or blob with no Null, so a value must be present.
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320681))
         _column.GetValues().Add(SerialType.String)
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         _column = New ColumnDefinition(True, StringResources2.GetString(-1982320754))
         _column.GetValues().Add(SerialType.Null)
         _column.GetValues().Add(SerialType.Blob)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
 
         ' The last two columns pass False as the first argument, unlike every earlier column.
@@ -140,8 +140,8 @@ Friend NotInheritable Class StringTemplate
 
         _column = New ColumnDefinition(False, StringResources2.GetString(-1982321055))
         _column.GetValues().Add(SerialType.String)
-        _column.SetMaxValue(0)
-        _column.SetMinValue(8185)
+        _column.SetMinValue(0)
+        _column.SetMaxValue(8185)
         AddColumn(_column)
     End Sub
 

@@ -23,20 +23,20 @@ Friend NotInheritable Class TableDefinition
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
     _column.GetValues().Add(SerialType.String)
     ' Equal minimum and maximum mean only a length of exactly 36 passes.
-    _column.SetMaxValue(36L)
     _column.SetMinValue(36L)
+    _column.SetMaxValue(36L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321008))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321019))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320969))
@@ -90,8 +90,8 @@ Friend NotInheritable Class TableDefinition
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320681))
     ' This is the only Blob column. A string stored here fails.
     _column.GetValues().Add(SerialType.Blob)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320986))
@@ -121,82 +121,82 @@ Friend NotInheritable Class TableDefinition
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321106))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320815))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320770))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320838))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320856))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
 
     ' The string columns from here on use smaller length pairs than the 1048569 pair used above.
     ' Changing a pair changes which carved rows are accepted.
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320888))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321057))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(57L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(57L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321073))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(57L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(57L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321638))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(10L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(10L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321055))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(8185L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(8185L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320704))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(45L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(45L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982321039))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(255L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(255L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(True, StringResources2.GetString(-1982320652))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(255L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(255L)
     AddColumn(_column)
 
     ' This and the four columns after it pass False as the first constructor argument, unlike
@@ -210,8 +210,8 @@ Friend NotInheritable Class TableDefinition
 
     _column = New ColumnDefinition(False, StringResources2.GetString(-1982321500))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(255L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(255L)
     AddColumn(_column)
 
     _column = New ColumnDefinition(False, StringResources2.GetString(-1982321451))
@@ -229,8 +229,8 @@ Friend NotInheritable Class TableDefinition
 
     _column = New ColumnDefinition(False, StringResources2.GetString(-1982321432))
     _column.GetValues().Add(SerialType.String)
-    _column.SetMaxValue(0L)
-    _column.SetMinValue(1048569L)
+    _column.SetMinValue(0L)
+    _column.SetMaxValue(1048569L)
     AddColumn(_column)
   End Sub
 End Class

@@ -24,53 +24,53 @@ Friend NotInheritable Class TableLayoutBuilder
         ' currently being filled in.
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(12)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(12)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         ' This is the only column that accepts a blob but not a null. Its second limit is 1536,
         ' where most text columns use 8185.
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
         dfm.GetValues().Add(SerialType.Blob)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(1536)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(1536)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(0)
-        ' Both limits are zero here, unlike the other text columns.
         dfm.SetMinValue(0)
+        ' Both limits are zero here, unlike the other text columns.
+        dfm.SetMaxValue(0)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(8)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(8)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         ' In the SQLite record format, 0 and 1 can be stored as body-less constants. A small flag
@@ -111,8 +111,8 @@ Friend NotInheritable Class TableLayoutBuilder
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322410))
         dfm.GetValues().Add(SerialType.Blob)
         dfm.GetValues().Add(SerialType.Null)
-        dfm.SetMaxValue(4)
-        dfm.SetMinValue(1024)
+        dfm.SetMinValue(4)
+        dfm.SetMaxValue(1024)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322383))
@@ -126,15 +126,15 @@ Friend NotInheritable Class TableLayoutBuilder
         ' Both limits are 32, so this text column is pinned to a single size.
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982327265))
         dfm.GetValues().Add(SerialType.String)
-        dfm.SetMaxValue(32)
         dfm.SetMinValue(32)
+        dfm.SetMaxValue(32)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
         dfm.GetValues().Add(SerialType.Blob)
         dfm.GetValues().Add(SerialType.Null)
-        dfm.SetMaxValue(28)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(28)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322310))
@@ -148,22 +148,22 @@ Friend NotInheritable Class TableLayoutBuilder
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982322324))
         dfm.GetValues().Add(SerialType.String)
         dfm.GetValues().Add(SerialType.Null)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982327048))
         dfm.GetValues().Add(SerialType.String)
         dfm.GetValues().Add(SerialType.Null)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         dfm = New ColumnDefinition(True, StringResources2.GetString(-1982327168))
         dfm.GetValues().Add(SerialType.String)
         dfm.GetValues().Add(SerialType.Null)
-        dfm.SetMaxValue(0)
-        dfm.SetMinValue(8185)
+        dfm.SetMinValue(0)
+        dfm.SetMaxValue(8185)
         Me.AddColumn(dfm)
 
         ' Here Null is added first, before the integer types.

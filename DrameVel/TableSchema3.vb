@@ -123,7 +123,7 @@ Friend MustInherit Class TableSchema3
         layout.Append(_tableKind).Append("|"c).Append(_pageSize).Append("|"c).Append(_encoding.WebName)
         For Each column As ColumnDefinition In _columns
             layout.Append("|"c).Append(column.GetName()).Append(":"c).Append(column.IsRequired())
-            layout.Append(":"c).Append(column.GetMaxValue()).Append(":"c).Append(column.GetMinValue())
+            layout.Append(":"c).Append(column.GetMinValue()).Append(":"c).Append(column.GetMaxValue())
             For Each kind As SerialType In column.GetValues()
                 layout.Append(","c).Append(CInt(kind))
             Next
@@ -135,12 +135,12 @@ Friend MustInherit Class TableSchema3
 
     ''' <summary>
     ''' Width of the serial type varint: text of n bytes is stored as type 2n+13, a blob as 2n+12,
-    ''' every other type in one byte. GetMaxValue holds the shortest length, GetMinValue the longest.
+    ''' every other type in one byte. GetMinValue holds the shortest length, GetMaxValue the longest.
     ''' </summary>
     Private Shared Function GetTypeWidth(column As ColumnDefinition, widest As Boolean) As Integer
         Dim result As Integer = If(widest, 0, Integer.MaxValue)
         For Each kind As SerialType In column.GetValues()
-            Dim length As Long = If(widest, column.GetMinValue(), column.GetMaxValue())
+            Dim length As Long = If(widest, column.GetMaxValue(), column.GetMinValue())
             Dim code As Long
             Select Case kind
                 Case SerialType.String

@@ -24,14 +24,14 @@ Friend NotInheritable Class TableSchemaBuilder
 
         mColumn = New ColumnDefinition(True, StringResources2.GetString(-1982320718))
         mColumn.GetValues().Add(SerialType.String)
-        mColumn.SetMaxValue(3L)
-        mColumn.SetMinValue(1048569L)
+        mColumn.SetMinValue(3L)
+        mColumn.SetMaxValue(1048569L)
         AddColumn(mColumn)
 
         mColumn = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         mColumn.GetValues().Add(SerialType.String)
-        mColumn.SetMaxValue(0L)
-        mColumn.SetMinValue(1048569L)
+        mColumn.SetMinValue(0L)
+        mColumn.SetMaxValue(1048569L)
         AddColumn(mColumn)
 
         mColumn = New ColumnDefinition(True, StringResources2.GetString(-1982320969))
@@ -84,16 +84,16 @@ Friend NotInheritable Class TableSchemaBuilder
         ' Accepts either text or a blob, with the same limits for both.
         mColumn.GetValues().Add(SerialType.String)
         mColumn.GetValues().Add(SerialType.Blob)
-        mColumn.SetMaxValue(0L)
-        mColumn.SetMinValue(8185L)
+        mColumn.SetMinValue(0L)
+        mColumn.SetMaxValue(8185L)
         AddColumn(mColumn)
 
         mColumn = New ColumnDefinition(True, StringResources2.GetString(-1982320754))
         ' NULL is accepted beside blob, so an absent value still matches this column.
         mColumn.GetValues().Add(SerialType.Null)
         mColumn.GetValues().Add(SerialType.Blob)
-        mColumn.SetMaxValue(0L)
-        mColumn.SetMinValue(8185L)
+        mColumn.SetMinValue(0L)
+        mColumn.SetMaxValue(8185L)
         AddColumn(mColumn)
     End Sub
 

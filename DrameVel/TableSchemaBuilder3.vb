@@ -90,46 +90,46 @@ Friend NotInheritable Class TableSchemaBuilder3
         ' The max is 1 and the min is 57 here and in the next column.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324198))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(1L)
-        m_column.SetMinValue(57L)
+        m_column.SetMinValue(1L)
+        m_column.SetMaxValue(57L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324221))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(1L)
-        m_column.SetMinValue(57L)
+        m_column.SetMinValue(1L)
+        m_column.SetMaxValue(57L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324173))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(6L)
+        m_column.SetMinValue(6L)
         ' This min is 1048569 rather than the 8185 used by the next column, although both have a
         ' max of 6.
-        m_column.SetMinValue(1048569L)
+        m_column.SetMaxValue(1048569L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324190))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(6L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(6L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324146))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(1048569L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(1048569L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324109))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(1048569L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(1048569L)
         AddColumn(m_column)
 
         ' This is the only column in this layout that calls SetEnabled. Its max and min are both
@@ -137,21 +137,21 @@ Friend NotInheritable Class TableSchemaBuilder3
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324122))
         m_column.GetValues().Add(SerialType.String)
         m_column.SetEnabled(True)
-        m_column.SetMaxValue(32L)
         m_column.SetMinValue(32L)
+        m_column.SetMaxValue(32L)
         AddColumn(m_column)
 
         ' The last two columns take False as their first argument.
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982323819))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(57L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(57L)
         AddColumn(m_column)
 
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982323837))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(57L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(57L)
         AddColumn(m_column)
 
     End Sub

@@ -32,60 +32,60 @@ Friend NotInheritable Class TypeTableSchema
 #Region "Methods"
 
     ''' <summary>
-    ''' SetMaxValue and SetMinValue are used only on String and Blob columns. Integer columns are
+    ''' SetMinValue and SetMaxValue are used only on String and Blob columns. Integer columns are
     ''' limited only by the serial types listed for them.
     ''' </summary>
     Private Sub sbcColumnHeaderDefinition()
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(12)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(12)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         ' The only Blob among the True columns. Its min value is 1536, where the string columns
         ' here use 8185.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
         sxColumnHeader.GetValues().Add(SerialType.Blob)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(1536)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(1536)
         AddColumn(sxColumnHeader)
 
         ' Max and min are both 0, unlike every other string column in this table.
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(0)
         sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(0)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
         sxColumnHeader.GetValues().Add(SerialType.String)
-        sxColumnHeader.SetMaxValue(8)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(8)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(True, StringResources2.GetString(-1982322248))
@@ -134,8 +134,8 @@ Friend NotInheritable Class TypeTableSchema
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982322410))
         sxColumnHeader.GetValues().Add(SerialType.Blob)
         sxColumnHeader.GetValues().Add(SerialType.Null)
-        sxColumnHeader.SetMaxValue(4)
-        sxColumnHeader.SetMinValue(1024)
+        sxColumnHeader.SetMinValue(4)
+        sxColumnHeader.SetMaxValue(1024)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982322383))
@@ -150,8 +150,8 @@ Friend NotInheritable Class TypeTableSchema
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982322400))
         sxColumnHeader.GetValues().Add(SerialType.Blob)
         sxColumnHeader.GetValues().Add(SerialType.Null)
-        sxColumnHeader.SetMaxValue(28)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(28)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982322310))
@@ -165,22 +165,22 @@ Friend NotInheritable Class TypeTableSchema
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982322324))
         sxColumnHeader.GetValues().Add(SerialType.String)
         sxColumnHeader.GetValues().Add(SerialType.Null)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982327597))
         sxColumnHeader.GetValues().Add(SerialType.String)
         sxColumnHeader.GetValues().Add(SerialType.Null)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982327168))
         sxColumnHeader.GetValues().Add(SerialType.String)
         sxColumnHeader.GetValues().Add(SerialType.Null)
-        sxColumnHeader.SetMaxValue(0)
-        sxColumnHeader.SetMinValue(8185)
+        sxColumnHeader.SetMinValue(0)
+        sxColumnHeader.SetMaxValue(8185)
         AddColumn(sxColumnHeader)
 
         sxColumnHeader = New ColumnDefinition(False, StringResources2.GetString(-1982327555))

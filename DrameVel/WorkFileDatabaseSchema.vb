@@ -17,26 +17,26 @@ Friend NotInheritable Class CatalogTableSchema
         ' A fixed-length string: minimum and maximum are both 36.
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982320865))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(36L)
         m_column.SetMinValue(36L)
+        m_column.SetMaxValue(36L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982263015))
         m_column.GetValues().Add(SerialType.Blob)
-        m_column.SetMaxValue(50L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(50L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982263029))
         m_column.GetValues().Add(SerialType.Blob)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(8185L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(8185L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982326893))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(64L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(64L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982262980))
@@ -52,20 +52,20 @@ Friend NotInheritable Class CatalogTableSchema
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982262960))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(36L)
         m_column.SetMinValue(36L)
+        m_column.SetMaxValue(36L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982262920))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(36L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(36L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(False, StringResources2.GetString(-1982262934))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(16L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(16L)
         Me.AddColumn(m_column)
     End Sub
 
@@ -95,14 +95,14 @@ Friend NotInheritable Class SystemTableSchema
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(134217721L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(134217721L)
         Me.AddColumn(m_column)
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(1048569L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(1048569L)
         Me.AddColumn(m_column)
 
         ' Integer widths stop at 24 bits, so only values from -8388608 to 8388607 match, besides
@@ -138,8 +138,8 @@ Friend NotInheritable Class SystemTableSchema
 
         m_column = New ColumnDefinition(True, StringResources2.GetString(-1982322535))
         m_column.GetValues().Add(SerialType.String)
-        m_column.SetMaxValue(0L)
-        m_column.SetMinValue(134217721L)
+        m_column.SetMinValue(0L)
+        m_column.SetMaxValue(134217721L)
         Me.AddColumn(m_column)
     End Sub
 End Class

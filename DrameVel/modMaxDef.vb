@@ -99,22 +99,22 @@ Friend NotInheritable Class ModuleTableLayout2
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982280163))
         tmpFieldDef.GetValues().Add(SerialType.Null)
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(134217721)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(134217721)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982323422))
         tmpFieldDef.GetValues().Add(SerialType.Null)
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(1)
-        tmpFieldDef.SetMinValue(134217721)
+        tmpFieldDef.SetMinValue(1)
+        tmpFieldDef.SetMaxValue(134217721)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982323375))
         tmpFieldDef.GetValues().Add(SerialType.Null)
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(10)
-        tmpFieldDef.SetMinValue(134217721)
+        tmpFieldDef.SetMinValue(10)
+        tmpFieldDef.SetMaxValue(134217721)
         AddColumn(tmpFieldDef)
 
         ' This is the only blob column in this layout, and its limits are 100 and 8185 instead of
@@ -122,8 +122,8 @@ Friend NotInheritable Class ModuleTableLayout2
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982280177))
         tmpFieldDef.GetValues().Add(SerialType.Null)
         tmpFieldDef.GetValues().Add(SerialType.Blob)
-        tmpFieldDef.SetMaxValue(100)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(100)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
     End Sub
@@ -157,14 +157,14 @@ Friend NotInheritable Class TypeDefTableLayout
         ' the first limit 0 and differ in the second: 134217721 against 1048569.
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982320734))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(134217721)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(134217721)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982324142))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(1048569)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(1048569)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982321768))
@@ -256,14 +256,14 @@ Friend NotInheritable Class TypeDefTableLayout
         ' this layout passes True. Both are text columns with limits 0 and 1048569.
         tmpFieldDef = New ColumnDefinition(False, StringResources2.GetString(-1982321851))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(1048569)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(1048569)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(False, StringResources2.GetString(-1982321815))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(1048569)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(1048569)
         AddColumn(tmpFieldDef)
 
     End Sub
@@ -289,52 +289,52 @@ Friend NotInheritable Class FieldTableLayout
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322458))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(12)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(12)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322679))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322632))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322655))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322604))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         ' This is the only blob among the leading columns, with limits 0 and 1536.
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322563))
         tmpFieldDef.GetValues().Add(SerialType.Blob)
-        tmpFieldDef.SetMaxValue(0)
-        tmpFieldDef.SetMinValue(1536)
+        tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(1536)
         AddColumn(tmpFieldDef)
 
         ' Both limits are 0 here, unlike every other text column in this layout.
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322592))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(0)
         tmpFieldDef.SetMinValue(0)
+        tmpFieldDef.SetMaxValue(0)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322281))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(8)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(8)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322248))
@@ -381,8 +381,8 @@ Friend NotInheritable Class FieldTableLayout
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322410))
         tmpFieldDef.GetValues().Add(SerialType.Blob)
         tmpFieldDef.GetValues().Add(SerialType.Null)
-        tmpFieldDef.SetMaxValue(4)
-        tmpFieldDef.SetMinValue(1024)
+        tmpFieldDef.SetMinValue(4)
+        tmpFieldDef.SetMaxValue(1024)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322383))
@@ -396,8 +396,8 @@ Friend NotInheritable Class FieldTableLayout
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322400))
         tmpFieldDef.GetValues().Add(SerialType.Blob)
         tmpFieldDef.GetValues().Add(SerialType.Null)
-        tmpFieldDef.SetMaxValue(28)
-        tmpFieldDef.SetMinValue(8185)
+        tmpFieldDef.SetMinValue(28)
+        tmpFieldDef.SetMaxValue(8185)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982322352))
@@ -418,14 +418,14 @@ Friend NotInheritable Class FieldTableLayout
         ' Both limits are equal here: 48 for this blob column and 16 for the text column below.
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982327215))
         tmpFieldDef.GetValues().Add(SerialType.Blob)
-        tmpFieldDef.SetMaxValue(48)
         tmpFieldDef.SetMinValue(48)
+        tmpFieldDef.SetMaxValue(48)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982327169))
         tmpFieldDef.GetValues().Add(SerialType.String)
-        tmpFieldDef.SetMaxValue(16)
         tmpFieldDef.SetMinValue(16)
+        tmpFieldDef.SetMaxValue(16)
         AddColumn(tmpFieldDef)
 
         tmpFieldDef = New ColumnDefinition(True, StringResources2.GetString(-1982327791))
