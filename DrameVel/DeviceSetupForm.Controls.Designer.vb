@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
     Friend WithEvents _barDockTop, _barDockBottom, _barDockLeft, _barDockRight As DevExpress.XtraBars.BarDockControl
     Friend WithEvents _barButtonSave, _barButtonDelete, _barButtonRefresh, _barButtonExport, _barButtonImport, _barButtonPrint, _barButtonFilter, _barButtonSearch, _barButtonCopy, _barButtonPaste As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _layoutControl As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents _saveButton, _okButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents _saveButton, _cancelButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents _rootLayoutGroup As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents _treeLayoutItem As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents _buttonsLayoutItem As DevExpress.XtraLayout.LayoutControlItem

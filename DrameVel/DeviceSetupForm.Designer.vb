@@ -72,8 +72,8 @@ Partial Friend NotInheritable Class DeviceSetupForm
         SetNameColumn(New DevExpress.XtraTreeList.Columns.TreeListColumn())
         SetValueColumn(New DevExpress.XtraTreeList.Columns.TreeListColumn())
         SetCheckEditor(New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit())
-        SetPrimaryButton(New DevExpress.XtraEditors.SimpleButton())
-        SetSecondaryButton(New DevExpress.XtraEditors.SimpleButton())
+        SetCancelButton(New DevExpress.XtraEditors.SimpleButton())
+        SetSaveJobButton(New DevExpress.XtraEditors.SimpleButton())
         SetSearchEditor(New DevExpress.XtraEditors.TextEdit())
         SetPathEditor(New DevExpress.XtraEditors.ButtonEdit())
         SetPrimaryTextEdit(New DevExpress.XtraEditors.TextEdit())
@@ -386,8 +386,8 @@ Partial Friend NotInheritable Class DeviceSetupForm
         GetLayoutControl().Controls.Add(GetDataSource())
         GetLayoutControl().Controls.Add(GetDropDownButton())
         GetLayoutControl().Controls.Add(GetTreeList())
-        GetLayoutControl().Controls.Add(GetPrimaryButton())
-        GetLayoutControl().Controls.Add(GetSecondaryButton())
+        GetLayoutControl().Controls.Add(GetCancelButton())
+        GetLayoutControl().Controls.Add(GetSaveJobButton())
         GetLayoutControl().Controls.Add(GetSearchEditor())
         GetLayoutControl().Controls.Add(GetPathEditor())
         GetLayoutControl().Controls.Add(GetPrimaryTextEdit())
@@ -505,29 +505,29 @@ Partial Friend NotInheritable Class DeviceSetupForm
         GetCheckEditor().Caption = StringResources2.GetString(-1982309022)
         GetCheckEditor().Name = "RepositoryItemCheckEdit1"
         ' 
-        ' PrimaryButton
+        ' CancelButton
         ' 
-        GetPrimaryButton().DialogResult = System.Windows.Forms.DialogResult.Cancel
-        GetPrimaryButton().Location = New Point(957, 597)
-        GetPrimaryButton().Margin = New Padding(0)
-        GetPrimaryButton().MaximumSize = New Size(86, 25)
-        GetPrimaryButton().MinimumSize = New Size(86, 25)
-        GetPrimaryButton().Name = "btnOK"
-        GetPrimaryButton().Size = New Size(86, 25)
-        GetPrimaryButton().StyleController = GetLayoutControl()
-        GetPrimaryButton().TabIndex = 11
-        GetPrimaryButton().Text = "&Annuler"
+        GetCancelButton().DialogResult = System.Windows.Forms.DialogResult.Cancel
+        GetCancelButton().Location = New Point(957, 597)
+        GetCancelButton().Margin = New Padding(0)
+        GetCancelButton().MaximumSize = New Size(86, 25)
+        GetCancelButton().MinimumSize = New Size(86, 25)
+        GetCancelButton().Name = "btnOK"
+        GetCancelButton().Size = New Size(86, 25)
+        GetCancelButton().StyleController = GetLayoutControl()
+        GetCancelButton().TabIndex = 11
+        GetCancelButton().Text = "&Annuler"
         ' 
-        ' SecondaryButton
+        ' SaveJobButton
         ' 
-        GetSecondaryButton().Location = New Point(863, 597)
-        GetSecondaryButton().MaximumSize = New Size(86, 25)
-        GetSecondaryButton().MinimumSize = New Size(86, 25)
-        GetSecondaryButton().Name = "btnCancel"
-        GetSecondaryButton().Size = New Size(86, 25)
-        GetSecondaryButton().StyleController = GetLayoutControl()
-        GetSecondaryButton().TabIndex = 10
-        GetSecondaryButton().Text = "&Enregistrer"
+        GetSaveJobButton().Location = New Point(863, 597)
+        GetSaveJobButton().MaximumSize = New Size(86, 25)
+        GetSaveJobButton().MinimumSize = New Size(86, 25)
+        GetSaveJobButton().Name = "btnCancel"
+        GetSaveJobButton().Size = New Size(86, 25)
+        GetSaveJobButton().StyleController = GetLayoutControl()
+        GetSaveJobButton().TabIndex = 10
+        GetSaveJobButton().Text = "&Enregistrer"
         ' 
         ' SearchEditor
         ' 
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         ' 
         ' SearchItem
         ' 
-        GetSearchItem().Control = GetPrimaryButton()
+        GetSearchItem().Control = GetCancelButton()
         GetSearchItem().Location = New Point(941, 583)
         GetSearchItem().MaxSize = New Size(94, 29)
         GetSearchItem().MinSize = New Size(94, 29)
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class DeviceSetupForm
         ' 
         ' FilterItem
         ' 
-        GetFilterItem().Control = GetSecondaryButton()
+        GetFilterItem().Control = GetSaveJobButton()
         GetFilterItem().Location = New Point(849, 583)
         GetFilterItem().MaxSize = New Size(92, 29)
         GetFilterItem().MinSize = New Size(92, 29)
@@ -888,10 +888,10 @@ Partial Friend NotInheritable Class DeviceSetupForm
         ' 
         ' DeviceSetupForm
         ' 
-        AcceptButton = GetSecondaryButton()
+        AcceptButton = GetSaveJobButton()
         AutoScaleDimensions = New SizeF(6F, 13F)
         AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        CancelButton = GetPrimaryButton()
+        CancelButton = GetCancelButton()
         ClientSize = New Size(1059, 664)
         Controls.Add(GetLayoutControl())
         Controls.Add(GetRightDock())

@@ -506,19 +506,19 @@ Partial Friend NotInheritable Class DeviceSetupForm
         _checkEditRepository = value
     End Sub
 
-    Private Function GetPrimaryButton() As DevExpress.XtraEditors.SimpleButton
-        Return _okButton
+    Private Function GetCancelButton() As DevExpress.XtraEditors.SimpleButton
+        Return _cancelButton
     End Function
 
-    Private Sub SetPrimaryButton(value As DevExpress.XtraEditors.SimpleButton)
-        _okButton = value
+    Private Sub SetCancelButton(value As DevExpress.XtraEditors.SimpleButton)
+        _cancelButton = value
     End Sub
 
-    Private Function GetSecondaryButton() As DevExpress.XtraEditors.SimpleButton
+    Private Function GetSaveJobButton() As DevExpress.XtraEditors.SimpleButton
         Return _saveButton
     End Function
 
-    Private Sub SetSecondaryButton(value As DevExpress.XtraEditors.SimpleButton)
+    Private Sub SetSaveJobButton(value As DevExpress.XtraEditors.SimpleButton)
         _saveButton = value
     End Sub
 
