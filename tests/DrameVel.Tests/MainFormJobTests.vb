@@ -1,5 +1,5 @@
 ''' <summary>
-''' The jobs P1-P18 of the main window, each driven as the program joins it: an item's click or the
+''' The jobs of the main window, each driven as the program joins it: an item's click or the
 ''' handler the window wires. Where a job stops at a statement, text or licence answer the program
 ''' hides (see the README), the test shows it reaching that point.
 ''' </summary>
@@ -12,9 +12,9 @@ Public Class MainFormJobTests
         Return CStr(InvokeShared(typeName, getter))
     End Function
 
-    ''' <summary>P1: Main starts the application, which opens the main window with its bars, grids, summary panel and status bar.</summary>
+    ''' <summary>Main starts the application, which opens the main window with its bars, grids, summary panel and status bar.</summary>
     <Fact>
-    Public Sub P01_MainOpensTheMainWindow()
+    Public Sub MainOpensTheMainWindow()
         OnWindowThread(
             Sub()
                 Dim seen As New List(Of String)()
@@ -37,9 +37,9 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P2: the new-case item asks where the case file goes and opens its store there, whose connection text is hidden.</summary>
+    ''' <summary>The new-case item asks where the case file goes and opens its store there, whose connection text is hidden.</summary>
     <Fact>
-    Public Sub P02_NewCaseReachesTheStore()
+    Public Sub NewCaseReachesTheStore()
         Dim caseFile As String = TempFile(".db")
         OnWindowThread(
             Sub()
@@ -52,9 +52,9 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P2: a new case first closes the store of the case that is open.</summary>
+    ''' <summary>A new case first closes the store of the case that is open.</summary>
     <Fact>
-    Public Sub P02_NewCaseClosesTheOpenCase()
+    Public Sub NewCaseClosesTheOpenCase()
         Dim caseFile As String = TempFile(".case")
         Dim newCase As String = TempFile(".db")
         Try
@@ -74,9 +74,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P3: a recent case file is opened through the store, whose connection text is hidden; one that is gone is dropped from the list when the user says so.</summary>
+    ''' <summary>A recent case file is opened through the store, whose connection text is hidden; one that is gone is dropped from the list when the user says so.</summary>
     <Fact>
-    Public Sub P03_RecentFileIsOpenedOrDropped()
+    Public Sub RecentFileIsOpenedOrDropped()
         Dim gone As String = TempFile(".case")
         Dim existing As String = TempFile(".case")
         File.WriteAllText(existing, String.Empty)
@@ -106,9 +106,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P4: the add-job item opens the job editor with a new job; the saved job reaches the store's hidden insert.</summary>
+    ''' <summary>The add-job item opens the job editor with a new job; the saved job reaches the store's hidden insert.</summary>
     <Fact>
-    Public Sub P04_AddJobSavesTheEditorsJob()
+    Public Sub AddJobSavesTheEditorsJob()
         Dim source As String = TempFile(".bin")
         Dim caseFile As String = TempFile(".case")
         File.WriteAllBytes(source, New Byte(1023) {})
@@ -141,9 +141,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P4: the editor's choose-device item lists the disks (WMI's stand-in; here a file stands in for one, as this sandbox opens no device); the disk chosen becomes the job's source.</summary>
+    ''' <summary>The editor's choose-device item lists the disks (WMI's stand-in; here a file stands in for one, as this sandbox opens no device); the disk chosen becomes the job's source.</summary>
     <Fact>
-    Public Sub P04_ChosenDiskBecomesTheJobsSource()
+    Public Sub ChosenDiskBecomesTheJobsSource()
         Dim caseFile As String = TempFile(".case")
         Dim root As String = TempFile(String.Empty)
         Directory.CreateDirectory(Path.Combine(root, "sys/block/vdz/device"))
@@ -180,9 +180,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P5: editing the focused job reaches the store's hidden lookup of the job.</summary>
+    ''' <summary>Editing the focused job reaches the store's hidden lookup of the job.</summary>
     <Fact>
-    Public Sub P05_EditJobLooksTheJobUp()
+    Public Sub EditJobLooksTheJobUp()
         Dim caseFile As String = TempFile(".case")
         Try
             OnWindowThread(
@@ -199,9 +199,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P6: deleting asks first; No keeps the job, Yes reaches the store's hidden delete.</summary>
+    ''' <summary>Deleting asks first; No keeps the job, Yes reaches the store's hidden delete.</summary>
     <Fact>
-    Public Sub P06_DeleteJobAsksThenDeletes()
+    Public Sub DeleteJobAsksThenDeletes()
         Dim caseFile As String = TempFile(".case")
         Try
             OnWindowThread(
@@ -222,9 +222,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P7: the four move items reorder the list; each new order reaches the store's hidden save.</summary>
+    ''' <summary>The four move items reorder the list; each new order reaches the store's hidden save.</summary>
     <Fact>
-    Public Sub P07_MoveItemsReorderTheJobs()
+    Public Sub MoveItemsReorderTheJobs()
         Dim caseFile As String = TempFile(".case")
         Try
             OnWindowThread(
@@ -249,9 +249,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P8: the run item saves the order of the queue first, which reaches the store's hidden save; no run starts.</summary>
+    ''' <summary>The run item saves the order of the queue first, which reaches the store's hidden save; no run starts.</summary>
     <Fact>
-    Public Sub P08_RunStartsWithSavingTheQueue()
+    Public Sub RunStartsWithSavingTheQueue()
         Dim caseFile As String = TempFile(".case")
         Try
             OnWindowThread(
@@ -269,9 +269,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P8: a started job keeps the name and folder the validator gave it; its report and Open job folder go there.</summary>
+    ''' <summary>A started job keeps the name and folder the validator gave it; its report and Open job folder go there.</summary>
     <Fact>
-    Public Sub P08_StartedJobKeepsItsFolder()
+    Public Sub StartedJobKeepsItsFolder()
         Dim caseFile As String = TempFile(".case")
         Dim root As String = TempFile("")
         Try
@@ -298,9 +298,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P9: during a run, closing the window asks to stop instead; pausing holds the run and reaches the hidden status write.</summary>
+    ''' <summary>During a run, closing the window asks to stop instead; pausing holds the run and reaches the hidden status write.</summary>
     <Fact>
-    Public Sub P09_ClosingOrPausingARun()
+    Public Sub ClosingOrPausingARun()
         Dim caseFile As String = TempFile(".case")
         Try
             OnWindowThread(
@@ -334,9 +334,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P10: focusing a job asks the store for its details (hidden lookup); the panel copies what it shows.</summary>
+    ''' <summary>Focusing a job asks the store for its details (hidden lookup); the panel copies what it shows.</summary>
     <Fact>
-    Public Sub P10_FocusedJobDetails()
+    Public Sub FocusedJobDetails()
         Dim caseFile As String = TempFile(".case")
         Try
             OnWindowThread(
@@ -361,9 +361,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P11: the job-folder item is offered only for a folder that exists, and opens it; the log-folder item opens the log folder.</summary>
+    ''' <summary>The job-folder item is offered only for a folder that exists, and opens it; the log-folder item opens the log folder.</summary>
     <Fact>
-    Public Sub P11_OpenWorkAndLogFolders()
+    Public Sub OpenWorkAndLogFolders()
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
@@ -402,9 +402,9 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P12: the log is copied, exported to CSV (one line per entry) and to a workbook.</summary>
+    ''' <summary>The log is copied, exported to CSV (one line per entry) and to a workbook.</summary>
     <Fact>
-    Public Sub P12_LogExports()
+    Public Sub LogExports()
         Dim csv As String = TempFile(".csv")
         Dim xlsx As String = TempFile(".xlsx")
         Try
@@ -434,9 +434,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P13: the settings item (ShowAboutDialog) opens the buffer and mode settings and keeps them in the settings file.</summary>
+    ''' <summary>The settings item (ShowAboutDialog) opens the buffer and mode settings and keeps them in the settings file.</summary>
     <Fact>
-    Public Sub P13_SettingsAreKept()
+    Public Sub SettingsAreKept()
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
@@ -455,9 +455,9 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P14: a palette chosen from the palette item is kept in the settings.</summary>
+    ''' <summary>A palette chosen from the palette item is kept in the settings.</summary>
     <Fact>
-    Public Sub P14_PaletteIsKept()
+    Public Sub PaletteIsKept()
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
@@ -469,9 +469,9 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P15: the update item checks the version file on the server the setting names (a local stand-in here).</summary>
+    ''' <summary>The update item checks the version file on the server the setting names (a local stand-in here).</summary>
     <Fact>
-    Public Sub P15_UpdateCheckReadsTheServer()
+    Public Sub UpdateCheckReadsTheServer()
         Dim settings As System.Configuration.ApplicationSettingsBase = DirectCast(Program.GetType("DrameVel.My.MySettings").GetProperty("Default").GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
         Dim url As String = CStr(settings("UpdateUrl"))
         ' The setting is pointed at a loopback port that nothing holds.
@@ -514,9 +514,9 @@ Public Class MainFormJobTests
         settings("UpdateUrl") = url
     End Sub
 
-    ''' <summary>P16: the about item shows the program and system; the licence item shows the licence record (empty: the hidden code gives none).</summary>
+    ''' <summary>The about item shows the program and system; the licence item shows the licence record (empty: the hidden code gives none).</summary>
     <Fact>
-    Public Sub P16_AboutAndLicence()
+    Public Sub AboutAndLicence()
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
@@ -547,9 +547,9 @@ Public Class MainFormJobTests
             End Sub)
     End Sub
 
-    ''' <summary>P17: an unhandled exception opens the crash report, which is saved as text; closing it ends the program.</summary>
+    ''' <summary>An unhandled exception opens the crash report, which is saved as text; closing it ends the program.</summary>
     <Fact>
-    Public Sub P17_CrashReportIsSaved()
+    Public Sub CrashReportIsSaved()
         Dim report As String = TempFile(".txt")
         Try
             OnWindowThread(
@@ -571,9 +571,9 @@ Public Class MainFormJobTests
         End Try
     End Sub
 
-    ''' <summary>P18: with a dongle licence (Bit15), a device change re-checks the dongle; the stand-in refuses, and cancelling closes the window.</summary>
+    ''' <summary>With a dongle licence (Bit15), a device change re-checks the dongle; the stand-in refuses, and cancelling closes the window.</summary>
     <Fact>
-    Public Sub P18_DongleRecheckIsRefused()
+    Public Sub DongleRecheckIsRefused()
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()

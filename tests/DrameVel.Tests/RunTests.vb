@@ -2,8 +2,8 @@ Imports System.ComponentModel
 Imports System.Runtime.Serialization
 
 ''' <summary>
-''' P8 and P9: the run that MainForm.PrepareRun starts. The case file's statements are hidden, so
-''' PrepareRun stops at its first one (MainFormJobTests.P08); here each later step gets the job that
+''' The run that MainForm.PrepareRun starts. The case file's statements are hidden, so
+''' PrepareRun stops at its first one (MainFormJobTests.RunStartsWithSavingTheQueue); here each later step gets the job that
 ''' the store's hidden select would list, and runs up to the hidden statement or text it stops at.
 ''' </summary>
 Public Class RunTests
@@ -43,9 +43,9 @@ Public Class RunTests
         Return validator
     End Function
 
-    ''' <summary>P8: a file and an E01 image are validated; each step stops where the program hides a statement or text.</summary>
+    ''' <summary>A file and an E01 image are validated; each step stops where the program hides a statement or text.</summary>
     <Fact>
-    Public Sub P08_FileAndImageAreValidatedUpToTheirHiddenStatements()
+    Public Sub FileAndImageAreValidatedUpToTheirHiddenStatements()
         Dim data(65535) As Byte
         Dim plain As String = Path.Combine(_folder, "plain.bin")
         File.WriteAllBytes(plain, data)
@@ -88,7 +88,7 @@ Public Class RunTests
     End Sub
 
     <Fact>
-    Public Sub P08_MissingSourceIsRefused()
+    Public Sub MissingSourceIsRefused()
         Dim job As Object = Nothing
         Dim validator As Object = Validate(Path.Combine(_folder, "gone.bin"), job)
         Assert.False(CBool(Invoke(validator, "DoVal")))
@@ -97,12 +97,12 @@ Public Class RunTests
     End Sub
 
     ''' <summary>
-    ''' P9: the window's hold, go-on, stop and cancel calls reach the job's search. The search can't be
+    ''' The window's hold, go-on, stop and cancel calls reach the job's search. The search can't be
     ''' made here (its encoding's name is hidden), so it is made without its constructor, with a
     ''' worker that waits between chunks on its event as its own worker does; it searches nothing.
     ''' </summary>
     <Fact>
-    Public Sub P09_HoldGoOnStopAndCancel()
+    Public Sub HoldGoOnStopAndCancel()
         Dim processor As Object = NewOf("DrameVel.ItemProcessor", Nothing, Nothing)
         Dim extractor As Object = FormatterServices.GetUninitializedObject(Program.GetType("DrameVel.HistoryExtractor"))
         Dim go As New Threading.ManualResetEvent(True)

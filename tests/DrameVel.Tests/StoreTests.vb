@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class StoreTests
 
-    ''' <summary>P8's hits database: the file is opened, then the hidden schema statement stops it with the program's DatabaseException.</summary>
+    ''' <summary>The run's hits database: the file is opened, then the hidden schema statement stops it with the program's DatabaseException.</summary>
     <Fact>
     Public Sub HitsDatabaseStopsAtItsSchema()
         Dim hitsFile As String = TempFile(".db")
