@@ -7,7 +7,7 @@ Imports System.Runtime.InteropServices
 ''' GUID must match the native IID, because QueryInterface uses it.
 ''' </summary>
 <ComImport(), Guid("B4DB1657-70D7-485E-8E3E-6FCB5A5C1802"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
-Friend Interface IStorageBase
+Friend Interface IModalWindow
     ''' <summary>
     ''' PreserveSig returns the HRESULT as Integer. Members without it turn a failing HRESULT into
     ''' an exception.
@@ -21,8 +21,8 @@ End Interface
 ''' again with Shadows to keep slot order.
 ''' </summary>
 <ComImport(), Guid("42F85136-DB7E-439C-85F1-E4075D135FC8"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
-Friend Interface IStorageOperations
-    Inherits IStorageBase
+Friend Interface IFileDialog
+    Inherits IModalWindow
 
     <PreserveSig(), MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Function QueryStatus(<[In]> ByVal owner As IntPtr) As Integer
@@ -41,17 +41,17 @@ Friend Interface IStorageOperations
     <MethodImpl(MethodImplOptions.InternalCall)>
     Sub GetTimestamps(ByRef options As ShellNativeMethods.DialogOptions)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub CopyTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem)
+    Sub CopyTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub MoveTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem)
+    Sub MoveTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IShellItem)
     ''' <summary>
     ''' The returned interface is wrapped in a runtime callable wrapper, which holds the COM
     ''' reference.
     ''' </summary>
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub Detach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Sub Detach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub Attach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Sub Attach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
     Sub SetName(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal name As String)
     ''' <summary>
@@ -67,9 +67,9 @@ Friend Interface IStorageOperations
     <MethodImpl(MethodImplOptions.InternalCall)>
     Sub SetLabel(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal text As String)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub GetCurrentEntry(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Sub GetCurrentEntry(<MarshalAs(UnmanagedType.Interface)> ByRef item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub AddEntry(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem, ByVal kind As ShellNativeMethods.PlaceKind)
+    Sub AddEntry(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IShellItem, ByVal kind As ShellNativeMethods.PlaceKind)
     <MethodImpl(MethodImplOptions.InternalCall)>
     Sub OpenEntry(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal text As String)
     ''' <summary>
@@ -93,8 +93,8 @@ End Interface
 ''' after QueryStatus, and SwapItemList and LoadItemList come after Flush.
 ''' </summary>
 <ComImport(), Guid("D57C7288-D4AD-4768-BE02-9D969532D960"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)>
-Friend Interface IStorageExtended
-    Inherits IStorageOperations
+Friend Interface IFileOpenDialog
+    Inherits IFileDialog
 
     <PreserveSig(), MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Function QueryStatus(<[In]> ByVal owner As IntPtr) As Integer
@@ -116,13 +116,13 @@ Friend Interface IStorageExtended
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub GetOptions(ByRef options As ShellNativeMethods.DialogOptions)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub CopyTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem)
+    Shadows Sub CopyTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub MoveTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem)
+    Shadows Sub MoveTo(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub Detach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Shadows Sub Detach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub Attach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Shadows Sub Attach(<MarshalAs(UnmanagedType.Interface)> ByRef item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub SetName(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal name As String)
     <MethodImpl(MethodImplOptions.InternalCall)>
@@ -134,9 +134,9 @@ Friend Interface IStorageExtended
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub SetLabel(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal text As String)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub GetResult(<MarshalAs(UnmanagedType.Interface)> ByRef item As IComShellItem)
+    Shadows Sub GetResult(<MarshalAs(UnmanagedType.Interface)> ByRef item As IShellItem)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Shadows Sub AddEntry(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IComShellItem, ByVal kind As ShellNativeMethods.PlaceKind)
+    Shadows Sub AddEntry(<[In], MarshalAs(UnmanagedType.Interface)> ByVal item As IShellItem, ByVal kind As ShellNativeMethods.PlaceKind)
     <MethodImpl(MethodImplOptions.InternalCall)>
     Shadows Sub OpenEntry(<[In], MarshalAs(UnmanagedType.LPWStr)> ByVal text As String)
     <MethodImpl(MethodImplOptions.InternalCall)>
@@ -151,7 +151,7 @@ Friend Interface IStorageExtended
     ''' The two list members sit last, so adding members before them moves their slots.
     ''' </summary>
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub SwapItemList(<MarshalAs(UnmanagedType.Interface)> ByRef items As IComItemList)
+    Sub SwapItemList(<MarshalAs(UnmanagedType.Interface)> ByRef items As IShellItemArray)
     <MethodImpl(MethodImplOptions.InternalCall)>
-    Sub LoadItemList(<MarshalAs(UnmanagedType.Interface)> ByRef items As IComItemList)
+    Sub LoadItemList(<MarshalAs(UnmanagedType.Interface)> ByRef items As IShellItemArray)
 End Interface

@@ -47,8 +47,8 @@ Friend Enum ItemCompareHint As UInteger
 End Enum
 
 ''' <summary>
-''' The shell's FileOpenDialog coclass; FolderBrowserNative uses it through IStorageExtended.
+''' The shell's FileOpenDialog coclass; FolderBrowserNative uses it through IFileOpenDialog.
 ''' </summary>
 <ComImport, Guid("DC1C5A9C-E88A-4DDE-A5A1-60F82A20AEF7"), ClassInterface(ClassInterfaceType.None)>
-Friend Class NativeFileOpenClass
+Friend Class FileOpenDialog
 End Class

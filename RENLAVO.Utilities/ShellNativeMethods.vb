@@ -37,7 +37,7 @@ Friend NotInheritable Class ShellNativeMethods
     ByVal pidlParent As IntPtr, ByVal psfRelative As IntPtr,
     ByVal pidlRelative As IntPtr,
     <MarshalAs(UnmanagedType.Interface)>
-        ByRef ppv As IComShellItem) As Int32
+        ByRef ppv As IShellItem) As Int32
     End Function
 
 End Class

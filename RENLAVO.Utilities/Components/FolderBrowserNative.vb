@@ -83,7 +83,7 @@ Namespace Components
             ' With no owner, the calling thread's active window becomes the parent.
             Dim hwnd As IntPtr = If((owner IsNot Nothing), owner.Handle, GetActiveWindow())
 
-            Dim fileDialog As IStorageExtended = DirectCast(New NativeFileOpenClass(), IStorageExtended)
+            Dim fileDialog As IFileOpenDialog = DirectCast(New FileOpenDialog(), IFileOpenDialog)
 
             Try
                 ' A preset SelectedPath becomes the starting folder. If either shell conversion
@@ -93,7 +93,7 @@ Namespace Components
                     Dim attributes As UInteger = 0
 
                     If ShellNativeMethods.SHILCreateFromPath(Me.SelectedPath, ptr, attributes) = 0 Then
-                        Dim shellItem As IComShellItem = Nothing
+                        Dim shellItem As IShellItem = Nothing
 
                         If ShellNativeMethods.SHCreateShellItem(IntPtr.Zero, IntPtr.Zero, ptr, shellItem) = 0 Then
                             fileDialog.MoveTo(shellItem)
@@ -129,7 +129,7 @@ Namespace Components
                 End If
 
                 If Not _allowMultiSelect Then
-                    Dim shellItem As IComShellItem = Nothing
+                    Dim shellItem As IShellItem = Nothing
 
                     fileDialog.GetResult(shellItem)
 
@@ -139,7 +139,7 @@ Namespace Components
 
                     Me.SelectedPath = folderPath
                 Else
-                    Dim shellItemArray As IComItemList = Nothing
+                    Dim shellItemArray As IShellItemArray = Nothing
 
                     fileDialog.SwapItemList(shellItemArray)
 
@@ -148,7 +148,7 @@ Namespace Components
                     shellItemArray.GetCount(count)
 
                     For i As UInteger = 0 To (count - 1UI)
-                        Dim shellItem As IComShellItem = Nothing
+                        Dim shellItem As IShellItem = Nothing
 
                         ' Items that cannot be fetched are skipped instead of ending the loop.
                         If shellItemArray.GetItemByIndex(i, shellItem) = 0 Then
