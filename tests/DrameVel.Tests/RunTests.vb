@@ -106,11 +106,13 @@ Public Class RunTests
         Dim processor As Object = NewOf("DrameVel.ItemProcessor", Nothing, Nothing)
         Dim extractor As Object = FormatterServices.GetUninitializedObject(Program.GetType("DrameVel.HistoryExtractor"))
         Dim go As New Threading.ManualResetEvent(True)
+        Dim ended As New Threading.ManualResetEvent(False)
         Dim worker As New BackgroundWorker With {.WorkerSupportsCancellation = True}
         AddHandler worker.DoWork, Sub()
                                       Do Until worker.CancellationPending
                                           go.WaitOne(10)
                                       Loop
+                                      ended.Set()
                                   End Sub
         SetField(extractor, "ResetEvent", go)
         SetField(extractor, "BgrProcessing", worker)
@@ -130,8 +132,9 @@ Public Class RunTests
         Invoke(processor, "Cancel")
         Assert.False(go.WaitOne(0))
         Invoke(processor, "Suspend")
-        Assert.True(worker.CancellationPending)
         Assert.True(go.WaitOne(0))
+        ' The worker ends only when it sees the cancel (the finished worker clears CancellationPending).
+        Assert.True(ended.WaitOne(10000))
     End Sub
 
 End Class
