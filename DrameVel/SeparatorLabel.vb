@@ -91,6 +91,10 @@ Friend NotInheritable Class SeparatorLabel
         SetColor(LookAndFeel)
     End Sub
 
+    Private Sub _Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        RemoveHandler UserLookAndFeel.Default.StyleChanged, AddressOf _Default_StyleChanged
+    End Sub
+
 #End Region
 
 #Region "Paint"

@@ -440,8 +440,10 @@ Public Class MainFormJobTests
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
+                Dim caption As Label = Nothing
                 WhenShown("DrameVel.BlockSizeSettingsForm",
                           Sub(settings)
+                              caption = DirectCast(Field(Field(settings, "InfoPanel"), "CaptionLabel"), Label)
                               DirectCast(Field(settings, "BlockSizeEdit"), ComboBox).SelectedItem = 64
                               DirectCast(Field(settings, "ModeEdit"), ComboBox).SelectedItem = [Enum].Parse(Program.GetType("DrameVel.BuildMode"), "Debug")
                               DirectCast(Field(settings, "OkButton"), Button).PerformClick()
@@ -451,6 +453,10 @@ Public Class MainFormJobTests
                 Dim userSettings As Object = NewOf("DrameVel.UserSettings")
                 Assert.Equal(64, Invoke(userSettings, "GetBufferSize"))
                 Assert.Equal("Debug", Invoke(userSettings, "GetMode").ToString())
+                ' The closed form's separator no longer follows the skin.
+                caption.ForeColor = Drawing.Color.Red
+                Descendants(form).OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text = "Palette").DropDownItems.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "Dark").PerformClick()
+                Assert.Equal(Drawing.Color.Red, caption.ForeColor)
                 form.Close()
             End Sub)
     End Sub
