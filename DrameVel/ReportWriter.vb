@@ -1,10 +1,10 @@
 Friend NotInheritable Class ReportWriter
 
     ''' <summary>
-    ''' Builds the text in a local StringBuilder: one header block for the group, then each table's
-    ''' properties followed by a numbered list of its columns.
+    ''' Builds and returns the text: one header block for the group, then each table's properties
+    ''' followed by a numbered list of its columns.
     ''' </summary>
-    Friend Shared Sub BuildDiagnosticReport(ByVal recordGroup As RecordGroup)
+    Friend Shared Function BuildDiagnosticReport(ByVal recordGroup As RecordGroup) As String
 
         Dim sa As New Text.StringBuilder(StringResources2.GetString(-1982251265))
         sa.AppendLine()
@@ -62,6 +62,8 @@ Friend NotInheritable Class ReportWriter
 
         Next
 
-    End Sub
+        Return sa.ToString()
+
+    End Function
 
 End Class
