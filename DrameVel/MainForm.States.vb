@@ -295,8 +295,8 @@ Partial Friend NotInheritable Class MainForm
 		While ready = False
 			ready = RENLAVO.Utilities.Patterns.SingletonBase(Of CacheHost).Instance.CheckFlag(revision)
 			If ready = True Then
-				' A running task is paused after the timers restart, so it can resume once the
-				' resource is ready.
+				' The timers restart and a running task goes on: ItemProcessor.Pause resumes the
+				' work that Cancel held below while the resource was missing.
 				If _backupTask IsNot Nothing AndAlso _backupTask.GetState() = ControllerState.Running Then
 					StartTimers()
 					_backupTask.Pause()
