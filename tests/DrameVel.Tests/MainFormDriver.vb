@@ -126,6 +126,14 @@ Friend Module MainFormDriver
     End Sub
 
     ''' <summary>
+    ''' Chooses the palette of that name from the main window's palette item.
+    ''' </summary>
+    Friend Sub ChoosePalette(form As Form, name As String)
+        Dim palette = Descendants(form).OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text = "Palette")
+        palette.DropDownItems.Cast(Of ToolStripItem)().Single(Function(item) item.Text = name).PerformClick()
+    End Sub
+
+    ''' <summary>
     ''' Every message box gets the given answer; the boxes shown are listed as caption and text.
     ''' </summary>
     Friend Function AnswerBoxes(answer As DialogResult) As List(Of String)

@@ -455,7 +455,7 @@ Public Class MainFormJobTests
                 Assert.Equal("Debug", Invoke(userSettings, "GetMode").ToString())
                 ' The closed form's separator no longer follows the skin.
                 caption.ForeColor = Drawing.Color.Red
-                Descendants(form).OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text = "Palette").DropDownItems.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "Dark").PerformClick()
+                ChoosePalette(form, "Dark")
                 Assert.Equal(Drawing.Color.Red, caption.ForeColor)
                 form.Close()
             End Sub)
@@ -467,8 +467,7 @@ Public Class MainFormJobTests
         OnWindowThread(
             Sub()
                 Dim form As Form = ShowMainForm()
-                Dim palette = Descendants(form).OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text = "Palette")
-                palette.DropDownItems.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "Dark").PerformClick()
+                ChoosePalette(form, "Dark")
                 form.Close()
                 Dim userSettings As Object = Program.GetType("DrameVel.UserSettings").BaseType.GetProperty("Instance").GetValue(Nothing)
                 Assert.Equal("Dark", Invoke(userSettings, "GetProfileName"))
